@@ -1,0 +1,73 @@
+Partial Class frmOptions
+    Inherits System.Windows.Forms.Form
+
+#Region "Windows Form Designer generated code "
+    Public WithEvents fraStartup As System.Windows.Forms.GroupBox
+    Public WithEvents chkStartup As System.Windows.Forms.CheckBox
+    Public WithEvents chkSysTray As System.Windows.Forms.CheckBox
+    Public WithEvents chkCheckRecords As System.Windows.Forms.CheckBox
+    Public WithEvents frsDiscardData As System.Windows.Forms.GroupBox
+    Public WithEvents chkClearData As System.Windows.Forms.CheckBox
+    Public WithEvents fraLanguage As System.Windows.Forms.GroupBox
+    Public WithEvents cboLanguage As System.Windows.Forms.ComboBox
+    Public WithEvents chkLangDefault As System.Windows.Forms.CheckBox
+    Public WithEvents fraUpdates As System.Windows.Forms.GroupBox
+    Public WithEvents chkAutoUpdate As System.Windows.Forms.CheckBox
+    Public WithEvents lblUpdateTime As System.Windows.Forms.Label
+    Public WithEvents fraPassword As System.Windows.Forms.GroupBox
+    Public WithEvents txtPassword2 As System.Windows.Forms.TextBox
+    Public WithEvents txtPassword1 As System.Windows.Forms.TextBox
+    Public WithEvents chkPassRequired As System.Windows.Forms.CheckBox
+    Public WithEvents lblPass2 As System.Windows.Forms.Label
+    Public WithEvents lblPass1 As System.Windows.Forms.Label
+    Public WithEvents fraAutoRefresh As System.Windows.Forms.GroupBox
+    Public WithEvents chkAutomaticReportRefresh As System.Windows.Forms.CheckBox
+    Public WithEvents txtRefreshSeconds As System.Windows.Forms.TextBox
+    Public WithEvents lblRefresh1 As System.Windows.Forms.Label
+    Public WithEvents lblRefresh2 As System.Windows.Forms.Label
+    Public WithEvents fraPrint As System.Windows.Forms.GroupBox
+    Public WithEvents chkPromptPrinter As System.Windows.Forms.CheckBox
+    Public WithEvents fraLogin As System.Windows.Forms.GroupBox
+    Public WithEvents chkTrySavedLogin As System.Windows.Forms.CheckBox
+    Public WithEvents fraHistory As System.Windows.Forms.GroupBox
+    Public WithEvents txtRecentRows As System.Windows.Forms.TextBox
+    Public WithEvents optListTree As System.Windows.Forms.RadioButton
+    Public WithEvents optListGrid As System.Windows.Forms.RadioButton
+    Public WithEvents lblHistory As System.Windows.Forms.Label
+    Public WithEvents fraSchedFreq As System.Windows.Forms.GroupBox
+    Public WithEvents txtTimerInt As System.Windows.Forms.TextBox
+    Public WithEvents lblSched1 As System.Windows.Forms.Label
+    Public WithEvents lblSched2 As System.Windows.Forms.Label
+    Public WithEvents fraSchedEnabled As System.Windows.Forms.GroupBox
+    Public WithEvents chkSchedEnabled As System.Windows.Forms.CheckBox
+    Public WithEvents chkSchedEnabledCheck As System.Windows.Forms.CheckBox
+    Public WithEvents cmdEmailTest As System.Windows.Forms.Button
+    Public WithEvents fraAuth As System.Windows.Forms.GroupBox
+    Public WithEvents chkAuthentication As System.Windows.Forms.CheckBox
+    Public WithEvents txtAuthPassword As System.Windows.Forms.TextBox
+    Public WithEvents txtAuthUserName As System.Windows.Forms.TextBox
+    Public WithEvents lblUserName As System.Windows.Forms.Label
+    Public WithEvents lblPassword As System.Windows.Forms.Label
+    Public WithEvents txtSMTPPort As System.Windows.Forms.TextBox
+    Public WithEvents txtSMTPServer As System.Windows.Forms.TextBox
+    Public WithEvents txtEmailAddress As System.Windows.Forms.TextBox
+    Public WithEvents txtYourName As System.Windows.Forms.TextBox
+    Public WithEvents optSMTP As System.Windows.Forms.RadioButton
+    Public WithEvents optMapi As System.Windows.Forms.RadioButton
+    Public WithEvents chkLogSMTP As System.Windows.Forms.CheckBox
+    Public WithEvents txtSMTPTimeOut As System.Windows.Forms.TextBox
+    Public WithEvents lblPort As System.Windows.Forms.Label
+    Public WithEvents lblEmail As System.Windows.Forms.Label
+    Public WithEvents lblName As System.Windows.Forms.Label
+    Public WithEvents lblServer As System.Windows.Forms.Label
+    Public WithEvents lblTimeOut As System.Windows.Forms.Label
+    Public WithEvents fraServiceControl As System.Windows.Forms.GroupBox
+    Public WithEvents fraServiceOptions As System.Windows.Forms.GroupBox
+    Public WithEvents optSchedModeSvc As System.Windows.Forms.RadioButton
+    Public WithEvents optSchedModeTray As System.Windows.Forms.RadioButton
+    Public WithEvents txtTimerInt_Svc As System.Windows.Forms.TextBox
+    Public WithEvents lblSched1_Svc As System.Windows.Forms.Label
+    Public WithEvents lblSched2_Svc As System.Windows.Forms.Label
+    Public WithEvents cmdControlService As System.Windows.Forms.Button
+#End Region
+End Class

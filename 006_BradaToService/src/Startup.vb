@@ -1,0 +1,87 @@
+Imports System.ServiceProcess
+Imports System.Timers
+Public Class startup
+    Public Sub New()
+        'This call is necessary for the Component Designer.
+        InitializeComponent()
+
+    End Sub
+
+    ' The main entry point for the process
+    <MTAThread()> _
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Shared Sub Main()
+        Dim ServicesToRun() As System.ServiceProcess.ServiceBase
+
+        ServicesToRun = New System.ServiceProcess.ServiceBase() {New startup}
+
+        System.ServiceProcess.ServiceBase.Run(ServicesToRun)
+    End Sub
+
+    Private WithEvents tmrService As New Timer
+
+    Protected Overrides Sub OnStart(ByVal args() As String)
+        ' Loads pstrSettings and the values logged below, so it must run first.
+        GetGlobalSettings()
+        Dim loglog As New BradaTo_Common.clsLogFile
+
+        Try
+            Dim objini As New BradaTo_Common.clsINI
+            ' Recorded as Major.Minor.Revision; the build number is left out.
+            objini.WriteINI(pstrSettings, "Versions", "Current", My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & _
+                            My.Application.Info.Version.Revision)
+            ' StartDelay is in seconds, default 300; only the first tick waits this long.
+            tmrService.Interval = CInt(objini.ReadINI(pstrSettings, "Service", "StartDelay", "300")) * 1000
+            tmrService.Enabled = True
+        Catch ex As Exception
+            loglog.ServiceLog("ERROR: " & ex.Message, 1, True)
+            ' Same five-minute delay as the default, so the timer still starts if the INI fails.
+            tmrService.Interval = 5 * 60 * 1000
+            tmrService.Enabled = True
+        End Try
+
+        loglog.ServiceLog("*********************************************", 1, False)
+        loglog.ServiceLog("Service Started", 1, True)
+        loglog.ServiceLog("Log level:  " & pintServiceLogLevel.ToString, 1, False)
+        loglog.ServiceLog("App path:   " & pstrAppPath, 1, False)
+        loglog.ServiceLog("Data path:  " & pstrDataPath, 1, False)
+        loglog.ServiceLog("Timeout (mS):  " & pintReportTimeout.ToString, 1, False)
+        loglog.ServiceLog("Max Errors:  " & pintMaxErrors, 1, False)
+        loglog.ServiceLog("Start Delay (mS):  " & tmrService.Interval.ToString, 1, False)
+        loglog.ServiceLog("*********************************************", 1, False)
+
+    End Sub
+
+    Protected Overrides Sub OnStop()
+        tmrService.Enabled = False
+        Dim loglog As New BradaTo_Common.clsLogFile
+        loglog.ServiceLog("*********************************************", 1, False)
+        loglog.ServiceLog("Service Stopped", 1, True)
+        loglog.ServiceLog("*********************************************", 1, False)
+    End Sub
+
+    Private Sub tmrService_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrService.Elapsed
+        Try
+            System.GC.Collect() 'Garbage is sometimes not cleaned up if the app and GC are not triggered in a while
+            Dim loglog As New BradaTo_Common.clsLogFile
+            loglog.RotateLogFiles()
+            CheckSchedules()
+            CheckForUpdates()
+            Dim intNext As Integer = Now.Second
+            If intNext < 60 Then
+                ' Second is 0-59, so the next tick lands just after the next minute; at 12 seconds
+                ' this gives 49000 ms.
+                tmrService.Interval = (61 - intNext) * 1000
+            Else
+                tmrService.Interval = 15 * 1000
+            End If
+            loglog = Nothing 'Clean up variables
+            ' Runs after the interval is reset, so a failure here still leaves the next tick
+            ' scheduled.
+            RenameUpdateFiles()
+        Catch objException As Exception
+            'Do not log errors in this sub, or the disk may fill up!
+        End Try
+    End Sub
+
+End Class
