@@ -97,6 +97,14 @@ Public Class clsReport
     Private colParamValue As New Collection
     'Result Code
     Private intResult As Int16 = 0
+    ''' <summary>
+    ''' Result codes that callers test: 0 when the report ran, 5 for an unexpected error whose
+    ''' description, number and line are kept in ErrorDesc, ErrorNum and ErrorLine.
+    ''' </summary>
+    Public Enum ReportResult
+        Ran = 0
+        Failed = 5
+    End Enum
     'Errors
     Private intErrorLine As Integer
     Private strErrorNum As String

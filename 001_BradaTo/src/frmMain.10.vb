@@ -573,6 +573,43 @@ Partial Friend Class frmMain
         End Try
     End Sub
 
+    Private Sub EditSchedule()
+        Try
+            Toggle_Sched_Items(False)
+            With grdReportParams
+                .AllowUserToAddRows = True
+                .AllowUserToDeleteRows = True
+                .ReadOnly = False
+                .Enabled = True
+            End With
+            ' Edit mode keeps the schedule on screen, its printer included; Save or Cancel leave it.
+            strSchedEditMode = "Edit"
+            tmrSchedule.Enabled = False
+        Catch ex As Exception
+            Dim clsErr As New clsException(ex, True, True, ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs the report of the selected recent-report row, as RunReportTree does for a tree node.
+    ''' </summary>
+    Private Sub RunReportGrid()
+        Try
+            If grdRecent.SelectedRows.Count > 0 Then
+                Dim clsMisc As New clsMiscFunctions
+                Set_Report_Options(clsMisc.Rep_Path_Var(grdRecent.SelectedRows(0).Cells(1).Value.ToString, "", "<PATH>"))
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Puts the placeholder text back into the search box.
+    ''' </summary>
+    Private Sub ResetSearchText()
+        cboReportSearch.Text = pstrSearchText
+    End Sub
+
 #End Region
 
 End Class

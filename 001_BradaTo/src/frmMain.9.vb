@@ -749,6 +749,39 @@ Partial Friend Class frmMain
 	End Sub
 
 
+    Private Sub tmrProgressBar_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrProgressBar.Tick
+        PB_Tick()
+    End Sub
+
+    ''' <summary>
+    ''' Mails the schedule's owner, at the address of the owner's mail account, that the schedule
+    ''' failed again.
+    ''' </summary>
+    Private Sub EmailErrorReport(ByVal strOwner As String, ByVal strSchedName As String, ByVal intErrCnt As Short, ByVal strResult As String)
+        Try
+            Dim clsDB As New clsDatabase
+            Dim daAccount As New SqlCeDataAdapter("SELECT FromEmail FROM tblEmailSettings WHERE WinUser=@WinUser", clsDB.ReportSDF)
+            daAccount.SelectCommand.Parameters.AddWithValue("@WinUser", strOwner)
+            Dim dtAccount As New DataTable
+            daAccount.Fill(dtAccount)
+            If dtAccount.Rows.Count = 0 OrElse dtAccount.Rows(0).Item("FromEmail").ToString = "" Then Exit Sub
+
+            Dim Language As New clsLanguage
+            Dim objMail As New clsSendMail
+            With objMail
+                .EmailUser = strOwner
+                .MailType = "SMTP"
+                .ShowErrorMessages = False
+                .MailTo = dtAccount.Rows(0).Item("FromEmail").ToString
+                .MailSubject = pstrAppTitle & " - " & Language.LoadLangString(Me, "SchedErrorSubject", "Schedule error:") & " " & strSchedName
+                .MailBody = strSchedName & vbCrLf & strResult & vbCrLf & Language.LoadLangString(Me, "SchedErrorCount", "Error count:") & " " & intErrCnt.ToString
+                .SendMail()
+            End With
+        Catch ex As Exception
+            Dim clsErr As New clsException(ex, False, True, ToString)
+        End Try
+    End Sub
+
 #End Region
 
 End Class

@@ -140,7 +140,7 @@ Partial Friend Class frmOptions
             Else
                 chkEncryptKey.CheckState = System.Windows.Forms.CheckState.Checked
                 Dim encKey As New clsEncrypt
-                txtEncryptKey1.Text = encKey.Decrypt_String(ek, "")
+                txtEncryptKey1.Text = encKey.Decrypt_String(ek)
                 txtEncryptKey2.Text = txtEncryptKey1.Text
             End If
 

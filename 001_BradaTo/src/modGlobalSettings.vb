@@ -10,6 +10,8 @@ Module modGlobalSettings
 	Public pintReportTimeout As Integer
 	Public pintMaxErrors As Integer
     Public pboolUseInet As Boolean = True
+    ' Set by frmPassword when the typed password matches tblPassword.
+    Public pboolLoginPassword As Boolean = False
 
     Public Sub GetGlobalSettings()
         Dim objINI As New BradaTo_Common.clsINI

@@ -10,14 +10,20 @@ Module modStartup
             MessageBox.Show("BradaTo is Installed." + vbCrLf + "Double-click a report file (*.rpt) to view.", pstrAppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             'OTHERWISE, PROCESS ARGUMENTS AND LAUNCH REQUESTED APPLICATION
-            modGlobalSettings.Load_Settings()
+            modGlobalSettings.GetGlobalSettings()
             modCommandLine.CheckCommandLine()
+            ' Runs the message loop with no main form while the run has a form open; the loop
+            ' ends once the last form is closed.
+            If System.Windows.Forms.Application.OpenForms.Count > 0 Then
+                AddHandler System.Windows.Forms.Application.Idle, AddressOf EndWhenNoForms
+                System.Windows.Forms.Application.Run()
+            End If
         End If
 
-        ' Runs the message loop with no main form, so closing a form does not end the process by
-        ' itself.
-        System.Windows.Forms.Application.Run()
+    End Sub
 
+    Private Sub EndWhenNoForms(ByVal sender As Object, ByVal e As EventArgs)
+        If System.Windows.Forms.Application.OpenForms.Count = 0 Then System.Windows.Forms.Application.ExitThread()
     End Sub
 #Region "Form activation methods"
     '##################################################

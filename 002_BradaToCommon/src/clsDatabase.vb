@@ -99,4 +99,10 @@ Public Class clsDatabase
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Each call to ReportSDF hands out its own connection, so there is nothing held here to release.
+    ''' </summary>
+    Public Sub Dispose()
+    End Sub
 End Class

@@ -19,7 +19,7 @@ Public Class clsEncrypt
         Dim buffer As Byte() = Encoding.ASCII.GetBytes(strPlainString)
         Return Convert.ToBase64String(encrypt.TransformFinalBlock(buffer, 0, buffer.Length))
     End Function
-    Public Function Decrypt_String(ByVal strEncryptedString As String, ByVal strKey As String) As String
+    Public Function Decrypt_String(ByVal strEncryptedString As String, Optional ByVal strKey As String = "KEY_HERE") As String
         Try
             DES.Key = MD5Hash(strKey)
             DES.Mode = CipherMode.ECB

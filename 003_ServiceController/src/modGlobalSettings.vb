@@ -17,9 +17,9 @@ Module modGlobalSettings
     Public Sub GetGlobalSettings()
         pstrAppTitle = "BradaTo"
         pstrAppPath = My.Application.Info.DirectoryPath
-        ' A Report.mdb beside the exe keeps all data in the program folder. Otherwise data goes
+        ' A Report.sdf beside the exe keeps all data in the program folder. Otherwise data goes
         ' under CommonApplicationData, e.g. C:\ProgramData\BradaTo.
-        If My.Computer.FileSystem.FileExists(pstrAppPath & "\Report.mdb") Then
+        If My.Computer.FileSystem.FileExists(pstrAppPath & "\Report.sdf") Then
             pstrDataPath = pstrAppPath
         Else
             pstrDataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & pstrAppTitle

@@ -7,7 +7,7 @@ Module modAccountigrate
     Public Sub QODBC_Install()
         Try
             'Get the local path for the exe that will run in admin mode.
-            Dim strRunLocation As String = My.Application.Info.DirectoryPath & "\qodbc.exe"
+            Dim strRunLocation As String = IO.Path.GetDirectoryName(GetType(modInstaller).Assembly.Location) & "\qodbc.exe"
 
             'Check to see if the file exists.
             If My.Computer.FileSystem.FileExists(strRunLocation) Then

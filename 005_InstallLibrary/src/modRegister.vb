@@ -2,7 +2,8 @@ Imports System.Text
 Module modRegister
     Public Sub MakeRegFile()
         Try
-            Dim strPath As String = My.Application.Info.DirectoryPath
+            ' The folder of this library (My.Application.Info is the installer host's, e.g. installutil's).
+            Dim strPath As String = IO.Path.GetDirectoryName(GetType(modInstaller).Assembly.Location)
             Dim strSvcFile As String = strPath & "\BradaTo_SVC3.dll"
 
             ' Writes the file only when neither DLL exists, so a reinstall never overwrites

@@ -2,14 +2,14 @@ Module modService
     Public Sub RemoveEvService()
         Try
             'Get the local path for the exe that will run in admin mode.
-            Dim strRunLocation As String = My.Application.Info.DirectoryPath & "\ServiceController.exe"
+            Dim strRunLocation As String = IO.Path.GetDirectoryName(GetType(modInstaller).Assembly.Location) & "\ServiceController.exe"
 
             'Check to see if the file exists.
             If My.Computer.FileSystem.FileExists(strRunLocation) Then
 
                 ' The service is stopped and removed only when its InstallState file is beside
                 ' this assembly. STOPQ runs before UNINSTALLQ.
-                If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\BradaTo_Service.InstallState") = True Then
+                If My.Computer.FileSystem.FileExists(IO.Path.GetDirectoryName(GetType(modInstaller).Assembly.Location) & "\BradaTo_Service.InstallState") = True Then
                     'Shell the commands and wait up to 30 ms for each.
                     Shell(strRunLocation & " STOPQ", AppWinStyle.NormalFocus, True, 30)
                     Shell(strRunLocation & " UNINSTALLQ", AppWinStyle.NormalFocus, True, 30)

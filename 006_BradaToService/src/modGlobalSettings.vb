@@ -31,10 +31,6 @@ Module modGlobalSettings
         Dim clsIni As New clsINI
         Dim modMiso As New clsMiscFunctions
 
-        ' Set the process priority
-        Dim clsPP As New clsProcessPriority
-        clsPP.SetServicePriority(clsIni.ReadINI(pstrDataPath & "\Settings.ini", "Service", "Priority", "Normal"))
-
         ' Set the application title
         pstrAppTitle = "BradaTo"
 
@@ -63,6 +59,10 @@ Module modGlobalSettings
 
         ' Set the settings file location
         pstrSettings = pstrDataPath & "\Settings.ini"
+
+        ' Set the process priority
+        Dim clsPP As New clsProcessPriority
+        clsPP.SetServicePriority(clsIni.ReadINI(pstrSettings, "Service", "Priority", "Normal"))
 
         ' Set the log file path and file name
         pstrServiceLogFile = modMiso.Rep_Path_Var(clsIni.ReadINI(pstrSettings, "Service", "LogFile", pstrDataPath & "\ServiceLog.log"), pstrDataPath, "<DATA>")

@@ -5,6 +5,57 @@ Imports System.Data.SqlServerCe
 
 Module modReportExport
 
+    ' The PropType codes of tblScheduleExportOptions, as the program's export options form
+    ' writes them
+    Public Enum enumExportProperties
+        PDFExportAllPages = 1
+        PDFExportPageRange = 2
+        PDFFirstPageNumber = 3
+        PDFLastPageNumber = 4
+        HTMLEnableSeparated = 5
+        HTMLHasNavigator = 6
+        HTMLPictureTagURLFormat = 7
+        HTMLPageNavTagURLFormat = 8
+        TABUseConstColWidth = 9
+        TABConstColWidth = 10
+        TABAreaTypeSec = 11
+        TABHasHeadSec = 12
+        TABUseConstColWidthSec = 13
+        TABConstColWidthSec = 14
+        XLSTABHasPageBkSec = 15
+        XLSTABUseCellFormatDatesSec = 16
+        XLSTABHasGridLinesSec = 17
+        TXTCharsPerInch = 20
+        TXTLinesPerInch = 21
+        CSVFieldsDelimit = 22
+        CSVStrMarksDelim = 23
+        XLSTABUseHeadersFootersSec = 50
+        XLSTABExportImages = 51
+        XLSTABExportHeadersFooters = 52
+        XLSTABMaintainColumnAlign = 53
+        XLSTABUseWorksheetFunct = 54
+        XLSTABExportObjectFormatting = 55
+        XLSTABSimplifyPageHead = 56
+        XLSTABMaintainRelObjPos = 57
+        XLSTABInsertOutlines = 58
+        GroupSection = 60
+        ReportSection = 61
+        PDFCreateGroupTreeBookmarks = 70
+        RTFInsertPageBreaks = 80
+    End Enum
+
+    ' The area numbers clsReport.SetReportFormatOptions maps to the report sections
+    Public Enum enumAreaType
+        Detail = 0
+        GroupFooter = 1
+        GroupHeader = 2
+        PageFooter = 3
+        PageHeader = 4
+        ReportFooter = 5
+        ReportHeader = 6
+        WholeReport = 7
+    End Enum
+
     ''' <summary>
     ''' Applies each stored export option of the schedule to crReport, and leaves its settings
     ''' untouched when there are no rows. An exception stops the loop at that row, keeps the

@@ -1,9 +1,94 @@
 Imports BradaTo_Common
 Imports System.Data
+Imports System.Data.SqlServerCe
 
 Module modService
+    ' The service log levels, as Settings.ini documents them for [Service] LogLevel
+    Public Enum enumLogImportance
+        StartStopErrors = 1
+        ImportantDetail = 2
+        DeepDetail = 3
+    End Enum
+
     Public pboolSchedComplete As Boolean = False
     Dim boolSchedRunning As Boolean = False
+
+    ''' <summary>
+    ''' Runs every due schedule once (the service's run list), the way the program's scheduler
+    ''' timer does. A tick that comes while a schedule still runs does nothing.
+    ''' </summary>
+    Public Sub CheckSchedules()
+        If boolSchedRunning Then Exit Sub
+        boolSchedRunning = True
+        Dim clsLog As New clsLogFile
+        Try
+            Dim clsQ As New clsQueries
+            Dim clsSched As New clsReportScheduler
+            Dim cnReports As New clsDatabase
+            Dim adpSched As New SqlCeDataAdapter(clsQ.qryScheduleRunListService.Replace("{MaxErrors}", pintMaxErrors.ToString), cnReports.ReportSDF)
+            Dim cbSched As New SqlCeCommandBuilder(adpSched)
+            Dim dtSched As New DataTable
+            adpSched.Fill(dtSched)
+
+            For Each drSched As DataRow In dtSched.Rows
+                LogSettings(drSched)
+                Dim dtNextRun As Date = clsSched.Next_Run_Time("AUTO", CDate(drSched("StartTime")), CInt(drSched("SchedUnitID")), CInt(drSched("SchedIncrement")), CDate(drSched("StartDate")), CInt(drSched("MinPastHr")), CBool(drSched("Day_Sun")), CBool(drSched("Day_Mon")), CBool(drSched("Day_Tue")), CBool(drSched("Day_Wed")), CBool(drSched("Day_Thu")), CBool(drSched("Day_Fri")), CBool(drSched("Day_Sat")))
+
+                Dim crReport As New clsReport
+                With crReport
+                    ' Kept for FinishSchedule, which puts the old time back when the run fails
+                    .NextRunOld = CDate(drSched("NextRun"))
+                    .NextRunNew = dtNextRun
+                    .SchedID = CInt(drSched("ID"))
+                    .SchedName = drSched("SchedName").ToString
+                    .SchedOwner = drSched("UserName").ToString
+                    .ReportFileName = drSched("ReportFile").ToString
+                    .Mode = CInt(drSched("SchedTypeID"))
+                    ' Only an export prints as a side step; a print schedule prints as its mode
+                    .PrintOut = CInt(drSched("SchedTypeID")) = 2 AndAlso CBool(drSched("Print"))
+                    .PrintCopies = CInt(drSched("PrintCopies"))
+                    .ExportFormatIndex = CInt(drSched("ExportFormatID"))
+                    .ExportFile = drSched("ExportFile").ToString
+                    .Overwrite = CBool(drSched("OverwriteFile"))
+                    .EncryptFile = CBool(drSched("EncryptFile"))
+                    .Mail = CBool(drSched("Email_File"))
+                    .MailTo = drSched("Email_To").ToString
+                    .MailCc = drSched("Email_Cc").ToString
+                    .MailBcc = drSched("Email_Bcc").ToString
+                    .MailSubject = drSched("Email_Subject").ToString
+                    .MailBody = drSched("Email_Text").ToString
+                    .MailType = drSched("Email_Type").ToString
+                    .DontEmailEmpty = CBool(drSched("DontSendBlank"))
+                    .AttachReport = CBool(drSched("AttachFile"))
+                    .MailEmbedHTML = CBool(drSched("HTML_EmbedEmail"))
+                    .DB_UserName = drSched("DB_UserName").ToString
+                    .DB_Password = drSched("DB_Password").ToString
+                    .RunMode = "AUTO"
+                    Set_Export_Options(crReport, CInt(drSched("ID")))
+                    .PrinterName = drSched("Printer").ToString
+                    .DeleteExportedFile = CBool(drSched("ExportFileDelete"))
+                End With
+
+                ' LastRun and the next run time are saved before the run; a single-use schedule
+                ' (unit 9) is switched off after this one run
+                drSched("LastRun") = Now
+                drSched("NextRun") = dtNextRun
+                If CInt(drSched("SchedUnitID")) = 9 Then drSched("Enabled") = 0
+                adpSched.Update(dtSched)
+
+                ' The report runs on its own thread for at most [Scheduler] MaxRunTime; its
+                ' FinishSchedule records the result and sets pboolSchedComplete
+                pboolSchedComplete = False
+                Dim thrReport As New Threading.Thread(AddressOf crReport.RunReport)
+                thrReport.Start()
+                If Not thrReport.Join(pintReportTimeout) Then thrReport.Abort()
+                If Not pboolSchedComplete Then clsLog.ServiceLog("ERROR: Schedule '" & drSched("SchedName").ToString & "' did not finish", enumLogImportance.StartStopErrors, True)
+            Next
+        Catch ex As Exception
+            clsLog.ServiceLog("ERROR(CheckSchedules): " & ex.Message, enumLogImportance.StartStopErrors, True)
+        End Try
+        boolSchedRunning = False
+    End Sub
 
     ''' <summary>
     ''' Writes the schedule row to the service log. The start line is logged at StartStopErrors,
