@@ -752,7 +752,7 @@ Public Class clsReport
                                             strEncKey = "ENC_KEY_PLACEHOLDER"
                                         End If
                                         mObjEncrypt.Encrypt_File(strExportFile, strExportFile & "ev", strEncKey)
-                                        My.Computer.FileSystem.DeleteFile(strExportFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                                        My.Computer.FileSystem.DeleteFile(strExportFile)
                                         strExportFile = strExportFile & "ev"
                                     End If
 
@@ -1027,7 +1027,7 @@ Public Class clsReport
                                         strEncKey = "ENC_KEY_PLACEHOLDER"
                                     End If
                                     mObjEncrypt.Encrypt_File(strExportFile, strExportFile & "ev", strEncKey)
-                                    My.Computer.FileSystem.DeleteFile(strExportFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                                    My.Computer.FileSystem.DeleteFile(strExportFile)
                                     strExportFile = strExportFile & "ev"
                                 End If
 
@@ -1079,7 +1079,7 @@ Public Class clsReport
 
                                     If boolDeleteExportedFile Then
                                         If My.Computer.FileSystem.FileExists(strExportFile) Then
-                                            My.Computer.FileSystem.DeleteFile(strExportFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                                            My.Computer.FileSystem.DeleteFile(strExportFile)
                                         End If
                                         'Delete existing export folder for HTML
                                         If mObjExportProp.IsHTML Then mObjReportComm.RemoveImageFiles(strExportFileHTML)

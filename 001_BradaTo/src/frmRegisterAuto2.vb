@@ -294,7 +294,7 @@ Friend Class frmRegisterAuto2
 
             If My.Computer.FileSystem.FileExists(strFilename) = True Then
                 strResult = My.Computer.FileSystem.ReadAllText(strFilename)
-                My.Computer.FileSystem.DeleteFile(strFilename, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(strFilename)
 
 
                 shtResultCode = CShort(objAL.TagVal(strResult, "<Result>", "</Result>", "0"))

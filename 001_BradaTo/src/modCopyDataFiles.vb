@@ -31,7 +31,7 @@ Module modCopyDataFiles
                         ' name already exists. The current database is then kept as
                         ' ReportV3Original.mdb before it is overwritten.
                         If My.Computer.FileSystem.FileExists(pstrDataPath & "\ReportV3Original.mdb") Then
-                            My.Computer.FileSystem.DeleteFile(pstrDataPath & "\ReportV3Original.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                            My.Computer.FileSystem.DeleteFile(pstrDataPath & "\ReportV3Original.mdb")
                         End If
                         If My.Computer.FileSystem.FileExists(pstrDataPath & "\Report.mdb") Then
                             My.Computer.FileSystem.RenameFile(pstrDataPath & "\Report.mdb", "ReportV3Original.mdb")
@@ -39,7 +39,7 @@ Module modCopyDataFiles
                         My.Computer.FileSystem.CopyFile(strF & "Report.mdb", pstrDataPath & "\Report.mdb", True)
                         If My.Computer.FileSystem.FileExists(strF & "\Settings.ini") Then
                             If My.Computer.FileSystem.FileExists(pstrDataPath & "\SettingsV3Original.ini") Then
-                                My.Computer.FileSystem.DeleteFile(pstrDataPath & "\SettingsV3Original.ini", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                                My.Computer.FileSystem.DeleteFile(pstrDataPath & "\SettingsV3Original.ini")
                             End If
                             If My.Computer.FileSystem.FileExists(pstrDataPath & "\Settings.ini") Then
                                 My.Computer.FileSystem.RenameFile(pstrDataPath & "\Settings.ini", "SettingsV3Original.ini")
@@ -78,7 +78,7 @@ Module modCopyDataFiles
                     ' The backup-then-replace order is the same as in CopyDataFiles. RenameFile
                     ' fails if ReportV3Original.mdb is still present.
                     If My.Computer.FileSystem.FileExists(pstrDataPath & "\ReportV3Original.mdb") Then
-                        My.Computer.FileSystem.DeleteFile(pstrDataPath & "\ReportV3Original.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        My.Computer.FileSystem.DeleteFile(pstrDataPath & "\ReportV3Original.mdb")
                     End If
                     If My.Computer.FileSystem.FileExists(pstrDataPath & "\Report.mdb") Then
                         My.Computer.FileSystem.RenameFile(pstrDataPath & "\Report.mdb", "ReportV3Original.mdb")
@@ -91,7 +91,7 @@ Module modCopyDataFiles
                     ' The copied file was only the source for CopyOldData. It is removed unless
                     ' the user picked the file at this same path.
                     If (strOldDB <> pstrDataPath & "\Report.mdb") Then
-                        My.Computer.FileSystem.DeleteFile(pstrDataPath & "\Report.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        My.Computer.FileSystem.DeleteFile(pstrDataPath & "\Report.mdb")
                     End If
                 End If
             End If

@@ -56,9 +56,7 @@ Module modReportConnect
         Try
             ' Clears the previous run's log, so Table_Connect appends only this report's tables.
             If My.Computer.FileSystem.FileExists(strDebugFile) Then
-                My.Computer.FileSystem.DeleteFile(strDebugFile, _
-                                                    FileIO.UIOption.OnlyErrorDialogs, _
-                                                       FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(strDebugFile)
             End If
 
             ' report has data present, print current data

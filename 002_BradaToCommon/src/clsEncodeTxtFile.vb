@@ -49,7 +49,7 @@ Public Class clsEncodeTxtFile
         Try
             If My.Computer.FileSystem.FileExists(strFile) Then
                 Dim strContent As String = My.Computer.FileSystem.ReadAllText(strFile)
-                My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(strFile)
                 Dim rtbTemp As New RichTextBox
                 rtbTemp.Rtf = strContent
                 strContent = rtbTemp.Text

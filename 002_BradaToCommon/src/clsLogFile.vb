@@ -41,7 +41,7 @@ Public Class clsLogFile
                     strFile2 = pstrServiceLogFile.Replace(".log", "." & i + 1 & ".log")
                     If i = 4 Then
                         If My.Computer.FileSystem.FileExists(strFile1) Then
-                            My.Computer.FileSystem.DeleteFile(strFile1, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                            My.Computer.FileSystem.DeleteFile(strFile1)
                         End If
                     Else
                         If My.Computer.FileSystem.FileExists(strFile1) Then

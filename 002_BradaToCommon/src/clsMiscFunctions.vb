@@ -146,7 +146,7 @@ Public Class clsMiscFunctions
             Try
                 If My.Computer.FileSystem.FileExists(strFilePath) = True Then
                     'File exists
-                    My.Computer.FileSystem.DeleteFile(strFilePath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                    My.Computer.FileSystem.DeleteFile(strFilePath)
                 End If
 
                 ' When pboolUseInet is False, the function returns 1 after the old file has

@@ -150,8 +150,8 @@ Public Class clsRegInfo
     Public Sub DeleteRegFilesConf()
         If Not boolSilentMode Then
             If MessageBox.Show("Delete registration files?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                If My.Computer.FileSystem.FileExists(strRegFile) Then My.Computer.FileSystem.DeleteFile(strRegFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
-                If My.Computer.FileSystem.FileExists(strINIFile) Then My.Computer.FileSystem.DeleteFile(strINIFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                If My.Computer.FileSystem.FileExists(strRegFile) Then My.Computer.FileSystem.DeleteFile(strRegFile)
+                If My.Computer.FileSystem.FileExists(strINIFile) Then My.Computer.FileSystem.DeleteFile(strINIFile)
             End If
         End If
     End Sub
@@ -447,7 +447,7 @@ Public Class clsRegInfo
                         SaveSetting(strAppTitle, "General", "Build", dtTmp.Ticks.ToString)
                         ini.WriteINI(strINIFile, "WIN", "CODE", dtTmp.Ticks.ToString)
                         ini.WriteINI(strINIFile, "WIN", "UCNT", (shor + 1).ToString)
-                        If My.Computer.FileSystem.FileExists(pstrDataPath & "\Trial.dll") Then My.Computer.FileSystem.DeleteFile(pstrDataPath & "\Trial.dll", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        If My.Computer.FileSystem.FileExists(pstrDataPath & "\Trial.dll") Then My.Computer.FileSystem.DeleteFile(pstrDataPath & "\Trial.dll")
                     End If
                 End If
             End If

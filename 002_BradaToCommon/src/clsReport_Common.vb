@@ -94,7 +94,7 @@ Public Class clsReport_Common
                 For Each strFile As Object In objFiles
                     ' Files skip the recycle bin. A failed delete ends the loop, and the files
                     ' after it stay.
-                    My.Computer.FileSystem.DeleteFile(strFile.ToString(), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                    My.Computer.FileSystem.DeleteFile(strFile.ToString())
                 Next
             End If
         Catch ex As Exception

@@ -510,7 +510,7 @@ Public Class clsSendMail
             If boolLogSMTP = True Then
                 'Only keep a max size log file 5mb
                 If My.Computer.FileSystem.FileExists(strLogFile) AndAlso My.Computer.FileSystem.GetFileInfo(strLogFile).Length > 5000000 Then
-                    My.Computer.FileSystem.DeleteFile(strLogFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                    My.Computer.FileSystem.DeleteFile(strLogFile)
                 End If
 
                 Dim LogStuffBuilder As New System.Text.StringBuilder

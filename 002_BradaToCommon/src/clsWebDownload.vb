@@ -88,7 +88,7 @@ Public Class clsWebDownload
         Try
             If My.Computer.FileSystem.FileExists(strTempFile) Then
                 strPageSource = My.Computer.FileSystem.ReadAllText(strTempFile)
-                My.Computer.FileSystem.DeleteFile(strTempFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(strTempFile)
             Else
                 strPageSource = ""
             End If

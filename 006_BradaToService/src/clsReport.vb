@@ -663,7 +663,7 @@ Public Class clsReport
                                         s_EncKey = "ENCRYPTION_KEY_PLACEHOLDER"
                                     End If
                                     objCrypt.Encrypt_File(strExportFile, strExportFile & "ev", s_EncKey)
-                                    My.Computer.FileSystem.DeleteFile(strExportFile, FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                                    My.Computer.FileSystem.DeleteFile(strExportFile)
                                     strExportFile = strExportFile & "ev"
                                 End If
 
@@ -719,7 +719,7 @@ Public Class clsReport
                                     'Delete Report Export File and corresponding HTML image file (if applicable)
                                     If boolDeleteExportedFile Then
                                         If My.Computer.FileSystem.FileExists(strExportFile) Then
-                                            My.Computer.FileSystem.DeleteFile(strExportFile, FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                                            My.Computer.FileSystem.DeleteFile(strExportFile)
                                         End If
                                         If objExpProps.IsHTML Then objReportCommon.RemoveImageFiles(strExportFileHTML)
                                     End If
