@@ -86,8 +86,8 @@ Public Class clsCSVExport
                 strRecord = strRecord & "LastRun" & fm & "NextRun" & fm & "LastResult" & fm
                 strRecord = strRecord & "SchedUnit" & fm & "SchedIncrement" & fm
                 strRecord = strRecord & "Sun" & fm & "Mon" & fm & "Tue" & fm & "Wed" & fm & "Thu" & fm & "Fri" & fm & "Sat" & fm
-                strRecord = strRecord & "ReportFile" & fm & "ExportFile" & fm & "AttachFile" & fm & "EncryptFile" & fm & "NoBlanks" & fm & "ExportFormat" & fm
-                strRecord = strRecord & "OverwriteFile" & fm & "DeleteFile" & fm & "Print" & fm & "PrintCopies" & fm & "Printer" & fm
+                strRecord = strRecord & "ReportFile" & fm & "ExportFile" & fm & "ExportFormat" & fm & "OverwriteFile" & fm & "DeleteFile" & fm
+                strRecord = strRecord & "AttachFile" & fm & "EncryptFile" & fm & "NoBlanks" & fm & "Print" & fm & "PrintCopies" & fm & "Printer" & fm
                 strRecord = strRecord & "EmailFile" & fm & "To" & fm & "Cc" & fm & "Bcc" & fm & "Subject" & fm & "Body" & fm
                 strRecord = strRecord & "UserName" & fm & "Parameters" & fd
                 strLine.AppendLine(strRecord)

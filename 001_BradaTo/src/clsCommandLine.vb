@@ -48,7 +48,7 @@ Friend Class clsCommandLine
     Private boolEncryptFile As Boolean = False
     Private boolHTMLEnableSeparatedPages As Boolean = False
     Private boolHTMLHasPageNavigator As Boolean = False
-    Private boolXMLAllowMultipleFiles As Boolean
+    Private boolXMLAllowMultipleFiles As Boolean = True
     Private intExcelAreaType As Integer = 0
     Private boolExcelUseConstantColumnWidth As Boolean = True
     Private intExcelConstantColumnWidth As Integer = 720
@@ -136,7 +136,7 @@ Friend Class clsCommandLine
 
                 Me.Start_Report()
 
-                Call UnloadAllForms()
+                If intMode <> 0 Then Call UnloadAllForms()
             End If
         Catch ex As Exception
             Dim excError As New clsException(ex, boolShowMessages, True, "clsCommandLine:RunCommands")
@@ -609,12 +609,12 @@ Friend Class clsCommandLine
                     boolExcelDoShowGroupOutlines = CBool(objINI.ReadINI(strConfigFile, "Excel", "ShowGroupOutlines", "").Trim)
                 End If
 
-                If objINI.ReadINI(strConfigFile, "Text", "CharactersPerInch", "") <> "" Then
-                    intUserDefinedCharactersPerInch = CInt(objINI.ReadINI(strConfigFile, "Text", "CharactersPerInch", "").Trim)
+                If objINI.ReadINI(strConfigFile, "TXT", "CharPerIn", "") <> "" Then
+                    intUserDefinedCharactersPerInch = CInt(objINI.ReadINI(strConfigFile, "TXT", "CharPerIn", "").Trim)
                 End If
 
-                If objINI.ReadINI(strConfigFile, "Text", "LinesPerPage", "") <> "" Then
-                    intNumberOfLinesPerPage = CInt(objINI.ReadINI(strConfigFile, "Text", "LinesPerPage", "").Trim)
+                If objINI.ReadINI(strConfigFile, "TXT", "LinesPerPage", "") <> "" Then
+                    intNumberOfLinesPerPage = CInt(objINI.ReadINI(strConfigFile, "TXT", "LinesPerPage", "").Trim)
                 End If
 
                 If objINI.ReadINI(strConfigFile, "CSV", "FieldDelimiter", "") <> "" Then
@@ -887,6 +887,7 @@ Friend Class clsCommandLine
                         .LastPageNumber = intLastPageNumber
                         .HTMLEnableSeparatedPages = boolHTMLEnableSeparatedPages
                         .HTMLHasPageNavigator = boolHTMLHasPageNavigator
+                        .XMLAllowMultipleFiles = boolXMLAllowMultipleFiles
                         .ExcelUseConstantColumnWidth = boolExcelUseConstantColumnWidth
                         .ExcelConstantColumnWidth = intExcelConstantColumnWidth
                         .ExcelAreaType = intExcelAreaType

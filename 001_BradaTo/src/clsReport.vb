@@ -720,6 +720,7 @@ Public Class clsReport
                                         'Prompt for Export options
                                         If boolPromptForExportOptions And mObjExportProp.HasOptions Then
                                             With frmExportOptions
+                                                .pintSchedID = 0
                                                 .popExportSettings = mObjExportOptions
                                                 .ShowDialog()
                                             End With

@@ -41,7 +41,7 @@ Friend Class frmAbout
                         If .TrialDaysLeft <> 1 Then
                             lblTrial.Text = objLanguage.LoadLangString(Me, "lblTrial.C1", "You have") & " " & .TrialDaysLeft & " " & objLanguage.LoadLangString(Me, "lblTrial.C2", "days left on your 30 day trial.")
                         Else
-                            lblTrial.Text = objLanguage.LoadLangString(Me, "lblTrial.C1", "You have") & " " & .TrialDays & " " & objLanguage.LoadLangString(Me, "lblTrial.C3", "day left on your 30 day trial.")
+                            lblTrial.Text = objLanguage.LoadLangString(Me, "lblTrial.C1", "You have") & " " & .TrialDaysLeft & " " & objLanguage.LoadLangString(Me, "lblTrial.C3", "day left on your 30 day trial.")
                         End If
                     Case Else
                         lblTrial.Text = objLanguage.LoadLangString(Me, "lblTrial.Reg", "Status: Registered")

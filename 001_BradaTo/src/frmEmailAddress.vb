@@ -225,7 +225,7 @@ Friend Class frmEmailAddress
                     With frmEmailMessage
                         .txtTo.Text = BuildEmails(lstTo, .txtTo.Text)
                         .txtCc.Text = BuildEmails(lstCc, .txtCc.Text)
-                        'Don't allow adding BCC from within form.
+                        .strBcc = BuildEmails(lstBcc, .strBcc)
                     End With
                 Case 2 'Command Wizard
                 Case 3 'Selectl Address Book Group

@@ -2,7 +2,7 @@ Imports BradaTo_Common
 
 Friend Class frmEmailMessage
 	Inherits System.Windows.Forms.Form
-	Private strBcc As String
+	Public strBcc As String
 	Public strFileAttachment As String
 	Private pstrToTmp As String
 	Private pstrCcTmp As String

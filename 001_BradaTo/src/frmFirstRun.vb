@@ -120,7 +120,7 @@ Friend Class frmFirstRun
             clsLanguage = New BradaTo_Common.clsLanguage
 
             With clsLanguage
-                .Load_Language(frmMain, cboLanguage.Text)
+                .Load_Language(frmMain, cboLanguage.SelectedIndex.ToString)
                 frmMain.Show_Frames()
             End With
 

@@ -603,11 +603,209 @@ Partial Friend Class frmMain
         End Try
     End Sub
 
+    Private Sub tsbSched_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSched_Edit.Click
+        EditSchedule()
+    End Sub
+
+    Private Sub tsbSched_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSched_Save.Click
+        SaveSchedule()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the editor to tblSchedule, the columns ViewSchedule reads, from the same controls: a
+    ''' new row in New and Copy mode, the row of pintSchedID in Edit mode. The parameter grid is
+    ''' written through its adapter, and the rows left under SchedID -1 by CopySchedule and the
+    ''' editor's dialogs move to the saved ID. Then edit mode ends as with Cancel.
+    ''' </summary>
+    Private Sub SaveSchedule()
+        Try
+            ' With the Options check on, a schedule saved switched off is offered to be switched on.
+            If Not chkSched_Enabled.Checked And GetSetting(pstrAppTitle, "Settings", "frmMain_SchedEnabledCheck", "1") = "1" Then
+                Dim lang As New clsLanguage
+                If MessageBox.Show(lang.MsgStringFrm(Me, "SchedEnabledPmt", "This schedule is not enabled, so it will not run." & vbNewLine & vbNewLine & "Do you want to enable it?"), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then chkSched_Enabled.Checked = True
+            End If
+            Dim objDB As New clsDatabase
+            Dim objSched As New clsReportScheduler
+            Dim intOldID As Integer = pintSchedID
+            Dim daSched As New SqlCeDataAdapter("SELECT * FROM tblSchedule WHERE ID=@ID", objDB.ReportSDF)
+            daSched.SelectCommand.Parameters.AddWithValue("@ID", pintSchedID)
+            Dim dtSched As New DataTable
+            daSched.Fill(dtSched)
+            Dim cbSched As New SqlCeCommandBuilder(daSched)
+            Dim boolNew As Boolean = (dtSched.Rows.Count = 0)
+            Dim dr As DataRow = If(boolNew, dtSched.NewRow, dtSched.Rows(0))
+
+            dr("DB_UserName") = txtSchedUserName.Text
+            dr("DB_Password") = txtSchedPassword.Text
+            dr("Enabled") = chkSched_Enabled.Checked
+            dr("SchedName") = txtSched_SchedName.Text
+            dr("SchedTypeID") = cboSched_Type.SelectedIndex
+            dr("ReportFile") = txtSched_ReportFile.Text
+            dr("SchedUnitID") = cboSched_SchedUnit.SelectedIndex
+            dr("SchedIncrement") = CInt(txtSched_SchedIncrement.Text)
+            dr("StartDate") = dtSched_StartDate.Value
+            dr("StartTime") = dtSched_StartTime.Value
+            dr("MinPastHr") = CInt(txtSched_SchedMinPastHr.Text)
+            dr("Day_Sun") = chkSched_Sun.Checked
+            dr("Day_Mon") = chkSched_Mon.Checked
+            dr("Day_Tue") = chkSched_Tue.Checked
+            dr("Day_Wed") = chkSched_Wed.Checked
+            dr("Day_Thu") = chkSched_Thu.Checked
+            dr("Day_Fri") = chkSched_Fri.Checked
+            dr("Day_Sat") = chkSched_Sat.Checked
+            dr("ExportFormatID") = cboSched_ExportFormat.SelectedIndex
+            dr("ExportFile") = txtSched_ExportFile.Text
+            dr("Email_File") = chkSched_Email_File.Checked
+            dr("OverwriteFile") = chkSched_Overwrite.Checked
+            dr("EncryptFile") = chkSched_EncryptFile.Checked
+            dr("ExportFileDelete") = chkSched_DeleteExportedFile.Checked
+            dr("DontSendBlank") = chkSched_DontEmailEmpty.Checked
+            dr("Print") = chkSched_Print.Checked
+            dr("PrintCopies") = CInt(txtSched_PrintCopies.Text)
+            dr("Printer") = pstrPrinter
+            dr("Email_Type") = cboSched_EmailType.Text
+            dr("UserName") = cboSched_EmailAccount.Text
+            dr("Email_To") = txtSched_Email_To.Text
+            dr("Email_Cc") = txtSched_Email_Cc.Text
+            dr("Email_Bcc") = txtSched_Email_Bcc.Text
+            dr("Email_Subject") = txtSched_Email_Subject.Text
+            dr("AttachFile") = chkSched_Attach.Checked
+            dr("Email_Text") = txtSched_Email_Text.Text
+            dr("HTML_EmbedEmail") = chkSched_HTML_Email_Body.Checked
+            dr("NextRun") = objSched.Next_Run_Time("AUTO", CDate(dtSched_StartTime.Value), cboSched_SchedUnit.SelectedIndex, CInt(txtSched_SchedIncrement.Text), CDate(dtSched_StartDate.Value), CInt(txtSched_SchedMinPastHr.Text), _
+                                                   CBool(chkSched_Sun.Checked), CBool(chkSched_Mon.Checked), CBool(chkSched_Tue.Checked), CBool(chkSched_Wed.Checked), CBool(chkSched_Thu.Checked), CBool(chkSched_Fri.Checked), CBool(chkSched_Sat.Checked))
+            If boolNew Then dtSched.Rows.Add(dr)
+            daSched.Update(dtSched)
+            ' A new row comes back without its ID; it is the highest one.
+            If IsDBNull(dr("ID")) Then
+                pintSchedID = New clsRecordSet().GetMaxRecordCE(objDB.ReportSDF, "tblSchedule", "ID")
+            Else
+                pintSchedID = CInt(dr("ID"))
+            End If
+
+            ' Pending grid edits are committed first, so a value still being typed is saved too.
+            grdReportParams.EndEdit()
+            BindingContext(dtReportParams).EndCurrentEdit()
+            adReportParams.Update(dtReportParams)
+
+            For Each strTable As String In New String() {"tblReportParameters", "tblServerInfo", "tblScheduleExportOptions"}
+                Dim cn As SqlCeConnection = objDB.ReportSDF
+                Dim cmd As New SqlCeCommand("UPDATE " & strTable & " SET SchedID=@ID WHERE SchedID=-1", cn)
+                cmd.Parameters.AddWithValue("@ID", pintSchedID)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+                cn.Close()
+            Next
+
+            ' For a schedule not saved yet, frmExportOptions keeps its choices in its collections.
+            If intOldID = -1 Then
+                With frmExportOptions
+                    For intItem As Integer = 1 To .pcolExportKey.Count
+                        Dim cn As SqlCeConnection = objDB.ReportSDF
+                        Dim cmd As New SqlCeCommand("INSERT INTO tblScheduleExportOptions (SchedID,PropType,PropValue) VALUES (@ID,@Type,@Value)", cn)
+                        cmd.Parameters.AddWithValue("@ID", pintSchedID)
+                        cmd.Parameters.AddWithValue("@Type", CInt(.pcolExportKey.Item(intItem)))
+                        cmd.Parameters.AddWithValue("@Value", .pcolExportValue.Item(intItem).ToString)
+                        cn.Open()
+                        cmd.ExecuteNonQuery()
+                        cn.Close()
+                    Next
+                    .pcolExportKey.Clear()
+                    .pcolExportValue.Clear()
+                End With
+            End If
+
+            Toggle_Sched_Items(True)
+            With grdReportParams
+                .AllowUserToAddRows = False
+                .AllowUserToDeleteRows = False
+                .ReadOnly = True
+            End With
+            strSchedEditMode = ""
+            tmrSchedule.Enabled = True
+
+            ' Refilling the list selects the saved schedule, which shows it again from the table.
+            Fill_Sched_List(txtSched_SchedName.Text)
+            Sched_Frames()
+        Catch ex As Exception
+            Dim clsErr As New clsException(ex, True, True, ToString)
+        End Try
+    End Sub
+
+    Private Sub chkSched_Email_File_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSched_Email_File.CheckedChanged
+        Sched_Frames()
+    End Sub
+
     ''' <summary>
     ''' Puts the placeholder text back into the search box.
     ''' </summary>
     Private Sub ResetSearchText()
         cboReportSearch.Text = pstrSearchText
+    End Sub
+
+    Private Sub cboReportSearch_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboReportSearch.Enter
+        ' The placeholder goes, so typing starts in an empty box.
+        If cboReportSearch.Text = pstrSearchText Then cboReportSearch.Text = ""
+    End Sub
+
+    Private Sub cboReportSearch_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboReportSearch.Leave
+        If cboReportSearch.Text = "" Then ResetSearchText()
+    End Sub
+
+    Private Sub cboReportSearch_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboReportSearch.KeyUp
+        If e.KeyCode = Keys.Enter Then SearchReports(cboReportSearch.Text)
+    End Sub
+
+    Private Sub cboReportSearch_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboReportSearch.SelectedIndexChanged
+        If cboReportSearch.SelectedIndex >= 0 Then SearchReports(cboReportSearch.SelectedItem.ToString)
+    End Sub
+
+    ''' <summary>
+    ''' Opens frmSearch on the text; each text searched for is kept in the box's list to pick again,
+    ''' and the box shows its placeholder again afterwards.
+    ''' </summary>
+    Private Sub SearchReports(ByVal strText As String)
+        If strText.Trim = "" Or strText = pstrSearchText Then Exit Sub
+        If Not cboReportSearch.Items.Contains(strText) Then cboReportSearch.Items.Add(strText)
+        frmSearch.pstrSearchText = strText
+        frmSearch.ShowDialog()
+        ResetSearchText()
+    End Sub
+
+    Private Sub grdRecent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdRecent.Click
+        ' As with a report node in the tree, a picked row can be run from the toolbar.
+        tsbRunSelectedReport.Enabled = (grdRecent.SelectedRows.Count > 0)
+    End Sub
+
+    Private Sub grdRecent_Sorted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdRecent.Sorted
+        ' Fill_Grid and Fill_Tree read the sort back from these two settings.
+        SaveSetting(pstrAppTitle, "Settings", Me.Name & "_Recent_SortFieldInd", grdRecent.SortedColumn.Index.ToString)
+        If grdRecent.SortOrder = SortOrder.Descending Then
+            SaveSetting(pstrAppTitle, "Settings", Me.Name & "_Recent_SortDirInd", "1")
+        Else
+            SaveSetting(pstrAppTitle, "Settings", Me.Name & "_Recent_SortDirInd", "0")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The report items act on the selected report, and the favourite items on a tree node, so
+    ''' they are offered only when they apply.
+    ''' </summary>
+    Private Sub mnuPop_RecGrid_Opened(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPop_RecGrid.Opened
+        Dim boolReport As Boolean
+        Dim boolFavorite As Boolean
+        If trReportList.Visible Then
+            Dim objTree As New clsReportTree
+            boolReport = (objTree.ReportName <> "")
+            boolFavorite = (objTree.SelectType = "FCR")
+        Else
+            boolReport = (grdRecent.SelectedRows.Count > 0)
+        End If
+        mnuRecGrid_Run.Enabled = boolReport
+        mnuRecGrid_Delete.Enabled = boolReport
+        mnuRecGrid_Parameters_ClearThis.Enabled = boolReport
+        mnuRecGrid_AddFavorite.Visible = trReportList.Visible And boolReport And Not boolFavorite
+        mnuRecGrid_RemFavorite.Visible = trReportList.Visible And boolFavorite
     End Sub
 
 #End Region

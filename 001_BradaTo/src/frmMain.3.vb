@@ -172,7 +172,7 @@ Partial Friend Class frmMain
 
       If GetSetting(pstrAppTitle, "Settings", Me.Name & "_AlwaysPromptLogon", "0") = "1" Then chkAlwaysPromptLogon.Checked = True
 
-      If GetSetting(pstrAppTitle, "Settings", Me.Name & "_DiscardSavedData", "1") = "1" Then chkDiscardData.Checked = True
+      If GetSetting(pstrAppTitle, "Options", Me.Name & "_DiscardSavedData", "1") = "1" Then chkDiscardData.Checked = True
 
       If GetSetting(pstrAppTitle, "Settings", Me.Name & "_SaveParameters", "1") = "1" Then chkSaveParameters.Checked = True
 

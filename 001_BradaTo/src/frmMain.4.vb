@@ -383,7 +383,7 @@ Partial Friend Class frmMain
         Dim clsINI As New clsINI
 
         ' The log path comes from the Service/LogFile entry in the settings INI.
-        Shell("notepad.exe " & clsMisc.Rep_Path_Var(clsINI.ReadINI(pstrSettings, "Service", "LogFile", ""), "", "<PATH>"), AppWinStyle.NormalFocus)
+        Shell("notepad.exe " & clsMisc.Rep_Path_Var(clsINI.ReadINI(pstrSettings, "Service", "LogFile", ""), pstrDataPath, "<DATA>"), AppWinStyle.NormalFocus)
     End Sub
     Public Sub mnuSched_ViewLog_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSched_ViewLog.Click
         Dim clsMisc As clsMiscFunctions

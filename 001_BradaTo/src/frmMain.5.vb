@@ -83,6 +83,7 @@ Partial Friend Class frmMain
 								udtDataRow = udtDataTable.NewRow()
 								udtDataRow("ReportName") = objMiscFunctions.GetFileName(strFile, blnTrimExt)
 								udtDataRow("FullPath") = strFile
+								udtDataRow("LastUser") = objMiscFunctions.CurrentUser
 								udtDataRow("FileFound") = True
 								udtDataTable.Rows.Add(udtDataRow)
 							Else
@@ -306,7 +307,7 @@ Partial Friend Class frmMain
 					SaveSetting(pstrAppTitle, "Settings", Me.Name & "_RunMode", "QuickPrint")
 				End If
 				SaveSetting(pstrAppTitle, "Settings", Me.Name & "_AlwaysPromptLogon", ChkSt(chkAlwaysPromptLogon.CheckState))
-				SaveSetting(pstrAppTitle, "Settings", Me.Name & "_DiscardSavedData", ChkSt(chkDiscardData.CheckState))
+				SaveSetting(pstrAppTitle, "Options", Me.Name & "_DiscardSavedData", ChkSt(chkDiscardData.CheckState))
 				SaveSetting(pstrAppTitle, "Settings", Me.Name & "_ExportFormat_LastIndex", cboExportFormat.SelectedIndex.ToString)
 				SaveSetting(pstrAppTitle, "Settings", Me.Name & "_ExportToTemp", ChkSt(chkExportToTemp.CheckState))
 				SaveSetting(pstrAppTitle, "Settings", Me.Name & "_EncryptFile", ChkSt(chkEncryptFile.CheckState))
@@ -439,13 +440,13 @@ Partial Friend Class frmMain
 		End Try
 	End Sub
 
-	Private Sub grdReportParams_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub grdReportParams_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles grdReportParams.Click
 		lstParamValues.Visible = False
 		tsbSched_Cancel.Enabled = True
 		tsbSched_Save.Enabled = True
 	End Sub
 
-	Private Sub grdReportParams_DblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub grdReportParams_DblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles grdReportParams.DoubleClick
 		' Zoom is available only while a schedule is being edited.
 		If strSchedEditMode <> "" Then
 			mnuParam_Zoom_Click(mnuParam_Zoom, New System.EventArgs)

@@ -476,7 +476,7 @@ Partial Friend Class frmMain
                 Dim m As New clsMiscFunctions
                 ' The configured log path is passed through Rep_Path_Var before the existence
                 ' check. The view item is shown only when that file exists.
-                If My.Computer.FileSystem.FileExists(m.Rep_Path_Var(objINI.ReadINI(modGlobalSettings.pstrSettings, "Service", "LogFile", ""), "", "<PATH>")) Then
+                If My.Computer.FileSystem.FileExists(m.Rep_Path_Var(objINI.ReadINI(modGlobalSettings.pstrSettings, "Service", "LogFile", ""), pstrDataPath, "<DATA>")) Then
                     mnuSched_ServiceLog_ViewLog.Visible = True
                 Else
                     mnuSched_ServiceLog_ViewLog.Visible = False
@@ -565,10 +565,12 @@ Partial Friend Class frmMain
 
     Public Sub mnuFile_Register_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFile_Register.Click
         frmRegister.ShowDialog()
+        frmRegister.Dispose()
     End Sub
 
     Public Sub mnuFile_Register_Code_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFile_Register_Code.Click
         frmRegister.ShowDialog()
+        frmRegister.Dispose()
     End Sub
 
     Public Sub mnuHelp_CheckUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelp_CheckUpdate.Click

@@ -33,6 +33,14 @@ Partial Friend Class frmMain
                 ' literal. The N prefix keeps the text Unicode.
                 dbCon.ExecuteSQL_CE(dbCon.ReportSDF, "INSERT INTO tblRecentReports (ReportName,FullPath,FileHold)" & _
                                         "VALUES(N'" & fil.GetFileName(strReportFile, True).Replace("'", "''") & "',N'" & strReportFile.Replace("'", "''") & "',1)")
+                ' The lists show only the current user's rows, so the new row is given that user.
+                Dim cn As SqlCeConnection = dbCon.ReportSDF
+                Dim cmd As New SqlCeCommand("UPDATE tblRecentReports SET LastUser=@User WHERE FullPath=@FullPath AND LastUser IS NULL", cn)
+                cmd.Parameters.AddWithValue("@User", fil.CurrentUser)
+                cmd.Parameters.AddWithValue("@FullPath", strReportFile)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+                cn.Close()
                 RefreshRecent()
             End If
         End With
@@ -330,14 +338,14 @@ Partial Friend Class frmMain
         objINI.WriteINI(pstrSettings, "Service", "LogLevel", intLogLevel.ToString)
         ' Level 0 writes the setting and shows no log file message.
         If intLogLevel > 0 Then
-            ' An empty LogFile gets a default that holds the <PATH> token. The message below shows
+            ' An empty LogFile gets a default that holds the <DATA> token. The message below shows
             ' the path after Rep_Path_Var has handled that token.
             If objINI.ReadINI(pstrSettings, "Service", "LogFile", "") = "" Then
-                objINI.WriteINI(pstrSettings, "Service", "LogFile", "<PATH>\ServiceLog.log")
+                objINI.WriteINI(pstrSettings, "Service", "LogFile", "<DATA>\ServiceLog.log")
             End If
 
             Dim objFile As New clsMiscFunctions
-            MessageBox.Show("Log File:" & vbNewLine & objFile.Rep_Path_Var(objINI.ReadINI(pstrSettings, "Service", "LogFile", ""), "", "<PATH>"), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Log File:" & vbNewLine & objFile.Rep_Path_Var(objINI.ReadINI(pstrSettings, "Service", "LogFile", ""), pstrDataPath, "<DATA>"), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -440,6 +448,111 @@ Partial Friend Class frmMain
     End Sub
     Private Sub mnuTools_EmailAccounts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_EmailAccounts.Click
         frmEmailAccounts.ShowDialog()
+    End Sub
+    Private Sub mnuTools_Users_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_Users.Click
+        frmUsers.ShowDialog()
+    End Sub
+    Private Sub mnuTools_Barcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_Barcode.Click
+        frmBarcodeConfig.ShowDialog()
+    End Sub
+
+    Private Sub mnuView_TabPos_Top_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuView_TabPos_Top.Click
+        ' FormClosed saves the position from the alignment.
+        mnuView_TabPos_Top.Checked = True
+        mnuView_TabPos_Bottom.Checked = False
+        tabMain.Alignment = TabAlignment.Top
+    End Sub
+
+    Private Sub mnuView_TabPos_Bottom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuView_TabPos_Bottom.Click
+        mnuView_TabPos_Top.Checked = False
+        mnuView_TabPos_Bottom.Checked = True
+        tabMain.Alignment = TabAlignment.Bottom
+    End Sub
+
+    Private Sub mnuFile_DataOpenFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_DataOpenFolder.Click
+        Try
+            Process.Start(pstrDataPath)
+        Catch ex As Exception
+            Dim objError As New clsException(ex, True, True, ToString)
+        End Try
+    End Sub
+
+    Private Sub mnuFile_DataCompact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_DataCompact.Click
+        Dim lang As New clsLanguage
+        Dim dbCon As New clsDatabase
+        ' The same call FormClosed makes every 30 days.
+        If dbCon.CompactDB_CE(pstrDataPath & "\Report.sdf", "<DB_PASSWORD>", True) Then
+            MessageBox.Show(lang.MsgStringFrm(Me, "CompactDone", "The data file has been compacted."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show(lang.MsgStringFrm(Me, "CompactError", "The data file could not be compacted."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
+    Private Sub mnuFile_DataBackupNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_DataBackupNow.Click
+        Dim lang As New clsLanguage
+        Dim objBackup As New clsBackup
+        If objBackup.BackupReportDB("") Then
+            MessageBox.Show(lang.MsgStringFrm(Me, "BackupDone", "A backup of the data file has been saved in the data folder."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show(lang.MsgStringFrm(Me, "BackupError", "The backup could not be made."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
+    Private Sub mnuFile_DataRestoreBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_DataRestoreBackup.Click
+        Dim lang As New clsLanguage
+        Dim objBackup As New clsBackup
+        With cdlExportFileOpen
+            .Filter = "Data file backups (Report*.sdf)|Report*.sdf|All Files (*.*)|*.*"
+            .InitialDirectory = pstrDataPath
+            .Title = "Restore backup"
+            If .ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            ' The data file in use is backed up before the chosen one replaces it.
+            If objBackup.RestoreBackupReportDB(.FileName) Then
+                Fill_Sched_List("")
+                RefreshRecent(True)
+                MessageBox.Show(lang.MsgStringFrm(Me, "RestoreDone", "The backup has been restored."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                MessageBox.Show(lang.MsgStringFrm(Me, "RestoreError", "The backup could not be restored."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
+        End With
+    End Sub
+
+    Private Sub mnuFile_DataRestoreBlank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_DataRestoreBlank.Click
+        Dim lang As New clsLanguage
+        Dim objBackup As New clsBackup
+        If MessageBox.Show(lang.MsgStringFrm(Me, "RestoreBlankPmt", "This replaces the data file with a blank one; the current one is backed up first." & vbNewLine & vbNewLine & "Do you want to continue?"), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If objBackup.RestoreBlankReportDB() Then
+                Fill_Sched_List("")
+                RefreshRecent(True)
+                MessageBox.Show(lang.MsgStringFrm(Me, "RestoreBlankDone", "The blank data file is now in use."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                MessageBox.Show(lang.MsgStringFrm(Me, "RestoreError", "The backup could not be restored."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
+        End If
+    End Sub
+
+    Private Sub mnuFile_ImportOldSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_ImportOldSettings.Click
+        With cdlExportFileOpen
+            .Filter = "Old data file (Report.mdb)|*.mdb|All Files (*.*)|*.*"
+            .InitialDirectory = pstrDataPath
+            .Title = "Import schedules and settings from an old Report.mdb file"
+            If .ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            CopyDataFilesManual(.FileName)
+        End With
+        Fill_Sched_List("")
+        RefreshRecent(True)
+    End Sub
+
+    Private Sub mnuFile_SchedReportCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_SchedReportCSV.Click
+        With cdlExportFileSave
+            .Filter = "Comma separated values (*.csv)|*.csv|All Files (*.*)|*.*"
+            .InitialDirectory = pstrDataPath
+            .Title = "Export the schedule list"
+            If .ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            Dim objCSV As New clsCSVExport
+            objCSV.OutputFile = .FileName
+            objCSV.SchedToCSV()
+        End With
     End Sub
 
     Public Sub mnuView_RefreshRecent_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuView_RefreshRecent.Click

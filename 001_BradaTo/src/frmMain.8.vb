@@ -223,6 +223,8 @@ Partial Class frmMain
 
 	Public Sub mnuHelp_About_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelp_About.Click
 		frmAbout.ShowDialog()
+		' Its Load appends to the captions, so the next opening needs a fresh form.
+		frmAbout.Dispose()
 	End Sub
 #End Region
 

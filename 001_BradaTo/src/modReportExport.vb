@@ -44,8 +44,8 @@ Module modReportExport
                                 .HTMLEnableSeparatedPages = CType(drSES.Item("PropValue"), Boolean)
                             Case BradaTo_Common.enuScheduleFields.HTML_PageNavigator
                                 .HTMLHasPageNavigator = CType(drSES.Item("PropValue"), Boolean)
-                            Case BradaTo_Common.enuScheduleFields.HTML_ExportImages
-                                'Not in CR
+                            Case BradaTo_Common.enuScheduleFields.XML_AllowMultipleFiles
+                                .XMLAllowMultipleFiles = CType(drSES.Item("PropValue"), Boolean)
                             Case BradaTo_Common.enuScheduleFields.HTML_ImagePath
                                 'Not in CR
                             Case BradaTo_Common.enuScheduleFields.XLS_SameColumnWidth

@@ -57,9 +57,9 @@ Public Class clsDbUpdatesMDB
             End If
 
         Catch ex As Exception
-            ' The exception goes to clsException along with this object's ToString text. Nothing
-            ' is rethrown, so the caller gets no sign that the check failed.
-            Dim myEx As New clsException(ex, True, True, ToString)
+            ' An old database that cannot be opened reaches the caller, which stops before
+            ' copying anything and shows its own error message.
+            Throw
         End Try
     End Sub
 

@@ -191,9 +191,9 @@ Public Class clsINI
             Try
                 If My.Computer.FileSystem.FileExists(strFile) Then
                     strAllText = My.Computer.FileSystem.ReadAllText(strFile)
-                    ' Lines are split on CR LF only. Header and key lines are matched without
-                    ' trimming the whole line.
-                    Dim strLines() As String = Split(strAllText, vbCrLf)
+                    ' Lines end in CR LF, or in the LF that AppendLine writes on other systems.
+                    ' Header and key lines are matched without trimming the whole line.
+                    Dim strLines() As String = Split(strAllText.Replace(vbCrLf, vbLf), vbLf)
                     Dim blnKeyFound As Boolean = False
                     Dim blnSectionFound As Boolean = False
                     For x = 0 To strLines.Length - 1

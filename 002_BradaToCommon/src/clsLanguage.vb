@@ -218,10 +218,10 @@ Public Class clsLanguage
         Try
             For i = 0 To mStrip.Items.Count - 1
                 ' Every top-level item must be a ToolStripMenuItem. Any other type throws and ends
-                ' translation for the rest of this strip. The text is set even when the key is
-                ' missing, giving an empty caption.
+                ' translation for the rest of this strip.
                 mnuParent = mStrip.Items(i)
-                mnuParent.Text = ControlText(colSection, mnuParent.Name & ".Caption")
+                strCap = ControlText(colSection, mnuParent.Name & ".Caption")
+                If strCap <> "" Then mnuParent.Text = strCap
                 For j = 0 To mnuParent.DropDownItems.Count - 1
                     strCap = ControlText(colSection, mnuParent.DropDownItems(j).Name & ".Caption")
                     If strCap <> "" Then

@@ -127,7 +127,8 @@ Public Class clsReport_Common
 
     ''' <summary>
     ''' strExpFiles(0) names the file that was exported. Each entry, the first included, gets its
-    ''' path variables replaced and the extension added, and then receives a copy of that file. An
+    ''' path variables replaced and the extension added, and then receives a copy of that file,
+    ''' except the exported file itself, which a copy onto itself would empty. An
     ''' empty array fails at index 0 and is logged.
     ''' </summary>
     Public Sub CopyExportFiles(ByRef strExpFiles() As String, ByVal strExtension As String, ByVal strSchedOwner As String)
@@ -142,7 +143,7 @@ Public Class clsReport_Common
                         Dim strToPath As String = CheckForFileExtension(objVariables.Replace_Variables(objFunctions.Rep_Path_Var(strExpFile, "", "<PATH>"), strSchedOwner), strExtension)
                         ' A failed copy returns 1 inside MakeFileCopy and does not stop the
                         ' remaining copies.
-                        MakeFileCopy(strFromPath, strToPath)
+                        If strToPath <> strFromPath Then MakeFileCopy(strFromPath, strToPath)
                     Next
                 End If
             End If

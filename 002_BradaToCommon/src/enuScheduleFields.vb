@@ -8,7 +8,7 @@ Public Enum enuScheduleFields
     LastPageNumber = 4
     HTML_SeparatePages = 5
     HTML_PageNavigator = 6
-    HTML_ExportImages = 7
+    XML_AllowMultipleFiles = 7
     HTML_ImagePath = 8
     XLS_SameColumnWidth = 9
     XLS_ColumnWidth = 10

@@ -143,7 +143,7 @@ Module modUpdates
                         & vbCrLf & vbCrLf & cLogLang.MsgStringMod("modUpdates", "Latest2", "No updates are needed."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 If My.Computer.FileSystem.FileExists(strFile) Then
-                    My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                    My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
                 End If
             Else
 
@@ -238,7 +238,7 @@ Module modUpdates
                             End If
 
                             If My.Computer.FileSystem.FileExists(strFile) Then
-                                My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                                My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
                             End If
 
                             ' Restart System
@@ -258,16 +258,19 @@ Module modUpdates
 
                         End If
 
-                        If pboolWasServiceRunning = True Then StartService()
-
                     Else
-                        MessageBox.Show(cLogLang.MsgStringMod("modUpdates", "UpdateProb", "There was a problem with the update." & vbCrLf & vbCrLf & "Please try again later."), "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        If boolAutoMode = False Then
+                            MessageBox.Show(cLogLang.MsgStringMod("modUpdates", "UpdateProb", "There was a problem with the update." & vbCrLf & vbCrLf & "Please try again later."), "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        End If
                     End If
+
+                    ' The service is started again after a failed update too.
+                    If pboolWasServiceRunning = True Then StartService()
 
                 Else
 
                     If My.Computer.FileSystem.FileExists(strFile) Then
-                        My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        My.Computer.FileSystem.DeleteFile(strFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
                     End If
 
                 End If
@@ -330,8 +333,9 @@ Module modUpdates
             ' Only Try Five Times
             If intErr < 5 Then
 
+                ' UICancelOption is given in every DeleteFile here: Mono's three-argument overload deletes a folder.
                 If strFileName <> "" And My.Computer.FileSystem.FileExists(strFileName) = True And My.Computer.FileSystem.FileExists(strFileName & ".tmp") = True Then
-                    My.Computer.FileSystem.DeleteFile(strFileName, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                    My.Computer.FileSystem.DeleteFile(strFileName, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
                 End If
 
                 ' Rename Update File

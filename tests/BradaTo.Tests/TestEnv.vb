@@ -9,7 +9,7 @@ Imports Xunit
 ''' makes, and the program folder as the application path, as an installed program has it.
 ''' </summary>
 Public Module TestEnv
-    Private ReadOnly TestDir As String = Path.GetDirectoryName(GetType(TestEnv).Assembly.Location)
+    Private ReadOnly TestDir As String = Path.GetDirectoryName(New Uri(GetType(TestEnv).Assembly.CodeBase).LocalPath)
     ''' <summary>The program folder: beside the tests when the build puts them there, else its parent.</summary>
     Public ReadOnly AppPath As String = If(File.Exists(Path.Combine(TestDir, "BradaTo.exe")), TestDir, Path.GetFullPath(Path.Combine(TestDir, "..")))
     ''' <summary>The repository the tests were built from.</summary>
