@@ -11,7 +11,7 @@ Imports Xunit
 Public Module TestEnv
     Private ReadOnly TestDir As String = Path.GetDirectoryName(New Uri(GetType(TestEnv).Assembly.CodeBase).LocalPath)
     ''' <summary>The program folder: beside the tests when the build puts them there, else its parent.</summary>
-    Public ReadOnly AppPath As String = If(File.Exists(Path.Combine(TestDir, "BradaTo.exe")), TestDir, Path.GetFullPath(Path.Combine(TestDir, "..")))
+    Public ReadOnly AppPath As String = If(File.Exists(Path.Combine(TestDir, "Report(Blank).sdf")), TestDir, Path.GetFullPath(Path.Combine(TestDir, "..")))
     ''' <summary>The repository the tests were built from.</summary>
     Public ReadOnly RepoRoot As String = Path.GetFullPath(GetType(TestEnv).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyMetadataAttribute), False).Cast(Of Reflection.AssemblyMetadataAttribute).First(Function(a) a.Key = "RepoRoot").Value)
 

@@ -1,0 +1,60 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports BradaTo
+Imports Xunit
+
+''' <summary>
+''' BradaTo.exe's starts: a command-line run ends the process when its work is done; STU starts the
+''' main window hidden in the tray when schedules exist, and restoring it fills both tabs.
+''' </summary>
+Public Class Issue3Tests
+
+    <Fact>
+    Public Sub CommandLineRunEndsTheProgramWhenItsExportIsWritten()
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_i3_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strApp)
+        For Each f As String In Directory.GetFiles(AppPath)
+            If {".exe", ".dll", ".config"}.Contains(Path.GetExtension(f).ToLower) Then File.Copy(f, Path.Combine(strApp, Path.GetFileName(f)))
+        Next
+        File.Copy(Path.Combine(AppPath, "Report(Blank).sdf"), Path.Combine(strApp, "Report.sdf"))
+        Dim strOut As String = Path.Combine(strApp, "out.csv")
+        Dim psi As New ProcessStartInfo("mono", "BradaTo.exe ""CMD R=" & TestEnv.Sample("Sample_Parameters.rpt") & ",M=E,E=1,SM=0,F=" & strOut & ",P[Customer]=Globex,P[MinAmount]=5,P[Period]=[2024-01-01][2024-02-01]""") With {.UseShellExecute = False, .WorkingDirectory = strApp}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            Assert.True(p.WaitForExit(120000), "BradaTo.exe did not end after its run")
+        End Using
+        Assert.Contains("Globex", File.ReadAllText(strOut))
+        Directory.Delete(strApp, True)
+    End Sub
+
+    <Fact>
+    Public Sub TrayStartHidesTheMainWindowWhenSchedulesExistAndRestoreShowsBothTabs()
+        TestEnv.NewDataFolder()
+        SaveSetting("BradaTo", "Options", "frmMain_StartWithWin", "1")
+        SaveSetting("BradaTo", "Options", "frmMain_CheckRecords", "1")
+        Dim cmd As New clsCommandLine
+        cmd.CommandString = "STU"
+        cmd.RunCommands()
+        Assert.Null(Application.OpenForms("frmMain"))
+
+        TestEnv.Sql("INSERT INTO tblSchedule (SchedName,SchedTypeID,SchedUnitID,SchedIncrement,ExportFormatID,ReportFile,StartDate,StartTime,NextRun,UserName,Enabled) VALUES (N'Nightly',2,2,1,1,N'" & TestEnv.Sample("Sample_Parameters.rpt") & "',GETDATE(),GETDATE(),GETDATE(),N'" & New BradaTo_Common.clsMiscFunctions().CurrentUser & "',1)")
+        cmd = New clsCommandLine
+        cmd.CommandString = "STU"
+        cmd.RunCommands()
+        Dim frm As frmMain = CType(Application.OpenForms("frmMain"), frmMain)
+        Try
+            Assert.Equal("Hidden", frm.pstrStartMode)
+            ' The window manager activates a newly shown window.
+            GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {EventArgs.Empty})
+            Assert.False(frm.Visible)
+            Assert.True(frm.notScheduler.Visible)
+
+            GetType(frmMain).GetMethod("RestoreFromTray", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+            Assert.True(frm.Visible)
+            Assert.Contains("Nightly", frm.lstSchedReports.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.Equal(13, frm.cboExportFormat.Items.Count)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+End Class
