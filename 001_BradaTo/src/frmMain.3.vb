@@ -95,6 +95,13 @@ Partial Friend Class frmMain
 
       Dim clsRegInfo As New clsRegInfo
 
+      ' The first start, and a start whose trial or registration no longer holds, go through the
+      ' first-run dialog; a cancel there, or a check that still fails, closes the program.
+      If clsRegInfo.RegStatus = "" OrElse Not clsRegInfo.CheckRegistration Then
+        frmFirstRun.ShowDialog()
+        If frmFirstRun.pboolCancel Or Not New clsRegInfo().CheckRegistration Then pboolRegistrationCancelled = True
+      End If
+
       'File.Register Visible
       mnuFile_Register_Auto.Visible = False
       mnuFile_Register_Code.Visible = False

@@ -57,4 +57,28 @@ Public Class Issue3Tests
             frm.Dispose()
         End Try
     End Sub
+    <Fact>
+    Public Sub FirstStartAsksForTheRegistrationChoiceAndCancellingEndsTheProgram()
+        Dim strData As String = TestEnv.NewDataFolder()
+        File.Delete(strData & "/EVR.ev3")
+        Dim tmr As New Timer With {.Interval = 200}
+        Dim strSeen As String = ""
+        AddHandler tmr.Tick, Sub()
+                                 Dim f As Form = Application.OpenForms("frmFirstRun")
+                                 If f IsNot Nothing AndAlso f.Visible Then
+                                     strSeen = f.Name
+                                     CType(f, frmFirstRun).cmdCancel.PerformClick()
+                                 End If
+                             End Sub
+        tmr.Start()
+        Dim frm As New frmMain
+        Try
+            frm.Show()
+            Assert.Equal("frmFirstRun", strSeen)
+            Assert.True(frm.pboolRegistrationCancelled)
+        Finally
+            tmr.Dispose()
+            frm.Dispose()
+        End Try
+    End Sub
 End Class

@@ -34,6 +34,8 @@ Public Module TestEnv
         BradaTo.modGlobalSettings.pstrSettings = strData & "\Settings.ini"
         BradaTo.modGlobalSettings.pintMaxErrors = 100
         BradaTo.modGlobalSettings.pintReportTimeout = 300000
+        ' Tests run behind the licence check, in a trial begun today.
+        Call New BradaTo_Common.clsRegInfo().SetRegStatus("Trial")
         Return strData
     End Function
 
