@@ -9,13 +9,21 @@ Imports Xunit
 ''' <summary>
 ''' Delivery of reports: SMTP mail through clsSendMail, ftp:// targets through clsFTPUpload and
 ''' http:// targets through the upload, each on its own stand-in server (stubs/servers) started here
-''' on a free port of 127.0.0.1; and the Bcc of the mail form.
+''' on a free port of 127.0.0.1; the Bcc of the mail form; the notepad stand-in of stubs/bin.
 ''' </summary>
 Public Class Issue6Tests
     Implements IDisposable
 
 #Region "Helpers"
     Private ReadOnly mServers As New List(Of Process)
+    ''' <summary>The registry settings the mail forms save on closing, with their values before the test.</summary>
+    Private ReadOnly mSettings As New Dictionary(Of String, String)
+
+    Public Sub New()
+        For Each strKey In {"frmEmailMessage_MailType", "frmEmailMessage_Last_To", "frmEmailMessage_Last_Cc", "frmEmailMessage_Last_Subject", "frmEmailAddress_ContactList"}
+            mSettings(strKey) = GetSetting("BradaTo", "Settings", strKey, Nothing)
+        Next
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each p In mServers
@@ -27,6 +35,13 @@ Public Class Issue6Tests
         Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Close()
+        Next
+        For Each kv In mSettings
+            If kv.Value IsNot Nothing Then
+                SaveSetting("BradaTo", "Settings", kv.Key, kv.Value)
+            ElseIf GetSetting("BradaTo", "Settings", kv.Key, Nothing) IsNot Nothing Then
+                DeleteSetting("BradaTo", "Settings", kv.Key)
+            End If
         Next
     End Sub
 
@@ -251,6 +266,17 @@ Public Class Issue6Tests
     End Sub
 
     <Fact>
+    Public Sub CommandLineHtmlExportIsMailedInTheBodyWithHE()
+        Dim strMail As String = Path.Combine(Path.GetTempPath(), "i6mail_" & Guid.NewGuid.ToString("N"))
+        Dim strData As String = NewFolder(New BradaTo_Common.clsMiscFunctions().CurrentUser, StartSmtp(strMail))
+        Run("CMD R=" & strData & "/Sample_Parameters.rpt,M=E,E=3,F=" & strData & "/page.htm,S=1,T=SMTP,HE=1,TO=boss@example.com,SUB=Html,MSG=x" & Params)
+        Dim strMsg As String = Mails(strMail).Single
+        Assert.Contains("Content-Type: text/html", strMsg)
+        Assert.Contains("Customer: ACME", strMsg)
+        Assert.DoesNotContain("filename=", strMsg)
+    End Sub
+
+    <Fact>
     Public Sub CommandLineExportGoesToFtpAndHttpTargets()
         Dim strFtp As String = Path.Combine(Path.GetTempPath(), "i6ftp_" & Guid.NewGuid.ToString("N"))
         Dim strHttp As String = Path.Combine(Path.GetTempPath(), "i6http_" & Guid.NewGuid.ToString("N"))
@@ -288,6 +314,7 @@ Public Class Issue6Tests
         Assert.Equal("Success", TestEnv.Query("SELECT LastResult FROM tblSchedule").Rows(0)(0).ToString)
     End Sub
 #End Region
+
 
 #Region "The mail form"
     <Fact>
@@ -331,6 +358,31 @@ Public Class Issue6Tests
         Dim strMsg As String = Mails(strMail).Single
         Assert.Equal({"boss@example.com", "hidden@example.com"}, Recipients(strMsg))
         Assert.Contains("filename=sales.csv", strMsg)
+    End Sub
+#End Region
+
+#Region "The desktop programs' stand-ins"
+    <Fact>
+    Public Sub ServiceLogMenuOpensTheLogInTheNotepadStandIn()
+        Dim strData As String = TestEnv.NewDataFolder()
+        Dim strOpened As String = Path.Combine(strData, "opened.log")
+        File.WriteAllText(Path.Combine(strData, "Settings.ini"), "[Service]" & vbCrLf & "LogFile=<DATA>/Service.log" & vbCrLf)
+        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(TestEnv.RepoRoot, "stubs", "bin") & ":" & strPath)
+        Environment.SetEnvironmentVariable("BRADATO_OPEN_LOG", strOpened)
+        Try
+            Dim frm As New frmMain
+            frm.mnuSched_ServiceLog_ViewLog_Click(frm, EventArgs.Empty)
+            Dim dtEnd As Date = Now.AddSeconds(10)
+            Do Until File.Exists(strOpened) OrElse Now > dtEnd
+                Threading.Thread.Sleep(50)
+            Loop
+            frm.Dispose()
+            Assert.Equal("notepad.exe" & vbTab & strData & "/Service.log", File.ReadAllText(strOpened).TrimEnd())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strPath)
+            Environment.SetEnvironmentVariable("BRADATO_OPEN_LOG", Nothing)
+        End Try
     End Sub
 #End Region
 
