@@ -332,7 +332,7 @@ Friend Class frmEmailList
         If lstEmails.Enabled Then
             If eventArgs.KeyCode = Keys.Delete Then
                 lstEmails.Items.RemoveAt(lstEmails.SelectedIndex)
-                lstEmailList.SelectedIndex = 0
+                lstEmails.SelectedIndex = 0
             End If
         End If
     End Sub

@@ -318,7 +318,9 @@ Partial Friend Class frmMain
                 tnNode.Nodes.Add(nodAdd)
             Next
 
-            For Each firCrystal In infFolder.GetFiles("*.RPT")
+            ' The extension is compared without regard to case, as Windows matches "*.RPT"; Mono
+            ' matches a pattern by case.
+            For Each firCrystal In infFolder.GetFiles().Where(Function(fi) fi.Extension.ToUpper = ".RPT")
                 nodCrystal = New TreeNode(firCrystal.Name)
                 nodCrystal.ImageKey = "Crystal"
                 nodCrystal.SelectedImageKey = "Crystal"

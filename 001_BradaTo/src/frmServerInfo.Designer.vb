@@ -89,9 +89,9 @@ Partial Class frmServerInfo
 		'
 		DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
 		Me.grdServerInfo.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
-		Me.grdServerInfo.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
 		Me.grdServerInfo.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
 		Me.grdServerInfo.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.clmServerName, Me.clmDatabaseName, Me.clmUserID, Me.clmUserPass, Me.clmTableName, Me.clmSchedID, Me.clmTempPass, Me.clmID})
+		Me.grdServerInfo.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
 		Me.grdServerInfo.ContextMenuStrip = Me.mnuPop_Delete
 		Me.grdServerInfo.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.grdServerInfo.Location = New System.Drawing.Point(0, 0)

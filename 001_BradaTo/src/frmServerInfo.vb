@@ -101,7 +101,7 @@ Friend Class frmServerInfo
 				' Each removal drops that row from the selection, so index 0 always names the next
 				' selected row. The count is read once, when the loop starts.
 				For intCount As Integer = 0 To grdServerInfo.SelectedRows.Count - 1
-					dtServInf.Rows.RemoveAt(grdServerInfo.SelectedRows(0).Index)
+					CType(grdServerInfo.SelectedRows(0).DataBoundItem, DataRowView).Row.Delete()
 				Next
 			End If
 		Catch objException As Exception
@@ -143,8 +143,8 @@ Friend Class frmServerInfo
 					Dim intRowsUpdated As Integer
 					' Stops at Count - 2 to skip the empty new-row line at the bottom of the grid.
 					For intCount = 0 To grdServerInfo.Rows.Count - 2
-						If grdServerInfo.Rows(intCount).Cells(4).Value.ToString = strOldPass Then
-							grdServerInfo.Rows(intCount).Cells(4).Value = strNewPass
+						If grdServerInfo.Rows(intCount).Cells(6).Value.ToString = strOldPass Then
+							grdServerInfo.Rows(intCount).Cells(6).Value = strNewPass
 							intRowsUpdated = intRowsUpdated + 1
 						End If
 					Next
@@ -166,25 +166,25 @@ Friend Class frmServerInfo
 
 	Private Sub grdServerInfo_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdServerInfo.CellEndEdit
 		Try
-			If e.ColumnIndex = 0 Then
-				If grdServerInfo.Rows(e.RowIndex).Cells(0).Value Is Nothing Then
-					grdServerInfo.Rows(e.RowIndex).Cells(4).Value = ""
+			If e.ColumnIndex = 3 Then
+				If grdServerInfo.Rows(e.RowIndex).Cells(3).Value Is Nothing Then
+					grdServerInfo.Rows(e.RowIndex).Cells(6).Value = ""
 				Else
-					Dim strPass As String = grdServerInfo.Rows(e.RowIndex).Cells(0).Value.ToString
+					Dim strPass As String = grdServerInfo.Rows(e.RowIndex).Cells(3).Value.ToString
 					' A value that starts or ends with "*" is taken as the unchanged mask and is
 					' not stored as the password.
 					If Not strPass.StartsWith("*") And Not strPass.EndsWith("*") Then
-						grdServerInfo.Rows(e.RowIndex).Cells(4).Value = strPass
+						grdServerInfo.Rows(e.RowIndex).Cells(6).Value = strPass
 						If Not boolShowPass Then
-							grdServerInfo.Rows(e.RowIndex).Cells(0).Value = PassChar(grdServerInfo.Rows(e.RowIndex).Cells(4).Value.ToString)
+							grdServerInfo.Rows(e.RowIndex).Cells(3).Value = PassChar(grdServerInfo.Rows(e.RowIndex).Cells(6).Value.ToString)
 						End If
 					End If
 				End If
 			End If
 
 			'Put in ID
-			If grdServerInfo.Rows(e.RowIndex).Cells(6).Value.ToString = "" Then
-				grdServerInfo.Rows(e.RowIndex).Cells(6).Value = intSchedID.ToString
+			If grdServerInfo.Rows(e.RowIndex).Cells(5).Value.ToString = "" Then
+				grdServerInfo.Rows(e.RowIndex).Cells(5).Value = intSchedID.ToString
 			End If
 
 		Catch objException As Exception
@@ -197,7 +197,7 @@ Friend Class frmServerInfo
 		boolShowPass = True
 		Dim intCount As Integer
 		For intCount = 0 To grdServerInfo.Rows.Count - 1
-			grdServerInfo.Rows(intCount).Cells(0).Value = grdServerInfo.Rows(intCount).Cells(4).Value
+			grdServerInfo.Rows(intCount).Cells(3).Value = grdServerInfo.Rows(intCount).Cells(6).Value
 		Next
 		mnuHidePass.Visible = True
 		mnuShowPass.Visible = False
@@ -213,11 +213,11 @@ Friend Class frmServerInfo
 		Dim intCount As Integer
 		For intCount = 0 To grdServerInfo.Rows.Count - 2
 			' Empty passwords are left as they are.
-			If Not grdServerInfo.Rows(intCount).Cells(4).Value.ToString = "" Then
+			If Not grdServerInfo.Rows(intCount).Cells(6).Value.ToString = "" Then
 				If Not boolShowPass Then
-					grdServerInfo.Rows(intCount).Cells(0).Value = PassChar(grdServerInfo.Rows(intCount).Cells(4).Value.ToString)
+					grdServerInfo.Rows(intCount).Cells(3).Value = PassChar(grdServerInfo.Rows(intCount).Cells(6).Value.ToString)
 				Else
-					grdServerInfo.Rows(intCount).Cells(0).Value = grdServerInfo.Rows(intCount).Cells(4).Value
+					grdServerInfo.Rows(intCount).Cells(3).Value = grdServerInfo.Rows(intCount).Cells(6).Value
 				End If
 			End If
 		Next

@@ -13,26 +13,15 @@ Public Class Issue4Tests
     Implements IDisposable
 
 #Region "Helpers"
-    ''' <summary>The program's registry settings a test changed, with their values before it (NoValue when absent).</summary>
-    Private ReadOnly mSettings As New Dictionary(Of String, String)
-    Private Const NoValue As String = "<none>"
+    ''' <summary>The program's registry settings a test changed, put back on Dispose.</summary>
+    Private ReadOnly mSettings As New SavedSettings
 
     ''' <summary>
     ''' Puts back what the tests change that outlives them in this process and for other tests:
     ''' registry settings, the stand-ins' output folders, and the logons modReportConnect keeps.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each kv In mSettings
-            Dim parts() As String = kv.Key.Split("|"c)
-            If kv.Value = NoValue Then
-                Try
-                    DeleteSetting("BradaTo", parts(0), parts(1))
-                Catch
-                End Try
-            Else
-                SaveSetting("BradaTo", parts(0), parts(1), kv.Value)
-            End If
-        Next
+        mSettings.Dispose()
         Environment.SetEnvironmentVariable("BRADATO_PRINTER_DIR", Nothing)
         Environment.SetEnvironmentVariable("BRADATO_MAPI_DIR", Nothing)
         modReportConnect.pstrServerName = ""
@@ -67,43 +56,25 @@ Public Class Issue4Tests
         Next
         Environment.SetEnvironmentVariable("BRADATO_PRINTER_DIR", Path.Combine(strData, "printer"))
         Environment.SetEnvironmentVariable("BRADATO_MAPI_DIR", Path.Combine(strData, "mapi"))
-        Setting("Settings", "BradaToParameterScreen", "0")
-        Setting("Settings", "frmMain_SaveParameters", "1")
-        Setting("Settings", "frmMain_UseLastParameters", "1")
-        Setting("Settings", "frmMain_PromptParameters", "1")
-        Setting("Settings", "frmReportViewer_RefreshInterval", "0")
-        Setting("Settings", "frmReportViewer_EnableRefreshButton", "True")
-        Setting("Settings", "frmReportViewer_EnableToolbar", "True")
-        Setting("Options", "frmMain_DiscardSavedData", "1")
-        Setting("Options", "TrySavedLogin", "1")
+        mSettings.Save("Settings", "BradaToParameterScreen", "0")
+        mSettings.Save("Settings", "frmMain_SaveParameters", "1")
+        mSettings.Save("Settings", "frmMain_UseLastParameters", "1")
+        mSettings.Save("Settings", "frmMain_PromptParameters", "1")
+        mSettings.Save("Settings", "frmReportViewer_RefreshInterval", "0")
+        mSettings.Save("Settings", "frmReportViewer_EnableRefreshButton", "True")
+        mSettings.Save("Settings", "frmReportViewer_EnableToolbar", "True")
+        mSettings.Save("Options", "frmMain_DiscardSavedData", "1")
+        mSettings.Save("Options", "TrySavedLogin", "1")
         For Each strKey In {"Server", "Database", "UN", "PW"}
-            Setting("Server", strKey, "")
+            mSettings.Save("Server", strKey, "")
         Next
-        Setting("Server", "ShowHelp", "1")
-        Setting("Server", "Save", "0")
-        Setting("Server", "Advanced", "0")
-        Setting("Settings", "frmExportOptions_CharFieldDelimiter", ",")
-        Setting("Settings", "frmExportOptions_CsvReportSectionsOption", "0")
+        mSettings.Save("Server", "ShowHelp", "1")
+        mSettings.Save("Server", "Save", "0")
+        mSettings.Save("Server", "Advanced", "0")
+        mSettings.Save("Settings", "frmExportOptions_CharFieldDelimiter", ",")
+        mSettings.Save("Settings", "frmExportOptions_CsvReportSectionsOption", "0")
         Return strData
     End Function
-
-    Private Sub Setting(ByVal strSection As String, ByVal strKey As String, ByVal strValue As String)
-        If Not mSettings.ContainsKey(strSection & "|" & strKey) Then mSettings.Add(strSection & "|" & strKey, GetSetting("BradaTo", strSection, strKey, NoValue))
-        SaveSetting("BradaTo", strSection, strKey, strValue)
-    End Sub
-
-    ''' <summary>Runs a statement with its values as parameters @p0, @p1, ...</summary>
-    Private Shared Sub Exec(ByVal strSQL As String, ByVal ParamArray values() As Object)
-        Dim db As New BradaTo_Common.clsDatabase
-        Using cn As SqlCeConnection = db.ReportSDF
-            cn.Open()
-            Dim cmd As New SqlCeCommand(strSQL, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ''' <summary>Stores the values a report starts from, as an earlier run would have left them.</summary>
     Private Shared Sub LastParameters(ByVal strReport As String, ByVal ParamArray pairs() As String)
@@ -135,10 +106,6 @@ Public Class Issue4Tests
         Return frm.CRViewer91.Controls.OfType(Of TextBox).First.Text
     End Function
 
-    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(AllControls(k)))
-    End Function
-
     ''' <summary>Clicks a button as a user would: its tab page is brought forward first.</summary>
     Private Shared Sub Press(ByVal btn As Button)
         Dim c As Control = btn.Parent
@@ -148,93 +115,6 @@ Public Class Issue4Tests
         If c IsNot Nothing Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
         btn.PerformClick()
     End Sub
-
-    Private Shared Sub ClickButton(ByVal f As Form, ByVal strText As String)
-        AllControls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = strText).PerformClick()
-    End Sub
-
-    ''' <summary>Fills the file name of a save or open dialog and clicks its Save/Open button.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal f As Form, ByVal strFile As String)
-        Dim lblName As Label = AllControls(f).OfType(Of Label).First(Function(l) l.Text = "File name:")
-        Dim cboName As ComboBox = AllControls(f).OfType(Of ComboBox).OrderBy(Function(c) Math.Abs(c.Top - lblName.Top)).First
-        cboName.Text = strFile
-        ClickButton(f, If(f.Text.StartsWith("Open"), "Open", "Save"))
-    End Sub
-
-    ''' <summary>
-    ''' Answers modal dialogs from a timer, in the order they are expected, by the form's Name
-    ''' (the type name for the runtime's own dialogs: MessageBoxForm, DialogForm). Any other modal
-    ''' dialog is recorded and closed, so no test hangs on it.
-    ''' </summary>
-    Private NotInheritable Class DialogDriver
-        Implements IDisposable
-        Private ReadOnly mTimer As New Timer With {.Interval = 150}
-        Private ReadOnly mSteps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
-        ''' <summary>The dialogs now on show that were answered or closed, with the time they were first seen.</summary>
-        Private ReadOnly mSeen As New Dictionary(Of Form, Date)
-        Public ReadOnly Unexpected As New List(Of String)
-
-        Public Shared Current As DialogDriver
-
-        Public Sub New()
-            Current = Me
-            AddHandler mTimer.Tick, AddressOf Tick
-            mTimer.Start()
-        End Sub
-
-        Public Function Expect(ByVal strForm As String, ByVal act As Action(Of Form)) As DialogDriver
-            mSteps.Enqueue(New KeyValuePair(Of String, Action(Of Form))(strForm, act))
-            Return Me
-        End Function
-
-        Public ReadOnly Property Pending As Integer
-            Get
-                Return mSteps.Count
-            End Get
-        End Property
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If Not f.Visible OrElse Not f.Modal Then Continue For
-                Dim strName As String = If(f.Name <> "", f.Name, f.GetType.Name)
-                If mSeen.ContainsKey(f) Then
-                    ' An answer that left its dialog open is reported, and the dialog closed.
-                    If Now.Subtract(mSeen(f)).TotalSeconds > 10 Then
-                        Unexpected.Add(strName & " stayed open")
-                        mSeen(f) = Now
-                        f.Close()
-                    End If
-                    Continue For
-                End If
-                mSeen.Add(f, Now)
-                ' A dialog shown again after it was hidden counts as a new one.
-                AddHandler f.VisibleChanged, Sub(o, a) If Not CType(o, Form).Visible Then mSeen.Remove(CType(o, Form))
-                If mSteps.Count > 0 AndAlso mSteps.Peek.Key = strName Then
-                    Dim act As Action(Of Form) = mSteps.Dequeue.Value
-                    ' Run after this tick, so a dialog the answer opens is answered in turn.
-                    f.BeginInvoke(act, f)
-                Else
-                    Unexpected.Add(strName & ": " & f.Text & " " & String.Join(" ", AllControls(f).OfType(Of Label).Select(Function(l) l.Text)))
-                    f.Close()
-                End If
-            Next
-        End Sub
-
-        ''' <summary>Checks that every expected dialog came and nothing else did.</summary>
-        Public Sub Verify()
-            Assert.Empty(Unexpected)
-            Assert.Equal(0, Pending)
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Current = Nothing
-            mTimer.Stop()
-            mTimer.Dispose()
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                f.Close()
-            Next
-        End Sub
-    End Class
 
     Private Shared Sub AnswerParamPrompt(ByVal f As Form, ByVal strCustomer As String)
         Dim frm As frmParamPrompt = CType(f, frmParamPrompt)
@@ -249,7 +129,7 @@ Public Class Issue4Tests
     Public Sub ReportFilePromptsThenShowsTheViewerWhichRefreshesAndRepromptsAndRecordsTheRun()
         Dim strData As String = NewFolder()
         Dim strReport As String = Path.Combine(strData, "Sample_Parameters.rpt")
-        Setting("Settings", "BradaToParameterScreen", "1")
+        mSettings.Save("Settings", "BradaToParameterScreen", "1")
         LastParameters("Sample_Parameters.rpt", "Customer", "Globex", "MinAmount", "500", "Period", "[2024-01-01][2024-12-31]")
 
         Using drv As New DialogDriver

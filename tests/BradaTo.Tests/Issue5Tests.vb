@@ -6,132 +6,10 @@ Imports Xunit
 ''' <summary>
 ''' The main window: the schedule editor and its save, the scheduler timer, the data menu's backup
 ''' and restore, .evs export and import, the schedule list as CSV, the options, registration and
-''' the window's own settings. Modal dialogs are answered from a timer.
+''' the window's own settings. Modal dialogs are answered by a DialogDriver.
 ''' </summary>
 Public Class Issue5Tests
-    Implements IDisposable
-
-#Region "Helpers"
-    Private ReadOnly mSettings As New Dictionary(Of String, String)
-    Private Const NoValue As String = "<none>"
-    Private mMain As frmMain
-
-    ''' <summary>Sets a program setting, remembering its old value to put back afterwards.</summary>
-    Private Sub Setting(ByVal strSection As String, ByVal strKey As String, ByVal strValue As String)
-        If Not mSettings.ContainsKey(strSection & "|" & strKey) Then mSettings.Add(strSection & "|" & strKey, GetSetting("BradaTo", strSection, strKey, NoValue))
-        SaveSetting("BradaTo", strSection, strKey, strValue)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If mMain IsNot Nothing Then mMain.Dispose()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            f.Dispose()
-        Next
-        For Each kv In mSettings
-            Dim parts() As String = kv.Key.Split("|"c)
-            If kv.Value = NoValue Then
-                Try
-                    DeleteSetting("BradaTo", parts(0), parts(1))
-                Catch
-                End Try
-            Else
-                SaveSetting("BradaTo", parts(0), parts(1), kv.Value)
-            End If
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' A fresh data folder, with what prepare puts in it, and the main window shown on it as STU
-    ''' shows it.
-    ''' </summary>
-    Private Function OpenMain(Optional ByVal prepare As Action(Of String) = Nothing) As frmMain
-        Dim strData As String = TestEnv.NewDataFolder()
-        If prepare IsNot Nothing Then prepare(strData)
-        Setting("Settings", "frmMain_SchedEnabled", "1")
-        Setting("Settings", "frmMain_SchedTimerInterval", "60000")
-        Setting("Options", "frmMain_TreeView", "1")
-        mMain = BradaTo.My.MyProject.Forms.frmMain
-        mMain.Show()
-        Application.DoEvents()
-        Return mMain
-    End Function
-
-    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(AllControls(k)))
-    End Function
-
-    Private Shared Sub ClickButton(ByVal f As Form, ByVal strText As String)
-        AllControls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = strText).PerformClick()
-    End Sub
-
-    ''' <summary>Types a file name into an open or save dialog and clicks its Open/Save button.</summary>
-    Private Shared Sub AnswerFile(ByVal f As Form, ByVal strFile As String)
-        Dim lblName As Label = AllControls(f).OfType(Of Label).First(Function(l) l.Text = "File name:")
-        AllControls(f).OfType(Of ComboBox).OrderBy(Function(c) Math.Abs(c.Top - lblName.Top)).First.Text = strFile
-        ClickButton(f, If(AllControls(f).OfType(Of Button).Any(Function(b) b.Text.Replace("&", "") = "Open"), "Open", "Save"))
-    End Sub
-
-    ''' <summary>
-    ''' Answers the modal dialogs that open, in order, each with its action; a dialog beyond the
-    ''' expected ones is noted and closed, so no test hangs.
-    ''' </summary>
-    Private NotInheritable Class Answers
-        Implements IDisposable
-        Private ReadOnly mTimer As New Timer With {.Interval = 200}
-        Private ReadOnly mActs As New Queue(Of Action(Of Form))
-        Private ReadOnly mSeen As New HashSet(Of Form)
-        Public ReadOnly Unexpected As New List(Of String)
-
-        Public Sub New(ByVal ParamArray acts() As Action(Of Form))
-            For Each a In acts
-                mActs.Enqueue(a)
-            Next
-            AddHandler mTimer.Tick, AddressOf Tick
-            mTimer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If Not f.Visible OrElse Not f.Modal OrElse mSeen.Contains(f) Then Continue For
-                mSeen.Add(f)
-                AddHandler f.VisibleChanged, Sub(o, a) If Not CType(o, Form).Visible Then mSeen.Remove(CType(o, Form))
-                Dim strText As String = String.Join(" ", AllControls(f).OfType(Of Label).Select(Function(l) l.Text))
-                If mActs.Count > 0 Then
-                    f.BeginInvoke(mActs.Dequeue, f)
-                Else
-                    Unexpected.Add(f.GetType.Name & ": " & strText)
-                    f.Close()
-                End If
-            Next
-        End Sub
-
-        Public Sub Verify()
-            Assert.Empty(Unexpected)
-            Assert.Empty(mActs)
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mTimer.Stop()
-            mTimer.Dispose()
-        End Sub
-    End Class
-
-    Private Shared Function Row(ByVal strName As String) As DataRow
-        Return TestEnv.Query("SELECT * FROM tblSchedule WHERE SchedName=N'" & strName & "'").Rows(0)
-    End Function
-
-    ''' <summary>A small report definition with no parameters.</summary>
-    Private Shared Function OrdersReport(ByVal strData As String) As String
-        Dim strRpt As String = Path.Combine(strData, "Orders.rpt")
-        File.WriteAllText(strRpt, "Title=Orders" & vbLf & "Table=Orders" & vbLf & "Columns=Id|Customer" & vbLf & "Row=1|ACME" & vbLf & "Row=2|Globex" & vbLf)
-        Return strRpt
-    End Function
-
-    Private Shared Sub AddSchedule(ByVal strName As String, ByVal strReport As String, ByVal strExport As String, ByVal dtNextRun As Date)
-        TestEnv.Sql("INSERT INTO tblSchedule (SchedName,SchedTypeID,SchedUnitID,SchedIncrement,NextRun,StartTime,StartDate,ReportFile,ExportFile,ExportFormatID,UserName,Email_Type) " &
-                    "VALUES (N'" & strName & "',2,0,15,'" & dtNextRun.ToString("yyyy-MM-dd HH:mm:ss") & "','" & dtNextRun.ToString("yyyy-MM-dd HH:mm:ss") & "','" & dtNextRun.ToString("yyyy-MM-dd HH:mm:ss") & "',N'" & strReport & "',N'" & strExport & "',1,N'" & New BradaTo_Common.clsMiscFunctions().CurrentUser & "',N'SMTP')")
-    End Sub
-#End Region
+    Inherits MainWindowTestBase
 
 #Region "Schedule editor"
     <Fact>
@@ -183,7 +61,7 @@ Public Class Issue5Tests
         f.tsbSched_Save.PerformClick()
 
         ' One row, and the rows of the dialogs now under its ID
-        Dim dr As DataRow = Row("Nightly orders")
+        Dim dr As DataRow = ScheduleRow("Nightly orders")
         Dim intID As Integer = CInt(dr("ID"))
         Assert.Equal(1, TestEnv.Query("SELECT * FROM tblSchedule").Rows.Count)
         Assert.Equal("Customer=ACME", String.Join(";", TestEnv.Query("SELECT ParamNum,ParamVal FROM tblReportParameters WHERE SchedID=" & intID).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "=" & r(1).ToString)))
@@ -232,7 +110,7 @@ Public Class Issue5Tests
         Dim intID As Integer
         Dim f As frmMain = OpenMain(Sub(strData)
                                         AddSchedule("Daily", OrdersReport(strData), "", Now.AddDays(1))
-                                        intID = CInt(Row("Daily")("ID"))
+                                        intID = CInt(ScheduleRow("Daily")("ID"))
                                         TestEnv.Sql("INSERT INTO tblReportParameters (SchedID,ParamNum,ParamVal) VALUES (" & intID & ",N'Customer',N'ACME')")
                                         TestEnv.Sql("INSERT INTO tblReportParameters (SchedID,ParamNum,ParamVal) VALUES (" & intID & ",N'Region',N'West')")
                                     End Sub)
@@ -260,17 +138,17 @@ Public Class Issue5Tests
     <Fact>
     Public Sub ScheduleSavedSwitchedOff_IsOfferedToBeSwitchedOn_WhenTheOptionAsks()
         Dim f As frmMain = OpenMain()
-        Setting("Settings", "frmMain_SchedEnabledCheck", "1")
+        mSettings.Save("Settings", "frmMain_SchedEnabledCheck", "1")
         f.tabMain.SelectedIndex = 1
         f.tsbSched_New.PerformClick()
         f.txtSched_SchedName.Text = "Off"
         f.txtSched_ReportFile.Text = "x.rpt"
         f.chkSched_Enabled.Checked = False
-        Using ans As New Answers(Sub(m) ClickButton(m, "Yes"))
+        Using ans As DialogDriver = New DialogDriver().Expect("MessageBoxForm", Sub(m) ClickButton(m, "Yes"))
             f.tsbSched_Save.PerformClick()
             ans.Verify()
         End Using
-        Assert.True(CBool(Row("Off")("Enabled")))
+        Assert.True(CBool(ScheduleRow("Off")("Enabled")))
     End Sub
 #End Region
 
@@ -289,7 +167,7 @@ Public Class Issue5Tests
         f.tmrSchedule.Interval = 200
         f.tmrSchedule.Enabled = True
         Dim dtStop As Date = Now.AddSeconds(30)
-        Do While IsDBNull(Row("Broken")("LastRun")) AndAlso Now < dtStop
+        Do While IsDBNull(ScheduleRow("Broken")("LastRun")) AndAlso Now < dtStop
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
@@ -297,13 +175,13 @@ Public Class Issue5Tests
 
         Assert.Contains("""1"",""ACME""", File.ReadAllText(strData & "/out/due.csv"))
         Assert.False(File.Exists(strData & "/out/later.csv"))
-        Dim drDue As DataRow = Row("Due")
+        Dim drDue As DataRow = ScheduleRow("Due")
         Assert.Equal("Success", drDue("LastResult").ToString)
         Assert.True(CDate(drDue("NextRun")) > dtNow)
         Assert.Equal(0, CInt(drDue("ErrCnt")))
-        Assert.True(IsDBNull(Row("Later")("LastRun")))
+        Assert.True(IsDBNull(ScheduleRow("Later")("LastRun")))
         ' A failed run keeps its time and counts the error
-        Dim drBroken As DataRow = Row("Broken")
+        Dim drBroken As DataRow = ScheduleRow("Broken")
         Assert.Equal(dtDue, CDate(drBroken("NextRun")))
         Assert.Equal(1, CInt(drBroken("ErrCnt")))
         Assert.NotEqual("Success", drBroken("LastResult").ToString)
@@ -341,12 +219,12 @@ Public Class Issue5Tests
         Dim f As frmMain = OpenMain()
         Dim strData As String = modGlobalSettings.pstrDataPath
         AddSchedule("Weekly", "<PATH>\Weekly.rpt", "<PATH>\w.pdf", New Date(2030, 1, 7, 6, 0, 0))
-        Dim intID As Integer = CInt(Row("Weekly")("ID"))
+        Dim intID As Integer = CInt(ScheduleRow("Weekly")("ID"))
         TestEnv.Sql("UPDATE tblSchedule SET Email_Text=N'Line 1' || char(13) || char(10) || 'Line 2', Day_Mon=1 WHERE ID=" & intID)
         TestEnv.Sql("INSERT INTO tblReportParameters (SchedID,ParamNum,ParamVal) VALUES (" & intID & ",N'Region',N'West')")
         TestEnv.Sql("INSERT INTO tblScheduleExportOptions (SchedID,PropType,PropValue) VALUES (" & intID & ",22,N';')")
         Dim strFile As String = strData & "/all.evs"
-        Using ans As New Answers(Sub(d) AnswerFile(d, strFile))
+        Using ans As DialogDriver = New DialogDriver().Expect("DialogForm", Sub(d) AnswerFileDialog(d, strFile))
             f.mnuFile_ExportSched.PerformClick()
             ans.Verify()
         End Using
@@ -354,7 +232,7 @@ Public Class Issue5Tests
 
         ' Imported into the emptied list: all schedules deleted first
         TestEnv.Sql("UPDATE tblSchedule SET SchedName=N'Other' WHERE ID=" & intID)
-        Using ans As New Answers(Sub(d) AnswerFile(d, strFile), Sub(m) ClickButton(m, "Yes"))
+        Using ans As DialogDriver = New DialogDriver().Expect("DialogForm", Sub(d) AnswerFileDialog(d, strFile)).Expect("MessageBoxForm", Sub(m) ClickButton(m, "Yes"))
             f.mnuFile_ImportSched.PerformClick()
             ans.Verify()
         End Using
@@ -376,7 +254,7 @@ Public Class Issue5Tests
         TestEnv.Sql("UPDATE tblSchedule SET OverwriteFile=1, Email_File=1, Email_To=N'a@example.test' WHERE SchedName=N'Csv'")
         TestEnv.Sql("INSERT INTO tblReportParameters (SchedID,ParamNum,ParamVal) SELECT ID,N'Region',N'West' FROM tblSchedule")
         Dim strFile As String = strData & "/list.csv"
-        Using ans As New Answers(Sub(d) AnswerFile(d, strFile))
+        Using ans As DialogDriver = New DialogDriver().Expect("DialogForm", Sub(d) AnswerFileDialog(d, strFile))
             f.mnuFile_SchedReportCSV.PerformClick()
             ans.Verify()
         End Using
@@ -398,12 +276,12 @@ Public Class Issue5Tests
     <Fact>
     Public Sub Options_EveryTabSaved_IsReadBack_AndUsedByTheMainWindow()
         TestEnv.NewDataFolder()
-        Setting("Options", "frmMain_DiscardSavedData", "1")
-        Setting("Options", "frmMain_RecentRows", "100")
-        Setting("Options", "frmMain_TreeView", "1")
-        Setting("Options", "frmMain_SysTrayOnExit", "1")
-        Setting("Settings", "frmMain_SchedEnabledCheck", "1")
-        Setting("Settings", "frmMain_SchedTimerInterval", "60000")
+        mSettings.Save("Options", "frmMain_DiscardSavedData", "1")
+        mSettings.Save("Options", "frmMain_RecentRows", "100")
+        mSettings.Save("Options", "frmMain_TreeView", "1")
+        mSettings.Save("Options", "frmMain_SysTrayOnExit", "1")
+        mSettings.Save("Settings", "frmMain_SchedEnabledCheck", "1")
+        mSettings.Save("Settings", "frmMain_SchedTimerInterval", "60000")
         Dim o As New frmOptions
         o.Show()
         o.chkSysTray.Checked = False
@@ -439,11 +317,11 @@ Public Class Issue5Tests
         r.Dispose()
 
         ' The main window reads the same discard and list settings
-        mMain = BradaTo.My.MyProject.Forms.frmMain
-        mMain.Show()
-        Assert.False(mMain.chkDiscardData.Checked)
-        Assert.True(mMain.grdRecent.Visible)
-        Assert.Equal(30000, mMain.tmrSchedule.Interval)
+        Dim m As frmMain = BradaTo.My.MyProject.Forms.frmMain
+        m.Show()
+        Assert.False(m.chkDiscardData.Checked)
+        Assert.True(m.grdRecent.Visible)
+        Assert.Equal(30000, m.tmrSchedule.Interval)
     End Sub
 
     <Fact>
@@ -483,7 +361,7 @@ Public Class Issue5Tests
         Dim f As frmMain = OpenMain()
         Dim objIni As New BradaTo_Common.clsINI
         objIni.WriteINI(modGlobalSettings.pstrSettings, "Service", "LogFile", "")
-        Using ans As New Answers(Sub(m) ClickButton(m, "OK"))
+        Using ans As DialogDriver = New DialogDriver().Expect("MessageBoxForm", Sub(m) ClickButton(m, "OK"))
             f.mnuSched_ServiceLog_Level2.PerformClick()
             ans.Verify()
         End Using

@@ -17,11 +17,11 @@ Public Class Issue6Tests
 #Region "Helpers"
     Private ReadOnly mServers As New List(Of Process)
     ''' <summary>The registry settings the mail forms save on closing, with their values before the test.</summary>
-    Private ReadOnly mSettings As New Dictionary(Of String, String)
+    Private ReadOnly mSettings As New SavedSettings
 
     Public Sub New()
         For Each strKey In {"frmEmailMessage_MailType", "frmEmailMessage_Last_To", "frmEmailMessage_Last_Cc", "frmEmailMessage_Last_Subject", "frmEmailAddress_ContactList"}
-            mSettings(strKey) = GetSetting("BradaTo", "Settings", strKey, Nothing)
+            mSettings.Keep("Settings", strKey)
         Next
     End Sub
 
@@ -36,22 +36,8 @@ Public Class Issue6Tests
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Close()
         Next
-        For Each kv In mSettings
-            If kv.Value IsNot Nothing Then
-                SaveSetting("BradaTo", "Settings", kv.Key, kv.Value)
-            ElseIf GetSetting("BradaTo", "Settings", kv.Key, Nothing) IsNot Nothing Then
-                DeleteSetting("BradaTo", "Settings", kv.Key)
-            End If
-        Next
+        mSettings.Dispose()
     End Sub
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim intPort As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return intPort
-    End Function
 
     ''' <summary>Starts a stand-in server of stubs/servers and waits (at most 20 s) until it takes connections.</summary>
     Private Function StartServer(ByVal intPort As Integer, ByVal strScript As String, ByVal strArgs As String) As Integer
@@ -112,18 +98,6 @@ Public Class Issue6Tests
         Exec("INSERT INTO tblEmailSettings (WinUser,FromName,FromEmail,ServerName,ServerPort,ServerTimeOut) VALUES (@p0,'Report Desk','desk@example.com','127.0.0.1',@p1,10)", strUser, intSmtpPort)
         Return strData
     End Function
-
-    Private Shared Sub Exec(ByVal strSQL As String, ByVal ParamArray values() As Object)
-        Dim db As New BradaTo_Common.clsDatabase
-        Using cn As SqlCeConnection = db.ReportSDF
-            cn.Open()
-            Dim cmd As New SqlCeCommand(strSQL, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ''' <summary>Runs a command string as BradaTo.exe does with its argument, messages off.</summary>
     Private Shared Sub Run(ByVal strCommand As String)

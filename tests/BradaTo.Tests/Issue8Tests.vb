@@ -13,11 +13,7 @@ Public Class Issue8Tests
     Private ReadOnly SysRoot As String = App & "_sysroot"
 
     Public Sub New()
-        Directory.CreateDirectory(App)
-        For Each f As String In Directory.GetFiles(AppPath)
-            If {".exe", ".dll", ".config"}.Contains(Path.GetExtension(f).ToLower) And Path.GetFileName(f) <> "BradaTo_SVC3.dll" Then File.Copy(f, Path.Combine(App, Path.GetFileName(f)))
-        Next
-        File.Copy(Path.Combine(AppPath, "Report(Blank).sdf"), Path.Combine(App, "Report.sdf"))
+        CopyProgramFolder(App)
         Dim strUtil As String = Path.Combine(SysRoot, "Microsoft.NET", "Framework", "v2.0.50727")
         Directory.CreateDirectory(strUtil)
         File.Copy(Path.Combine(RepoRoot, "stubs", "Windows", "Microsoft.NET", "Framework", "v2.0.50727", "InstallUtil.exe"), Path.Combine(strUtil, "InstallUtil.exe"))
@@ -103,22 +99,10 @@ Public Class Issue8Tests
         Directory.CreateDirectory(strSet)
         File.WriteAllText(Path.Combine(strSet, "a.txt"), "new a")
         File.WriteAllText(Path.Combine(strSet, "b.txt"), "new b, longer")
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim intPort As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        Dim srv As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server --bind 127.0.0.1 " & intPort) With {.UseShellExecute = False, .WorkingDirectory = strSrv, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Dim intPort As Integer
+        Dim srv As Process = StartWebServer(strSrv, intPort)
         Try
             File.WriteAllText(Path.Combine(App, "Settings.ini"), "[Update]" & vbCrLf & "UpdateRoot=http://127.0.0.1:" & intPort & "/" & vbCrLf & "AutoUpdate=0" & vbCrLf & "[Versions]" & vbCrLf & "Current=3.0.0" & vbCrLf)
-            WaitUntil(Function()
-                          Try
-                              Using c As New Net.Sockets.TcpClient("127.0.0.1", intPort)
-                              End Using
-                              Return True
-                          Catch ex As Net.Sockets.SocketException
-                              Return False
-                          End Try
-                      End Function, "the update server did not start")
             Dim strDat As String = "[3.0.0]" & vbCrLf & "UpdateSet=S1" & vbCrLf & "[S1]" & vbCrLf & "NumOfFiles=2" & vbCrLf &
                 "Source-1=<UpdateRoot>Update/BradaTo/3/a.txt" & vbCrLf & "Dest-1=\a.txt" & vbCrLf & "Size-1=5" & vbCrLf & "DelWrite-1=No" & vbCrLf &
                 "Source-2=<UpdateRoot>Update/BradaTo/3/b.txt" & vbCrLf & "Dest-2=\b.txt" & vbCrLf & "Size-2=SIZE2" & vbCrLf & "DelWrite-2=No" & vbCrLf
