@@ -153,9 +153,9 @@ Partial Friend Class frmMain
                     End Try
                     strLastRpt = dr("FullPath").ToString
                 Next dr
-            Else
+            ElseIf trReportList.Nodes.Find("OpenReport", False).Length = 0 Then
                 ' The Name "OpenReport" is matched in RunReportTree to show the open-file dialog
-                ' instead of running a report.
+                ' instead of running a report. A partial refresh keeps the one already there.
                 trReportList.Nodes.Add("OpenReport", clsLanguage.LoadLangString(Me, "OpenReportFile", "Open Report File"), "Crystal", "Crystal")
             End If
 
