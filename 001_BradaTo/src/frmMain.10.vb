@@ -688,32 +688,29 @@ Partial Friend Class frmMain
             BindingContext(dtReportParams).EndCurrentEdit()
             adReportParams.Update(dtReportParams)
 
-            For Each strTable As String In New String() {"tblReportParameters", "tblServerInfo", "tblScheduleExportOptions"}
-                Dim cn As SqlCeConnection = objDB.ReportSDF
-                Dim cmd As New SqlCeCommand("UPDATE " & strTable & " SET SchedID=@ID WHERE SchedID=-1", cn)
-                cmd.Parameters.AddWithValue("@ID", pintSchedID)
+            Using cn As SqlCeConnection = objDB.ReportSDF
                 cn.Open()
-                cmd.ExecuteNonQuery()
-                cn.Close()
-            Next
+                For Each strTable As String In New String() {"tblReportParameters", "tblServerInfo", "tblScheduleExportOptions"}
+                    Dim cmd As New SqlCeCommand("UPDATE " & strTable & " SET SchedID=@ID WHERE SchedID=-1", cn)
+                    cmd.Parameters.AddWithValue("@ID", pintSchedID)
+                    cmd.ExecuteNonQuery()
+                Next
 
-            ' For a schedule not saved yet, frmExportOptions keeps its choices in its collections.
-            If intOldID = -1 Then
-                With frmExportOptions
-                    For intItem As Integer = 1 To .pcolExportKey.Count
-                        Dim cn As SqlCeConnection = objDB.ReportSDF
-                        Dim cmd As New SqlCeCommand("INSERT INTO tblScheduleExportOptions (SchedID,PropType,PropValue) VALUES (@ID,@Type,@Value)", cn)
-                        cmd.Parameters.AddWithValue("@ID", pintSchedID)
-                        cmd.Parameters.AddWithValue("@Type", CInt(.pcolExportKey.Item(intItem)))
-                        cmd.Parameters.AddWithValue("@Value", .pcolExportValue.Item(intItem).ToString)
-                        cn.Open()
-                        cmd.ExecuteNonQuery()
-                        cn.Close()
-                    Next
-                    .pcolExportKey.Clear()
-                    .pcolExportValue.Clear()
-                End With
-            End If
+                ' For a schedule not saved yet, frmExportOptions keeps its choices in its collections.
+                If intOldID = -1 Then
+                    With frmExportOptions
+                        For intItem As Integer = 1 To .pcolExportKey.Count
+                            Dim cmd As New SqlCeCommand("INSERT INTO tblScheduleExportOptions (SchedID,PropType,PropValue) VALUES (@ID,@Type,@Value)", cn)
+                            cmd.Parameters.AddWithValue("@ID", pintSchedID)
+                            cmd.Parameters.AddWithValue("@Type", CInt(.pcolExportKey.Item(intItem)))
+                            cmd.Parameters.AddWithValue("@Value", .pcolExportValue.Item(intItem).ToString)
+                            cmd.ExecuteNonQuery()
+                        Next
+                        .pcolExportKey.Clear()
+                        .pcolExportValue.Clear()
+                    End With
+                End If
+            End Using
 
             Toggle_Sched_Items(True)
             With grdReportParams

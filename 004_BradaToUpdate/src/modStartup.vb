@@ -12,9 +12,13 @@ Module modStartup
         Get_Update_List(args.Length > 0 AndAlso args(0).ToUpper() = "AUTO")
     End Sub
 
+    Private Function Service() As ServiceController
+        Return New ServiceController With {.MachineName = ".", .ServiceName = pstrServiceName}
+    End Function
+
     Public Function IsServiceRunning() As Boolean
         Try
-            Return New ServiceController With {.MachineName = ".", .ServiceName = pstrServiceName}.Status = ServiceControllerStatus.Running
+            Return Service().Status = ServiceControllerStatus.Running
         Catch ex As Exception
             ' Not installed
             Return False
@@ -23,7 +27,7 @@ Module modStartup
 
     Public Sub StopService()
         Try
-            With New ServiceController With {.MachineName = ".", .ServiceName = pstrServiceName}
+            With Service()
                 .Stop()
                 .WaitForStatus(ServiceControllerStatus.Stopped, New TimeSpan(0, 0, 30))
             End With
@@ -33,7 +37,7 @@ Module modStartup
 
     Public Sub StartService()
         Try
-            With New ServiceController With {.MachineName = ".", .ServiceName = pstrServiceName}
+            With Service()
                 .Start()
                 .WaitForStatus(ServiceControllerStatus.Running, New TimeSpan(0, 0, 30))
             End With
