@@ -177,6 +177,9 @@ Friend Class clsCommandLine
                     .Visible = False
                     .pstrStartMode = "Hidden"
                     .Show()
+                    ' A registration cancelled at the first start ends the program here, before the
+                    ' form is hidden to the tray.
+                    If .pboolRegistrationCancelled Then .Close()
                 End With
             Else
                 Call UnloadAllForms()

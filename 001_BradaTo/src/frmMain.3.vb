@@ -25,6 +25,9 @@ Partial Friend Class frmMain
       Dim clsLang As New clsLanguage
       Dim clsIni As New clsINI
   
+      ' Restarting sets CloseAll back to 0, as Settings.ini says, before tmrReset first reads it.
+      clsIni.WriteINI(pstrSettings, "Options", "CloseAll", "0")
+
       Dim intCount As Integer
 
       UpdateRecentReports()
@@ -96,10 +99,14 @@ Partial Friend Class frmMain
       Dim clsRegInfo As New clsRegInfo
 
       ' The first start, and a start whose trial or registration no longer holds, go through the
-      ' first-run dialog; a cancel there, or a check that still fails, closes the program.
+      ' first-run dialog; a cancel there, or a check that still fails, closes the program (the
+      ' tray start closes the form once it is shown; the exit mode keeps it out of the tray).
       If clsRegInfo.RegStatus = "" OrElse Not clsRegInfo.CheckRegistration Then
         frmFirstRun.ShowDialog()
-        If frmFirstRun.pboolCancel Or Not New clsRegInfo().CheckRegistration Then pboolRegistrationCancelled = True
+        If frmFirstRun.pboolCancel Or Not New clsRegInfo().CheckRegistration Then
+          pboolRegistrationCancelled = True
+          strExitMode = "Exit"
+        End If
       End If
 
       'File.Register Visible

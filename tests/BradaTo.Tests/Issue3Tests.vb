@@ -5,7 +5,8 @@ Imports Xunit
 
 ''' <summary>
 ''' BradaTo.exe's starts: a command-line run ends the process when its work is done; STU starts the
-''' main window hidden in the tray when schedules exist, and restoring it fills both tabs.
+''' main window hidden in the tray when schedules exist, and restoring it fills both tabs; Cancel at
+''' the first start ends it.
 ''' </summary>
 Public Class Issue3Tests
 
@@ -57,28 +58,36 @@ Public Class Issue3Tests
             frm.Dispose()
         End Try
     End Sub
+    ''' <summary>
+    ''' STU on a new registry with a schedule stored, under a window manager and the tray host as
+    ''' the README starts it: Cancel on the registration choice ends the process. The fault came and
+    ''' went, so the program is started three times.
+    ''' </summary>
     <Fact>
     Public Sub FirstStartAsksForTheRegistrationChoiceAndCancellingEndsTheProgram()
-        Dim strData As String = TestEnv.NewDataFolder()
-        File.Delete(strData & "/EVR.ev3")
-        Dim tmr As New Timer With {.Interval = 200}
-        Dim strSeen As String = ""
-        AddHandler tmr.Tick, Sub()
-                                 Dim f As Form = Application.OpenForms("frmFirstRun")
-                                 If f IsNot Nothing AndAlso f.Visible Then
-                                     strSeen = f.Name
-                                     CType(f, frmFirstRun).cmdCancel.PerformClick()
-                                 End If
-                             End Sub
-        tmr.Start()
-        Dim frm As New frmMain
+        TestEnv.NewDataFolder()
+        AddSchedule("Nightly", TestEnv.Sample("Sample_Parameters.rpt"), Path.Combine(modGlobalSettings.pstrDataPath, "n.csv"), Now.AddDays(1))
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_i3_" & Guid.NewGuid.ToString("N"))
+        CopyProgramFolder(strApp)
+        My.Computer.FileSystem.CopyDirectory(Path.Combine(AppPath, "Language"), Path.Combine(strApp, "Language"))
+        File.Copy(Path.Combine(modGlobalSettings.pstrDataPath, "Report.sdf"), Path.Combine(strApp, "Report.sdf"), True)
+        Dim hosts As New List(Of Process)
         Try
-            frm.Show()
-            Assert.Equal("frmFirstRun", strSeen)
-            Assert.True(frm.pboolRegistrationCancelled)
+            hosts.Add(Process.Start("matchbox-window-manager"))
+            hosts.Add(Process.Start("trayer", "--edge bottom --align left --widthtype pixel --width 200 --height 24"))
+            For i As Integer = 1 To 3
+                Dim psi As New ProcessStartInfo("mono", "BradaTo.exe STU") With {.UseShellExecute = False, .WorkingDirectory = strApp}
+                psi.EnvironmentVariables("MONO_IOMAP") = "all"
+                psi.EnvironmentVariables("HOME") = Path.Combine(strApp, "home" & i)
+                hosts.Add(Process.Start(psi))
+                PressButton("&Cancel")
+                Assert.True(hosts.Last.WaitForExit(20000), "BradaTo.exe kept running after Cancel, start " & i)
+            Next
         Finally
-            tmr.Dispose()
-            frm.Dispose()
+            For Each p As Process In hosts
+                If Not p.HasExited Then p.Kill()
+            Next
         End Try
+        Directory.Delete(strApp, True)
     End Sub
 End Class

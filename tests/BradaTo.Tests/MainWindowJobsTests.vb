@@ -4,10 +4,10 @@ Imports BradaTo
 Imports Xunit
 
 ''' <summary>
-''' The main window's jobs through its own menu and toolbar handlers, on its default instance:
-''' Quick Launch favourites, recent rows and saved parameters (job 7); copying, deleting and
-''' timing schedules (job 8); compacting and opening the data folder (job 15); the About box's
-''' trial days (job 18); Help > Check for Updates (job 19).
+''' The main window's jobs through its own menu and toolbar handlers, on its default instance: its
+''' start after Exit All (job 6); Quick Launch favourites, recent rows and saved parameters (job 7);
+''' copying, deleting and timing schedules (job 8); compacting and opening the data folder (job 15);
+''' the About box's trial days (job 18); Help > Check for Updates (job 19).
 ''' </summary>
 Public Class MainWindowJobsTests
     Inherits MainWindowTestBase
@@ -78,6 +78,23 @@ Public Class MainWindowJobsTests
                    ClickButton(m, strButton)
                End Sub
     End Function
+#End Region
+
+#Region "Job 6: STU"
+    ''' <summary>File > Exit All and every update leave CloseAll=1 behind; the next start sets it back and stays open.</summary>
+    <Fact>
+    Public Sub StartAfterExitAll_SetsCloseAllBack_AndKeepsTheMainWindow()
+        Dim objIni As New BradaTo_Common.clsINI
+        Dim f As frmMain = OpenMain(Sub(d) objIni.WriteINI(d & "\Settings.ini", "Options", "CloseAll", "1"))
+        Assert.Equal("0", objIni.ReadINI(modGlobalSettings.pstrSettings, "Options", "CloseAll", ""))
+        ' tmrReset's checks, sooner than its 5 s
+        f.tmrReset.Interval = 50
+        For i As Integer = 1 To 10
+            Threading.Thread.Sleep(30)
+            Application.DoEvents()
+        Next
+        Assert.False(f.IsDisposed)
+    End Sub
 #End Region
 
 #Region "Job 7: Quick Launch"
@@ -350,32 +367,6 @@ Public Class MainWindowJobsTests
             End Try
         Next
         Return ids.ToArray
-    End Function
-
-    ''' <summary>
-    ''' Clicks a button of another process's dialog on the X server (a Mono button is a window named
-    ''' by its text) with xdotool, waiting at most 30 s for it to show.
-    ''' </summary>
-    Private Shared Sub PressButton(ByVal strText As String)
-        Dim dtEnd As Date = Now.AddSeconds(30)
-        Do
-            Dim strWin As String = XDoTool("search --onlyvisible --name ^" & strText & "$").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault
-            If strWin IsNot Nothing Then
-                XDoTool("mousemove --window " & strWin & " 5 5 click 1")
-                Threading.Thread.Sleep(500)
-                Return
-            End If
-            If Now > dtEnd Then Assert.Fail("no " & strText & " button came")
-            Threading.Thread.Sleep(250)
-        Loop
-    End Sub
-
-    Private Shared Function XDoTool(ByVal strArgs As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", strArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-            Dim strOut As String = p.StandardOutput.ReadToEnd
-            p.WaitForExit(10000)
-            Return strOut
-        End Using
     End Function
 
     ''' <summary>Clicks Help > Check for Updates, answers the updater's dialogs with the buttons given, and waits for it to end.</summary>

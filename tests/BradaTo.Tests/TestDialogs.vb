@@ -178,6 +178,32 @@ Public Module TestDialogs
         AllControls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = strText).PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Clicks a button of another process's dialog on the X server (a Mono button is a window named
+    ''' by its text) with xdotool, waiting at most 30 s for it to show.
+    ''' </summary>
+    Public Sub PressButton(ByVal strText As String)
+        Dim dtEnd As Date = Now.AddSeconds(30)
+        Do
+            Dim strWin As String = XDoTool("search --onlyvisible --name ^" & strText & "$").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault
+            If strWin IsNot Nothing Then
+                XDoTool("mousemove --window " & strWin & " 5 5 click 1")
+                Threading.Thread.Sleep(500)
+                Return
+            End If
+            If Now > dtEnd Then Assert.Fail("no " & strText & " button came")
+            Threading.Thread.Sleep(250)
+        Loop
+    End Sub
+
+    Public Function XDoTool(ByVal strArgs As String) As String
+        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", strArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim strOut As String = p.StandardOutput.ReadToEnd
+            p.WaitForExit(10000)
+            Return strOut
+        End Using
+    End Function
+
     ''' <summary>Types a file name into an open or save dialog and clicks its Open/Save button.</summary>
     Public Sub AnswerFileDialog(ByVal f As Form, ByVal strFile As String)
         Dim lblName As Label = AllControls(f).OfType(Of Label).First(Function(l) l.Text = "File name:")
