@@ -13,11 +13,7 @@ Public Class Issue3Tests
     <Fact>
     Public Sub CommandLineRunEndsTheProgramWhenItsExportIsWritten()
         Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_i3_" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(strApp)
-        For Each f As String In Directory.GetFiles(AppPath)
-            If {".exe", ".dll", ".config"}.Contains(Path.GetExtension(f).ToLower) Then File.Copy(f, Path.Combine(strApp, Path.GetFileName(f)))
-        Next
-        File.Copy(Path.Combine(AppPath, "Report(Blank).sdf"), Path.Combine(strApp, "Report.sdf"))
+        CopyProgramFolder(strApp)
         Dim strOut As String = Path.Combine(strApp, "out.csv")
         Dim psi As New ProcessStartInfo("mono", "BradaTo.exe ""CMD R=" & TestEnv.Sample("Sample_Parameters.rpt") & ",M=E,E=1,SM=0,F=" & strOut & ",P[Customer]=Globex,P[MinAmount]=5,P[Period]=[2024-01-01][2024-02-01]""") With {.UseShellExecute = False, .WorkingDirectory = strApp}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
