@@ -100,7 +100,7 @@ Public Class clsCSVExport
 
             ' Read each schedule and write it to the CSV file
             For Each drSchedule As DataRow In dtSchedules.Rows
-                strRecord = fd & drSchedule("SchedName").ToString & fm
+                strRecord = fd & EscapeField(drSchedule("SchedName").ToString) & fm
                 ' The table stores only the ID, and the language collection is keyed by that
                 ' ID as a string. An ID with no matching key throws and stops the whole
                 ' export.
@@ -148,13 +148,13 @@ Public Class clsCSVExport
                 End If
                 strRecord = strRecord & drSchedule("Email_File").ToString & fm
                 If CBool(drSchedule("Email_File")) = True Then
-                    strRecord = strRecord & drSchedule("Email_To").ToString & fm
-                    strRecord = strRecord & drSchedule("Email_Cc").ToString & fm
-                    strRecord = strRecord & drSchedule("Email_Bcc").ToString & fm
-                    strRecord = strRecord & drSchedule("Email_Subject").ToString & fm
+                    strRecord = strRecord & EscapeField(drSchedule("Email_To").ToString) & fm
+                    strRecord = strRecord & EscapeField(drSchedule("Email_Cc").ToString) & fm
+                    strRecord = strRecord & EscapeField(drSchedule("Email_Bcc").ToString) & fm
+                    strRecord = strRecord & EscapeField(drSchedule("Email_Subject").ToString) & fm
                     ' The email body is flattened to one line so each schedule stays on a
                     ' single output line.
-                    strRecord = strRecord & objUtil.MultiLine_to_SingleLine(drSchedule("Email_Text").ToString, "") & fm
+                    strRecord = strRecord & EscapeField(objUtil.MultiLine_to_SingleLine(drSchedule("Email_Text").ToString, "")) & fm
                 Else
                     strRecord = strRecord & fm
                     strRecord = strRecord & fm
@@ -175,7 +175,7 @@ Public Class clsCSVExport
                 Dim dtParms As New DataTable
                 ceDAParams.Fill(dtParms)
                 For Each drParm As DataRow In dtParms.Rows
-                    strRecord = strRecord & fm & drParm("ParamNum").ToString & "=" & drParm("ParamVal").ToString
+                    strRecord = strRecord & fm & drParm("ParamNum").ToString & "=" & EscapeField(drParm("ParamVal").ToString)
                 Next
                 strRecord = strRecord & fd
 
@@ -189,5 +189,11 @@ Public Class clsCSVExport
             Dim objError As New clsException(excError, False, False, "")
         End Try
     End Sub
+
+    ' Doubles any field delimiter inside a value so it stays within its field.
+    Private Function EscapeField(ByVal Value As String) As String
+        If fd = "" Then Return Value
+        Return Value.Replace(fd, fd & fd)
+    End Function
 End Class
 #End Region
