@@ -287,7 +287,7 @@ Friend Class clsCommandLine
                         ' "P[Region]=(North)" gives the name "Region" and the value "<North>".
                         colParamName.Add(strCmdVar.Substring(2, strCmdVar.IndexOf("]") - 2).Trim)
                         colParamValue.Add(ParamVarCharRep(strCmdVar.Substring(strCmdVar.IndexOf("=") + 1).Trim))
-                    ElseIf strCmdVar.ToUpper.StartsWith("P") And IsNumeric(strCmdVar.Substring(1, strCmdVar.IndexOf("=") - 1).Trim) Then
+                    ElseIf strCmdVar.ToUpper.StartsWith("P") AndAlso strCmdVar.Contains("=") AndAlso IsNumeric(strCmdVar.Substring(1, strCmdVar.IndexOf("=") - 1).Trim) Then
                         ' The number becomes the name. For example, "P2=(5)" gives the name "2"
                         ' and the value "<5>". Unlike the "P[" form, the value is not trimmed.
                         colParamName.Add(strCmdVar.Substring(1, strCmdVar.IndexOf("=") - 1).ToString)
