@@ -279,10 +279,11 @@ Friend Class clsPopulateObject
     Private Sub PopulateCombo(ByRef cboCombo As ComboBox)
         ' PopulateListBox repeats this body for list boxes, so a change to one normally
         ' belongs in the other.
-        Dim ceDA As SqlServerCe.SqlCeDataAdapter
+        Dim ceDA As SqlServerCe.SqlCeDataAdapter = Nothing
         Dim dtData As DataTable
         Dim strItem As String
         Try
+            intResult = 0
             ' Build the SQL string if necessary
             BuildSQL()
 
@@ -370,6 +371,13 @@ Friend Class clsPopulateObject
             If intResult = 0 Then
                 intResult = 99
             End If
+        Finally
+            If ceDA IsNot Nothing Then
+                If ceDA.SelectCommand IsNot Nothing Then
+                    ceDA.SelectCommand.Dispose()
+                End If
+                ceDA.Dispose()
+            End If
         End Try
     End Sub
 
@@ -380,10 +388,11 @@ Friend Class clsPopulateObject
     Private Sub PopulateListBox(ByRef lstListBox As ListBox)
         ' Mirrors PopulateCombo. The parameter shadows the lstListBox field, so the list box
         ' passed in is the one filled.
-        Dim ceDA As SqlServerCe.SqlCeDataAdapter
+        Dim ceDA As SqlServerCe.SqlCeDataAdapter = Nothing
         Dim dtData As DataTable
         Dim strItem As String
         Try
+            intResult = 0
             ' Build the SQL string if necessary
             BuildSQL()
 
@@ -455,6 +464,13 @@ Friend Class clsPopulateObject
             End Select
             If intResult = 0 Then
                 intResult = 99
+            End If
+        Finally
+            If ceDA IsNot Nothing Then
+                If ceDA.SelectCommand IsNot Nothing Then
+                    ceDA.SelectCommand.Dispose()
+                End If
+                ceDA.Dispose()
             End If
         End Try
     End Sub
