@@ -42,6 +42,7 @@ Public Class frmBarcodeConfig
     End Sub
 
     Private Sub lstSections_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSections.SelectedIndexChanged
+        If lstSections.SelectedIndex < 0 Then Exit Sub
         Try
             ' Filling the controls below fires their change handlers, which set boolDataChanged to
             ' True. Keeping the old value and restoring it means that just browsing the list never
@@ -131,9 +132,14 @@ Public Class frmBarcodeConfig
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         If lstSections.SelectedIndex >= 0 Then
-            ' Only the list entry is removed. The collections keep their values, but SaveFile
+            ' The list entry and its values in the collections are removed. SaveFile
             ' writes just the reports still listed.
+            Dim strReport As String = lstSections.Text
             lstSections.Items.RemoveAt(lstSections.SelectedIndex)
+            colParamName.Remove(strReport)
+            colBreakOn.Remove(strReport)
+            colSound.Remove(strReport)
+            boolDataChanged = True
         End If
     End Sub
 
@@ -186,6 +192,7 @@ Public Class frmBarcodeConfig
     Private Sub txtParamName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtParamName.TextChanged
         ' A Collection item cannot be replaced in place, so it is removed and added again under
         ' the same key. The key must exist.
+        If lstSections.SelectedIndex < 0 Then Exit Sub
         colParamName.Remove(lstSections.Text)
         colParamName.Add(txtParamName.Text, lstSections.Text)
         boolDataChanged = True
@@ -221,6 +228,7 @@ Public Class frmBarcodeConfig
     End Sub
 
     Private Sub ChangeBreakOn()
+        If lstSections.SelectedIndex < 0 Then Exit Sub
         colBreakOn.Remove(lstSections.Text)
         If optCRLF.Checked Then
             colBreakOn.Add("CRLF", lstSections.Text)
@@ -240,6 +248,8 @@ Public Class frmBarcodeConfig
     End Sub
 
     Private Sub chkPlaySound_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPlaySound.CheckedChanged
+        If lstSections.SelectedIndex < 0 Then Exit Sub
+        If chkPlaySound.Checked AndAlso colSound.Item(lstSections.Text).ToString <> "" AndAlso colSound.Item(lstSections.Text).ToString <> "0" Then Exit Sub
         colSound.Remove(lstSections.Text)
         colSound.Add(ChkSt(chkPlaySound.CheckState), lstSections.Text)
         boolDataChanged = True
