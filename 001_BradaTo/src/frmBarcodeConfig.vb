@@ -124,6 +124,7 @@ Public Class frmBarcodeConfig
                 ' report has no parameters or fails to load.
                 GetParamName = MyReport.ParameterFields.Item(0).Name.ToString
             End If
+            MyReport.Close()
             Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
         Catch ex As Exception
             Dim lngE As New clsException(ex, True, True, Me.ToString)

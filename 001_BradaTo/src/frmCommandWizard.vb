@@ -279,6 +279,10 @@ Public Class frmCommandWizard
                 txtUserName.Text = oINI.ReadINI(strConfigFile, "Login", "UserName", "")
                 txtPassword.Text = oINI.ReadINI(strConfigFile, "Login", "UserPass", "")
 
+                grdParameters.Rows.Clear()
+                pcolExportKey.Clear()
+                pcolExportValue.Clear()
+
                 colParam = oINI.ReadINISectionLines(strConfigFile, "Param")
 
                 For Each oThing In colParam
@@ -865,15 +869,17 @@ Public Class frmCommandWizard
     Public Sub Fill_Param_List(ByVal strReportPath As String)
         Try
             If My.Computer.FileSystem.FileExists(strReportPath) Then
-                Dim rptDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                Using rptDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
-                rptDoc.Load(strReportPath)
+                    rptDoc.Load(strReportPath)
 
-                cboParamName.Items.Clear()
+                    cboParamName.Items.Clear()
 
-                For Each oCRList As CrystalDecisions.Shared.ParameterField In rptDoc.ParameterFields
-                    cboParamName.Items.Add(oCRList.Name)
-                Next
+                    For Each oCRList As CrystalDecisions.Shared.ParameterField In rptDoc.ParameterFields
+                        cboParamName.Items.Add(oCRList.Name)
+                    Next
+                    rptDoc.Close()
+                End Using
             End If
         Catch ex As Exception
 

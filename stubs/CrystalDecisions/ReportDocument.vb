@@ -31,7 +31,7 @@ Imports CrystalDecisions.Shared
 Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class ReportDocument
-        Implements CrystalDecisions.ReportSource.IReportSource
+        Implements CrystalDecisions.ReportSource.IReportSource, IDisposable
 
         Private mTitle As String
         Private mName As String = ""
@@ -130,6 +130,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public Sub Close()
             mTitle = Nothing : mSaved = False : mColumns = {} : mSourceText = ""
             mOwnFields.Clear() : mAllFields.Clear() : mTables.Clear() : mRows.Clear() : mSubs.Clear()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
 
         ''' <summary>Discards saved data, so the next export or print needs the table logons. Parameter values stay.</summary>
