@@ -41,7 +41,10 @@ Friend Class frmContacts
             ' failed, the adapter is Nothing and the error is swallowed.
             adContacts.Update(dtContacts)
         Catch ex As Exception
-            'Do nothing - as we have no data to save!
+            'Nothing to report when loading failed - there is no data to save
+            If Not adContacts Is Nothing Then
+                Dim myEx As New clsException(ex, True, True, Me.ToString)
+            End If
         End Try
         ' Outside the Try so the window position is saved even when writing fails.
         Save_Form_Settings(Me)

@@ -87,7 +87,9 @@ Friend Class frmServerInfo
 			' Save_Form_Settings still runs if Update throws.
 			adServInf.Update(dtServInf)
 		Catch objException As Exception
-
+			If Not adServInf Is Nothing Then
+				Dim objEx As New clsException(objException, True, True, ToString())
+			End If
 		End Try
 		Save_Form_Settings(Me)
 	End Sub
