@@ -40,7 +40,7 @@ Public Class frmEmailAccounts
             tmrMask.Enabled = True
 
         Catch ex As Exception
-
+            Dim clsEr As New BradaTo_Common.clsException(ex, True, True, Me.ToString)
         End Try
 
     End Sub
@@ -62,7 +62,7 @@ Public Class frmEmailAccounts
             adAccounts = Nothing
 
         Catch ex As Exception
-
+            Dim clsEr As New BradaTo_Common.clsException(ex, True, True, Me.ToString)
         End Try
 
         Save_Form_Settings(Me)
