@@ -227,8 +227,7 @@ Friend Class frmEmailAddress
                         .txtCc.Text = BuildEmails(lstCc, .txtCc.Text)
                         .strBcc = BuildEmails(lstBcc, .strBcc)
                     End With
-                Case 2 'Command Wizard
-                Case 3 'Selectl Address Book Group
+                Case 2, 3 'Command Wizard, Selectl Address Book Group
                     With frmCommandWizard
                         .cboEmail_To.Text = BuildEmails(lstTo, .cboEmail_To.Text)
                         .cboEmail_Cc.Text = BuildEmails(lstCc, .cboEmail_Cc.Text)
