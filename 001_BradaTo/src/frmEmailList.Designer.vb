@@ -197,7 +197,7 @@ Partial Class frmEmailList
 		Me.lblEmailList.Text = "List Name"
 		Me.cmdEdit.BackColor = System.Drawing.SystemColors.Control
 		Me.cmdEdit.Cursor = System.Windows.Forms.Cursors.Default
-		Me.cmdEdit.DialogResult = System.Windows.Forms.DialogResult.Cancel
+		Me.cmdEdit.DialogResult = System.Windows.Forms.DialogResult.None
 		Me.cmdEdit.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdEdit.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdEdit.Location = New System.Drawing.Point(92, 16)
