@@ -147,7 +147,7 @@ Friend Class frmEmailMessage
 		Call Fill_Email_Box(txtCc, pstrCcTmp)
 	End Sub
 
-    Private Sub Fill_Email_Box(ByRef cboCombo As System.Windows.Forms.ComboBox, ByVal strTemp As String)
+    Private Sub Fill_Email_Box(ByRef cboCombo As System.Windows.Forms.ComboBox, ByRef strTemp As String)
         Dim objDB As clsDatabase
         Dim objPop As clsPopulateObject
         Dim objException As clsException
