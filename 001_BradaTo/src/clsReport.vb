@@ -1209,7 +1209,7 @@ Public Class clsReport
                     End With
                     Return mFO
                 Case ExportFormatType.RichText
-                    Dim mFO As New EditableRTFExportFormatOptions
+                    Dim mFO As New PdfRtfWordFormatOptions
                     With mFO
                         .UsePageRange = boolUsePageRange
                         .FirstPageNumber = intFirstPageNumber

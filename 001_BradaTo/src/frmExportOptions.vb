@@ -451,10 +451,10 @@ Friend Class frmExportOptions
 				Case 10
 					txtExcelConstantColumnWidth.Text = strValue
 				Case 11
-					' Area type applies only to the full Excel format and forces object-based
+					' Area type applies only to the Excel formats and forces object-based
 					' widths, since the area type combo is enabled only in that mode. A
 					' non-numeric value leaves the combo as is.
-					If expFormat = ExportFormatType.Excel Then
+					If expFormat = ExportFormatType.Excel Or expFormat = ExportFormatType.ExcelRecord Then
 						If IsNumeric(strValue) Then
 							cboExcelAreaType.SelectedIndex = CInt(strValue)
 						End If
@@ -854,10 +854,10 @@ Friend Class frmExportOptions
 					End With
 					SetReportFormatOptions = clsReport
 					
-				' RichText uses the editable RTF options but leaves InsertPageBreaks at the
-				' library default.
+				' RichText uses the shared PDF, RTF and Word options, which carry only the page
+				' range.
 				Case ExportFormatType.RichText
-					Dim clsReport As New EditableRTFExportFormatOptions
+					Dim clsReport As New PdfRtfWordFormatOptions
 					With clsReport
 						.UsePageRange = CBool(optPageRangeSelect.Checked)
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)

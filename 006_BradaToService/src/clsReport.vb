@@ -839,7 +839,7 @@ Public Class clsReport
                     End With
                     Return formatOpts
                 Case CrystalDecisions.Shared.ExportFormatType.RichText
-                    Dim RtfFormatOpts As New CrystalDecisions.Shared.EditableRTFExportFormatOptions
+                    Dim RtfFormatOpts As New CrystalDecisions.Shared.PdfRtfWordFormatOptions
                     With RtfFormatOpts
                         .UsePageRange = boolUsePageRange
                         .FirstPageNumber = intFirstPageNumber
