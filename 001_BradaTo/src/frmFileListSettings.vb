@@ -34,15 +34,17 @@ Friend Class frmFileListSettings
 				optDir.Checked = True
 			End If
 
-			' VB Split of an empty string returns one empty element, so an empty setting still
-			' leaves one blank item in the list.
+			' VB Split of an empty string returns one empty element, so an empty setting is not
+			' added to the list.
 			arrDirectori = Split(strDirectoryList, ",")
 			lstDirectories.Items.Clear()
 
-			For Each strDir In arrDirectori
-				' Entries are trimmed, but the text box keeps the stored string untrimmed.
-				lstDirectories.Items.Add(Trim(strDir))
-			Next strDir
+			If strDirectoryList <> "" Then
+				For Each strDir In arrDirectori
+					' Entries are trimmed, but the text box keeps the stored string untrimmed.
+					lstDirectories.Items.Add(Trim(strDir))
+				Next strDir
+			End If
 			txtDirectories.Text = strDirectoryList
 
 			Call Toggle_Objects()
@@ -149,8 +151,8 @@ Friend Class frmFileListSettings
 				' Returning here also skips writing the folder-name-only setting below.
 				Exit Sub
 			Else
-				' Only the visible control is saved. The list and the text box agree after Add and
-				' Clear, but Delete changes only the list and typing changes only the text box.
+				' Only the visible control is saved. The list and the text box agree after Add,
+				' Clear and Delete, and the list is rebuilt from typed text when it is shown again.
 				If lstDirectories.Visible = True Then
 					If lstDirectories.Items.Count > 0 Then
 						For Each strDirectory In lstDirectories.Items
@@ -190,8 +192,13 @@ Friend Class frmFileListSettings
 		Select Case eventArgs.KeyCode
 			Case System.Windows.Forms.Keys.Delete
 				If lstDirectories.SelectedItems.Count > 0 Then
-					' Only the list changes here, and the text box keeps the removed folder.
+					' The text box is rebuilt from the list so both views keep the same folders.
 					Call lstDirectories.Items.RemoveAt(lstDirectories.SelectedIndex)
+					Dim strItems As New System.Collections.Generic.List(Of String)
+					For Each objItem As Object In lstDirectories.Items
+						strItems.Add(objItem.ToString)
+					Next
+					txtDirectories.Text = String.Join(",", strItems.ToArray())
 				End If
 		End Select
 
@@ -212,6 +219,13 @@ Friend Class frmFileListSettings
 			txtDirectories.Visible = True
 			lstDirectories.Visible = False
 		Else
+			' The list is rebuilt from the text box so typed folders are shown and saved.
+			lstDirectories.Items.Clear()
+			If txtDirectories.Text <> "" Then
+				For Each strDir As String In Split(txtDirectories.Text, ",")
+					lstDirectories.Items.Add(Trim(strDir))
+				Next
+			End If
 			txtDirectories.Visible = False
 			lstDirectories.Visible = True
 		End If
