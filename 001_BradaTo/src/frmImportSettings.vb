@@ -100,11 +100,6 @@ Friend Class frmImportSettings
 					Cursor.Current = Cursors.WaitCursor
 					Me.Visible = False
 
-					If chkDeleteConacts.CheckState = CheckState.Checked Then
-						' This runs before the contacts are loaded below, so every CSV row is then
-						' added as new.
-						objDatabase.ExecuteSQL_CE(objDatabase.ReportSDF, "DELETE FROM tblMyContacts")
-					End If
 
 					Dim intNameField As Integer = cboNameField.SelectedIndex
 					Dim intEmailField As Integer = cboEmailField.SelectedIndex
@@ -114,6 +109,13 @@ Friend Class frmImportSettings
 					Dim daContacts As New SqlServerCe.SqlCeDataAdapter(("SELECT * FROM tblMyContacts"), objDatabase.ReportSDF)
 					Dim dtContacts As New DataTable
 					daContacts.Fill(dtContacts)
+					If chkDeleteConacts.CheckState = CheckState.Checked Then
+						' Existing rows are only marked as deleted here, so every CSV row is then
+						' added as new and the deletes are written after the inserts.
+						For Each drOld As DataRow In dtContacts.Rows
+							drOld.Delete()
+						Next
+					End If
 					Dim sCmdBuilder As New SqlServerCe.SqlCeCommandBuilder(daContacts)
 
 					For Each dr As DataRow In dtCSV_Contacts.Rows
@@ -124,7 +126,7 @@ Friend Class frmImportSettings
 							For Each dr2 As DataRow In dtContacts.Rows
 								' Every existing row with this email is updated, not just the
 								' first.
-								If dr2.Item("Email").ToString = dr(intEmailField).ToString Then
+								If dr2.RowState <> DataRowState.Deleted AndAlso dr2.Item("Email").ToString = dr(intEmailField).ToString Then
 									boolFound = True
 									dr2.Item("Name") = dr(intNameField)
 								End If
@@ -142,9 +144,10 @@ Friend Class frmImportSettings
 						End If
 						Prog_Inc(1, "")
 					Next
-					' All updates and inserts are written in this single call, using the commands
+					' All updates and inserts are written first, then any deletes, using the commands
 					' built from the SELECT above.
-					daContacts.Update(dtContacts)
+					daContacts.Update(dtContacts.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent))
+					daContacts.Update(dtContacts.Select("", "", DataViewRowState.Deleted))
 
 					Prog_Stop()
 
@@ -157,6 +160,8 @@ Friend Class frmImportSettings
 				Else
 					MessageBox.Show(objLanguage.MsgStringFrm(Me, "Select", "Please select the field names for the name and email address and make sure they are not the same field"), "Select Fields", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				End If
+			Else
+				MessageBox.Show(pstrAppTitle & " " & objLanguage.MsgStringFrm(Me, "Error1", "can't read the file:") & vbNewLine & strCSV_File & vbNewLine & vbNewLine & objLanguage.MsgStringFrm(Me, "Error2", "It may be open by another application or not a valid CSV file."), "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			End If
 		Catch ex As Exception
 			Dim objException As New clsException(ex, True, True, Me.ToString)
