@@ -212,9 +212,9 @@ Friend Class frmFileListSettings
 		Call Toggle_Objects()
 	End Sub
 
-	Private Sub chkAdvanced_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAdvanced.MouseUp
+	Private Sub chkAdvanced_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAdvanced.CheckedChanged
 
-		' Click has already flipped CheckState by MouseUp, so this reads the new state.
+		' Runs on every real toggle, by mouse or keyboard, and reads the new state.
 		If chkAdvanced.CheckState = System.Windows.Forms.CheckState.Checked Then
 			txtDirectories.Visible = True
 			lstDirectories.Visible = False

@@ -121,7 +121,7 @@ Friend Class frmLogon
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 	End Sub
 	
-	Private Sub chkAdvanced_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAdvanced.MouseUp
+	Private Sub chkAdvanced_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAdvanced.CheckedChanged
 		Set_Form_Objects()
     End Sub
 
