@@ -67,6 +67,7 @@ Partial Friend Class frmMain
                 ' The path passes through Sub_Path_Var with the "<PATH>" token. Double-clicking
                 ' the box shows it expanded again through Rep_Path_Var.
                 txtSched_ExportFile.Text = clsMisc.Sub_Path_Var(.FileName, "", "<PATH>")
+                SaveSetting(pstrAppTitle, "Settings", Me.Name & "_LastExportDir", clsMisc.GetPath(.FileName, True))
             End With
 
         Catch ex As Exception
