@@ -93,7 +93,8 @@ Partial Friend Class frmMain
       If clsLang.Language = "0" Then
         mnuHelp_OnlineHelpTrans.Visible = False
       Else
-        mnuHelp_OnlineHelpTrans.Visible = True
+        Dim clsUserRights As New clsUserRights
+        If clsUserRights.ShowHelpOnline = True And pboolUseInet = True Then mnuHelp_OnlineHelpTrans.Visible = True
       End If
 
       Dim clsRegInfo As New clsRegInfo
@@ -677,7 +678,8 @@ Partial Friend Class frmMain
       ' conversion.
       Dim da3 As New SqlCeDataAdapter("SELECT TOP (" & intMaxCount & ") ReportName,FullPath,LastRun,ID " & _
                                       "FROM tblRecentReports " & _
-                                      "WHERE (Hide=0) AND LastUser=N'" & clsMisc.CurrentUser.Replace("'", "''") & "'", SDF.ReportSDF)
+                                      "WHERE (Hide=0) AND LastUser=N'" & clsMisc.CurrentUser.Replace("'", "''") & "' " & _
+                                      "ORDER BY LastRun DESC", SDF.ReportSDF)
 
       Dim dt1 As New DataTable("tblRecentReports")
       da3.Fill(dt1)

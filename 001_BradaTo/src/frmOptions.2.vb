@@ -38,7 +38,8 @@ Partial Friend Class frmOptions
                 If Me.cboLanguage.SelectedIndex = 0 Then
                     frmMain.mnuHelp_OnlineHelpTrans.Visible = False
                 Else
-                    frmMain.mnuHelp_OnlineHelpTrans.Visible = True
+                    Dim clsUserRights As New clsUserRights
+                    If clsUserRights.ShowHelpOnline = True And pboolUseInet = True Then frmMain.mnuHelp_OnlineHelpTrans.Visible = True
 
                 End If
             End If
