@@ -175,6 +175,8 @@ Partial Friend Class frmMain
             ' selection.
             tsbRunSelectedReport.Enabled = False
         Catch ex As Exception
+            Dim clsError As clsException
+            clsError = New clsException(ex, True, True, ToString)
         End Try
     End Sub
     Private Sub LoadNode(ByRef nodTreeNode As TreeNode)
@@ -279,7 +281,10 @@ Partial Friend Class frmMain
                     End If
                 Next dr
                 If strFolder <> "" Then
-                    TS_Directories = strFolder & "," & TS_Directories
+                    If TS_Directories <> "" Then
+                        TS_Directories = "," & TS_Directories
+                    End If
+                    TS_Directories = strFolder & TS_Directories
                 End If
             Else
                 TS_Directories = strFolder
@@ -346,16 +351,16 @@ Partial Friend Class frmMain
                 .pdtDate = CDate(txtSched_NextRun.Text)
                 .ShowDialog()
                 If .pboolCancel = False Then
-                    ' The text box is updated before the database write. If the write fails, the
-                    ' form shows a time that was never stored.
-                    txtSched_NextRun.Text = .pdtDate.ToString
+                    ' The text box is updated only after the database write succeeds.
                     clsDB = New clsDatabase
                     clsDate = New clsDate
                     ' Only the schedule identified by pintSchedID is changed.
-                    clsDB.ExecuteSQL_CE(clsDB.ReportSDF, "UPDATE tblSchedule " & _
+                    If clsDB.ExecuteSQL_CE(clsDB.ReportSDF, "UPDATE tblSchedule " & _
                                                  "SET NextRun='" & _
                                                  clsDate.DateToSqlCeString(.pdtDate) & _
-                                                 "' WHERE ID=" & pintSchedID.ToString)
+                                                 "' WHERE ID=" & pintSchedID.ToString) Then
+                        txtSched_NextRun.Text = .pdtDate.ToString
+                    End If
                 End If
             End With
 
