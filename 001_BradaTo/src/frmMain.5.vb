@@ -67,7 +67,7 @@ Partial Friend Class frmMain
 						strFolders &= "\"
 					End If
 					If My.Computer.FileSystem.DirectoryExists(strFolders) Then
-						For Each strFile As String In My.Computer.FileSystem.GetFiles(strFolders, FileIO.SearchOption.SearchTopLevelOnly, "*.rpt")
+						For Each strFile As String In My.Computer.FileSystem.GetFiles(strFolders, FileIO.SearchOption.SearchTopLevelOnly, "*." & strExtension)
 							Dim adpAdapter As New SqlCeDataAdapter("SELECT * FROM tblRecentReports WHERE FullPath=@FullPath AND Hide=0 ORDER BY ReportName", objDatabase.ReportSDF)
 							Dim udtDataTable As New DataTable
 							Dim udtCommandBuilder As SqlCeCommandBuilder
