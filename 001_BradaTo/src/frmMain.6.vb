@@ -287,10 +287,10 @@ Partial Friend Class frmMain
                 tsbSched_RunNow.Enabled = False
 
                 ' Clear parameter grid
-                If grdReportParams.Rows.Count > 1 Then grdReportParams.Rows.Clear()
+                If dtReportParams IsNot Nothing Then dtReportParams.Clear()
             End If
         Catch ex As Exception
-
+            Dim objException As New clsException(ex, True, True, ToString)
         End Try
     End Sub
 
@@ -614,10 +614,10 @@ Partial Friend Class frmMain
             With frmParameterZoom
                 .pstrReportPath = m.Rep_Path_Var(txtSched_ReportFile.Text, "", "<PATH>")
                 .pintSchedID = pintSchedID
-                ' This is the row index of the first selected row, not the database ID. It matches
-                ' a table row only while the grid shows rows in table order. With no selection,
+                ' This is the table index of the first selected row's data row, not the database
+                ' ID, so rows deleted and hidden from the grid don't shift it. With no selection,
                 ' Item(0) throws and the error is reported.
-                .pintParamID = grdReportParams.SelectedRows.Item(0).Index.ToString
+                .pintParamID = dtReportParams.Rows.IndexOf(CType(grdReportParams.SelectedRows.Item(0).DataBoundItem, DataRowView).Row)
                 .dtParamTable = dtReportParams
                 .ShowDialog()
             End With
@@ -629,14 +629,17 @@ Partial Friend Class frmMain
     Public Sub mnuParam_Delete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuParam_Delete.Click
         ' Delete marks the row. It leaves the database only when the adapter next updates the
         ' table.
-        dtReportParams.Rows(grdReportParams.SelectedRows.Item(0).Index).Delete()
+        If grdReportParams.SelectedRows.Count > 0 Then
+            Dim drv As DataRowView = TryCast(grdReportParams.SelectedRows.Item(0).DataBoundItem, DataRowView)
+            If drv IsNot Nothing Then drv.Delete()
+        End If
     End Sub
 
     Public Sub mnuParam_DeleteAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuParam_DeleteAll.Click
         Try
             ' Each row is marked for deletion. Nothing is removed from the database until the
             ' adapter updates.
-            For Each dr As DataRow In dtReportParams.Rows
+            For Each dr As DataRow In dtReportParams.Select()
                 dr.Delete()
             Next
         Catch ex As Exception
