@@ -351,7 +351,7 @@ Partial Class frmMain
 			Me.txtSched_SchedIncrement.BackColor = clsColor
 
 			Me.dtSched_StartTime.Enabled = boolDisabled
-			Me.dtSched_StartTime.CalendarForeColor = clsColor
+			Me.dtSched_StartTime.CalendarMonthBackground = clsColor
 			Me.dtSched_StartDate.Enabled = boolDisabled
 			Me.dtSched_StartDate.CalendarMonthBackground = clsColor
 
