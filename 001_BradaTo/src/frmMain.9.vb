@@ -143,11 +143,12 @@ Partial Friend Class frmMain
                     ' Keep the old NextRun before it is overwritten below. A failed run puts this
                     ' value back, so the schedule stays at the time it had before this tick.
                     dtLastRunTime = CDate(dr.Item("NextRun"))
+                    Try
                     NextRuntime = ReportSched.Next_Run_Time("AUTO", CDate(dr.Item("StartTime")), CInt(dr.Item("SchedUnitID")), CShort(dr.Item("SchedIncrement")), CDate(dr.Item("StartDate")), CShort(dr.Item("MinPastHr")), CBool(dr.Item("Day_Sun")), CBool(dr.Item("Day_Mon")), CBool(dr.Item("Day_Tue")), CBool(dr.Item("Day_Wed")), CBool(dr.Item("Day_Thu")), CBool(dr.Item("Day_Fri")), CBool(dr.Item("Day_Sat")))
 
                     ' LastRun and NextRun are saved before the report runs, so the row already
-                    ' holds the advanced time while RunReport works. If RunReport throws, the
-                    ' outer Catch skips the second Update and the advanced time stays.
+                    ' holds the advanced time while RunReport works. If this schedule throws, the
+                    ' Catch below handles it as a failed run and the loop goes on.
                     dr.Item("LastRun") = Date.Now
                     dr.Item("NextRun") = NextRuntime
                     dbFDS.Update(dt)
@@ -316,6 +317,14 @@ Partial Friend Class frmMain
                         lblStatusBar.Text = lblStatusBar.Text & " - " & .ResultText
                         PB_Stop(strSchedName & " - " & .ResultText)
                     End With
+                    Catch exRun As Exception
+                        dr.Item("NextRun") = dtLastRunTime
+                        dr.Item("ErrCnt") = CInt(dr.Item("ErrCnt")) + 1
+                        EmailErrorReport(dr.Item("UserName").ToString, dr.Item("SchedName").ToString, CShort(dr.Item("ErrCnt")), exRun.Message)
+                        dr("LastResult") = exRun.Message
+                        lblStatusBar.Text = lblStatusBar.Text & " - " & exRun.Message
+                        PB_Stop(dr.Item("SchedName").ToString & " - " & exRun.Message)
+                    End Try
 
                     ' Rows with SchedUnitID 9 are disabled after a single run, whether it
                     ' succeeded or failed.

@@ -31,6 +31,7 @@ Module modService
             adpSched.Fill(dtSched)
 
             For Each drSched As DataRow In dtSched.Rows
+                Try
                 LogSettings(drSched)
                 Dim dtNextRun As Date = clsSched.Next_Run_Time("AUTO", CDate(drSched("StartTime")), CInt(drSched("SchedUnitID")), CInt(drSched("SchedIncrement")), CDate(drSched("StartDate")), CInt(drSched("MinPastHr")), CBool(drSched("Day_Sun")), CBool(drSched("Day_Mon")), CBool(drSched("Day_Tue")), CBool(drSched("Day_Wed")), CBool(drSched("Day_Thu")), CBool(drSched("Day_Fri")), CBool(drSched("Day_Sat")))
 
@@ -83,6 +84,13 @@ Module modService
                 thrReport.Start()
                 If Not thrReport.Join(pintReportTimeout) Then thrReport.Abort()
                 If Not pboolSchedComplete Then clsLog.ServiceLog("ERROR: Schedule '" & drSched("SchedName").ToString & "' did not finish", enumLogImportance.StartStopErrors, True)
+                Catch exSched As Exception
+                    ' A schedule that fails here counts as a failed run, and the next due one still runs
+                    clsLog.ServiceLog("ERROR(CheckSchedules): " & drSched("SchedName").ToString & " - " & exSched.Message, enumLogImportance.StartStopErrors, True)
+                    drSched("ErrCnt") = CInt(drSched("ErrCnt")) + 1
+                    drSched("LastResult") = exSched.Message
+                    adpSched.Update(dtSched)
+                End Try
             Next
         Catch ex As Exception
             clsLog.ServiceLog("ERROR(CheckSchedules): " & ex.Message, enumLogImportance.StartStopErrors, True)
