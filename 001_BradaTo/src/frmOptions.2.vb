@@ -98,7 +98,7 @@ Partial Friend Class frmOptions
             End If
 
             Call SaveSetting(pstrAppTitle, "Settings", "frmMain_SchedTimerInterval", (CDbl(Me.txtTimerInt.Text) * 1000).ToString)
-            frmMain.tmrSchedule.Interval = CInt(Me.txtTimerInt.Text) * 1000
+            frmMain.tmrSchedule.Interval = CInt(CDbl(Me.txtTimerInt.Text) * 1000)
 
             If Me.optSMTP.Checked = True Then
                 'ensure email address etc has been entered
