@@ -7,8 +7,7 @@ Partial Friend Class frmOptions
 	Inherits System.Windows.Forms.Form
 
 	''' <summary>
-	''' Runs on MouseUp, so only a mouse click updates the box; toggling the check box with the
-	''' keyboard does not.
+	''' Runs on MouseUp; toggling the check box with the space bar is handled through KeyUp.
 	''' </summary>
 	Private Sub chkAutomaticReportRefresh_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAutomaticReportRefresh.MouseUp
 		'enable the refresh seconds textbox
@@ -22,6 +21,10 @@ Partial Friend Class frmOptions
 			txtRefreshSeconds.BackColor = System.Drawing.SystemColors.Window
 			txtRefreshSeconds.Focus()
 		End If 
+	End Sub
+
+	Private Sub chkAutomaticReportRefresh_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles chkAutomaticReportRefresh.KeyUp
+		If e.KeyCode = System.Windows.Forms.Keys.Space Then chkAutomaticReportRefresh_MouseUp(sender, Nothing)
 	End Sub
 	
 	Private Sub cboLanguage_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cboLanguage.MouseClick
