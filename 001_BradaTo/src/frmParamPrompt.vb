@@ -61,8 +61,8 @@ Public Class frmParamPrompt
                     'Add parameter to the listbox
                     If .ReportName = "" Then
                         ' A subreport parameter is listed as Name(ReportName). Grid rows use the
-                        ' same text, and ParamIndex strips the suffix again, e.g. "Region(Sales)"
-                        ' looks up "Region".
+                        ' same text, and ParamIndex matches it against each field's name and
+                        ' report, e.g. "Region(Sales)" looks up "Region" in Sales.
                         lstParameters.Items.Add(.Name)
                     Else
                         lstParameters.Items.Add(.Name & "(" & .ReportName & ")")
@@ -369,8 +369,9 @@ Public Class frmParamPrompt
             End If
 
             For i = 0 To pcrReport.ParameterFields.Count - 1
-                ' The first field with a matching name wins.
-                If pcrReport.ParameterFields(i).Name = strParamFieldName Then
+                ' The first field with a matching name and report wins.
+                If (pcrReport.ParameterFields(i).ReportName = "" And pcrReport.ParameterFields(i).Name = strParamName) Or _
+                    (pcrReport.ParameterFields(i).ReportName <> "" And pcrReport.ParameterFields(i).Name & "(" & pcrReport.ParameterFields(i).ReportName & ")" = strParamName) Then
                     intParam = i
                     Exit For
                 End If
@@ -470,6 +471,10 @@ Public Class frmParamPrompt
                             Case 4
                                 dtpDate.Visible = True
                                 dtpTime.Visible = True
+                                dtpDate1.Visible = True
+                                dtpTime1.Visible = True
+                                dtpDate2.Visible = True
+                                dtpTime2.Visible = True
                             Case 5
                                 cboText.Visible = True
                                 cboText1.Visible = True
@@ -611,8 +616,8 @@ Public Class frmParamPrompt
                 blnRange = True
             End If
 
-            ' The display name is mapped back to the field through ParamIndex, so the suffix is
-            ' ignored here.
+            ' The display name is mapped back to the field through ParamIndex, so the suffix
+            ' selects the subreport's field here.
             With pcrReport.ParameterFields(ParamIndex(strParamName))
                 'Get the value type (boolean, date, string, time...)
                 Select Case .ParameterValueType
@@ -725,15 +730,15 @@ Public Class frmParamPrompt
                                 End If
                         End Select
                     Case 5
-                        ' Every boolean case is gated on cboText holding a choice.
-                        If cboText.Text <> "" Then
+                        ' Boolean cases are gated on cboText holding a choice, or on range prompts.
+                        If cboText.Text <> "" Or .PromptingType = CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue Then
                             Select Case .PromptingType
                                 Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteValue
                                     If blnDisc Then
                                         AddToTable(strParamName, cboText.Text, "", "", blnProceed)
                                     End If
                                 Case CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue
-                                    If blnRange Then
+                                    If blnRange And cboText1.Text <> "" And cboText2.Text <> "" Then
                                         AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnProceed)
                                     End If
                                 Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteAndRangeValue
@@ -891,7 +896,7 @@ Public Class frmParamPrompt
 
         Try
             'Check if the parameter is optional
-            boolIsValid = False
+            boolIsValid = pcrReport.ParameterFields(ParamIndex(strParamName)).IsOptionalPrompt
 
             If Not pcrReport.ParameterFields(ParamIndex(strParamName)).IsOptionalPrompt Then
                 If grdParams.Rows.Count > 0 Then
@@ -958,7 +963,7 @@ Public Class frmParamPrompt
 
                     ' A range is added only when both ends are set, and both bounds are inclusive.
                     If Not (.Item("clmValRangeStart").Value.ToString = "") And Not (.Item("clmValRangeEnd").Value.ToString = "") Then
-                        pcrReport.ParameterFields(.Item("clmParamName").Value.ToString).CurrentValues.AddRange(objVar.Replace_Variables(.Item("clmValRangeStart").Value.ToString, ""), objVar.Replace_Variables(.Item("clmValRangeEnd").Value.ToString, ""), CrystalDecisions.Shared.RangeBoundType.BoundInclusive, CrystalDecisions.Shared.RangeBoundType.BoundInclusive)
+                        pcrReport.ParameterFields(ParamIndex(.Item("clmParamName").Value.ToString)).CurrentValues.AddRange(objVar.Replace_Variables(.Item("clmValRangeStart").Value.ToString, ""), objVar.Replace_Variables(.Item("clmValRangeEnd").Value.ToString, ""), CrystalDecisions.Shared.RangeBoundType.BoundInclusive, CrystalDecisions.Shared.RangeBoundType.BoundInclusive)
                     End If
                 End With
             Next i
