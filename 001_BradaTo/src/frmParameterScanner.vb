@@ -192,7 +192,7 @@ badness:
         blnFound = False
         For Each objItem In lstScanner.Items
             strItem = CType(objItem, String)
-            If strItem.Trim = txtScanner.Text Then
+            If strItem.Trim = txtScanner.Text.Trim Then
                 blnFound = True
             End If
         Next
