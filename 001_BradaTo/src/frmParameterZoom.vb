@@ -380,10 +380,10 @@ Friend Class frmParameterZoom
         Dim objLanguage As New BradaTo_Common.clsLanguage
 
         If optDiscrete.Checked = True Then
-            lblSample.Text = objLanguage.LoadLangString(Me, "lblRange1.C1", "Output:") & " " & objVariables.Replace_Variables(cboParamValue.Text, "")
+            lblSample.Text = objLanguage.LoadLangString(Me, "lblSample.C1", "Output:") & " " & objVariables.Replace_Variables(cboParamValue.Text, "")
         Else
             ' The preview uses the same "[start][end]" form that OK stores.
-            lblSample.Text = objLanguage.LoadLangString(Me, "lblRange1.C1", "Output:") & " [" & objVariables.Replace_Variables(cboParamValue.Text, "") & "][" & objVariables.Replace_Variables(cboParamValue2.Text, "") & "]"
+            lblSample.Text = objLanguage.LoadLangString(Me, "lblSample.C1", "Output:") & " [" & objVariables.Replace_Variables(cboParamValue.Text, "") & "][" & objVariables.Replace_Variables(cboParamValue2.Text, "") & "]"
         End If
 
     End Sub
@@ -407,6 +407,9 @@ Friend Class frmParameterZoom
                     colRangeKind.Add(objParam.PromptingType)
                     cboParamName.Items.Add(objParam.Name)
                 Next
+
+                rdReportDocument.Close()
+                rdReportDocument.Dispose()
             End If
 
         Catch ex As Exception
@@ -419,6 +422,8 @@ Friend Class frmParameterZoom
     Public Sub Fill_Param_Defaults(ByVal strReportPath As String)
 
         Try
+            cboParamValue.Items.Clear()
+            cboParamValue2.Items.Clear()
             If My.Computer.FileSystem.FileExists(strReportPath) = True And cboParamName.Text <> "" Then
                 Dim rdReportDocument As New ReportDocument
 
@@ -426,14 +431,15 @@ Friend Class frmParameterZoom
 
                 Dim objParam As ParameterDiscreteValue
 
-                cboParamValue.Items.Clear()
-                cboParamValue2.Items.Clear()
                 ' Both combo boxes get the same report defaults, cleared first so lists from
                 ' another parameter do not mix in.
                 For Each objParam In rdReportDocument.ParameterFields(cboParamName.Text).DefaultValues
                     cboParamValue.Items.Add(objParam.Value.ToString)
                     cboParamValue2.Items.Add(objParam.Value.ToString)
                 Next
+
+                rdReportDocument.Close()
+                rdReportDocument.Dispose()
             End If
 
         Catch ex As Exception
