@@ -22,6 +22,8 @@ Friend Class frmReportLog
 	Public pstrReportFile As String
 	Private strFilterCaption As String
 	Private boolFormLoaded As Boolean
+	' The report that the grid shows from pstrReportFile, or "" when the combos decide the listing.
+	Private strShownReport As String = ""
 	
 	#End Region 
 	
@@ -74,6 +76,7 @@ Friend Class frmReportLog
                 End If
                 Dim strSQL As String
                 If pstrReportFile = "" Then
+                    strShownReport = ""
                     If strWhere = "" Then
                         strSQL = "SELECT * FROM tblReportLog ORDER BY RunTime DESC"
                     Else
@@ -81,6 +84,7 @@ Friend Class frmReportLog
                     End If
                 Else
                     strSQL = "SELECT * FROM tblReportLog WHERE ReportName=N'" & pstrReportFile.Replace("'", "''") & "' ORDER BY RunTime DESC"
+                    strShownReport = pstrReportFile
                     pstrReportFile = ""
                 End If
                 Dim objDB As New BradaTo_Common.clsDatabase
@@ -213,7 +217,7 @@ Friend Class frmReportLog
         Try
             If MessageBox.Show(strQuestion, strTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 ' The criteria are built the same way as in OpenLogRS, so the rows deleted are
-                ' those the combos select.
+                ' those the grid shows.
                 If Me.cboUsers.SelectedIndex <> 0 Then
                     strCriteria = "WinUser=N'" & Me.cboUsers.Text.Replace("'", "''") & "'"
                 End If
@@ -224,6 +228,9 @@ Friend Class frmReportLog
                 If Me.cboResults.SelectedIndex <> 0 Then
                     If strCriteria <> "" Then strCriteria = strCriteria & " AND "
                     strCriteria = strCriteria & "ResultText=N'" & Me.cboResults.Text.Replace("'", "''") & "'"
+                End If
+                If strShownReport <> "" Then
+                    strCriteria = "ReportName=N'" & strShownReport.Replace("'", "''") & "'"
                 End If
                 ' With every combo on "all", this deletes the whole table.
                 If strCriteria = "" Then
