@@ -134,6 +134,17 @@ Public Class frmSearch
     End Try
   End Sub
 
+  ' The row chosen when Enter went down; Mono's grid moves to the next row even when the key is handled.
+  Private intEnterRow As Integer = -1
+
+  Private Sub grdSearch_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdSearch.KeyDown
+    ' Keep the grid from moving to the next row, so Enter opens the row that was chosen.
+    If e.KeyCode = Windows.Forms.Keys.Enter Then
+      e.Handled = True
+      If grdSearch.CurrentRow IsNot Nothing Then intEnterRow = grdSearch.CurrentRow.Index
+    End If
+  End Sub
+
   Private Sub grdSearch_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdSearch.KeyUp
     Select Case e.KeyCode
       ' Arrow keys move through the results without closing the window. Enter opens the selected
@@ -147,6 +158,7 @@ Public Class frmSearch
         If grdSearch.Rows.Count = 0 Then
           Me.Close()
         Else
+          If intEnterRow >= 0 Then grdSearch.CurrentCell = grdSearch.Rows(intEnterRow).Cells(0)
           RunNow()
         End If
       Case Else
