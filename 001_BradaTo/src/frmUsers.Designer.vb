@@ -193,24 +193,24 @@ Partial Class frmUsers
         '
         Me.clmG_Reg.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.clmG_Reg.DataPropertyName = "REG"
-        Me.clmG_Reg.FalseValue = ""
+        Me.clmG_Reg.FalseValue = False
         Me.clmG_Reg.HeaderText = "Register EV"
         Me.clmG_Reg.Name = "clmG_Reg"
         Me.clmG_Reg.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.clmG_Reg.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
-        Me.clmG_Reg.TrueValue = ""
+        Me.clmG_Reg.TrueValue = True
         Me.clmG_Reg.Width = 97
         '
         'clmG_Import
         '
         Me.clmG_Import.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.clmG_Import.DataPropertyName = "IMP"
-        Me.clmG_Import.FalseValue = ""
+        Me.clmG_Import.FalseValue = False
         Me.clmG_Import.HeaderText = "Import Data"
         Me.clmG_Import.Name = "clmG_Import"
         Me.clmG_Import.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.clmG_Import.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
-        Me.clmG_Import.TrueValue = ""
+        Me.clmG_Import.TrueValue = True
         Me.clmG_Import.Width = 94
         '
         'clmG_Exp
