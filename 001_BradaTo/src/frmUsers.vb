@@ -83,6 +83,7 @@ Public Class frmUsers
             'Group Directories
             adDirs.Update(dtDirs)
         Catch ex As Exception
+            Dim objError As New BradaTo_Common.clsException(ex, True, True, Me.ToString)
         End Try
 
         'Save Form Settings
@@ -127,7 +128,7 @@ Public Class frmUsers
                     If .Cells("clmDir_GroupID").Value.ToString = intGroupNum.ToString Then
                         If Not .Cells("clmDir_SortOrder").Value.ToString = "" Then
                             If CInt(.Cells("clmDir_SortOrder").Value) >= intMax Then
-                                intMax += 1
+                                intMax = CInt(.Cells("clmDir_SortOrder").Value) + 1
                             End If
                         End If
                     End If
