@@ -137,10 +137,10 @@ Partial Class frmVariables
         'clmDeactivate
         '
         Me.clmDeactivate.DataPropertyName = "Deactivate"
-        Me.clmDeactivate.FalseValue = ""
+        Me.clmDeactivate.FalseValue = False
         Me.clmDeactivate.HeaderText = "Deactivate"
         Me.clmDeactivate.Name = "clmDeactivate"
-        Me.clmDeactivate.TrueValue = ""
+        Me.clmDeactivate.TrueValue = True
         '
         'clmID
         '
