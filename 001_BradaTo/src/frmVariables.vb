@@ -23,7 +23,11 @@ Friend Class frmVariables
             dtVar = New DataTable("variables")
             adVar.Fill(dtVar)
             Debug.Print(dtVar.TableName)
-            dtVar.WriteXml("Variables.xml", True)
+            Try
+                dtVar.WriteXml("Variables.xml", True)
+            Catch exXml As Exception
+                Debug.Print(exXml.Message)
+            End Try
             ' The builder derives the insert, update and delete commands from the SELECT, which
             ' adVar.Update needs; this only works while the table keeps a primary key.
             adcb = New System.Data.SqlServerCe.SqlCeCommandBuilder(adVar)
@@ -67,6 +71,8 @@ Friend Class frmVariables
             oDB.ExecuteSQL_CE(oDB.ReportSDF, "UPDATE tblVariables SET Deactivate=0 WHERE Deactivate IS NULL")
 
         Catch ex As Exception
+            Dim X As clsException
+            X = New clsException(ex, True, True, ToString)
         End Try
     End Sub
     Private Sub txtTestVar_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTestVar.TextChanged
