@@ -83,7 +83,11 @@ Module modCopyDataFiles
                     If My.Computer.FileSystem.FileExists(pstrDataPath & "\Report.mdb") Then
                         My.Computer.FileSystem.RenameFile(pstrDataPath & "\Report.mdb", "ReportV3Original.mdb")
                     End If
-                    My.Computer.FileSystem.CopyFile(strOldDB, pstrDataPath & "\Report.mdb", True)
+                    If strOldDB = pstrDataPath & "\Report.mdb" Then
+                        My.Computer.FileSystem.CopyFile(pstrDataPath & "\ReportV3Original.mdb", pstrDataPath & "\Report.mdb", True)
+                    Else
+                        My.Computer.FileSystem.CopyFile(strOldDB, pstrDataPath & "\Report.mdb", True)
+                    End If
                     Dim oldDB As New BradaTo_Common.clsDbUpdatesMDB
                     oldDB.Check_DBversion()
                     CopyOldData()
@@ -382,11 +386,14 @@ Module modCopyDataFiles
                 Next
 
                 'Fix DB Server Info
-                clsDb.ExecuteSQL_CE(clsDb.ReportSDF, "UPDATE tblServerInfo SET SchedID=" & dr("ID").ToString & " WHERE SchedID=" & intOldID.ToString)
+                ' Remapped rows are parked below -1 (-1 marks an unsaved copy) until the loop ends.
+                clsDb.ExecuteSQL_CE(clsDb.ReportSDF, "UPDATE tblServerInfo SET SchedID=" & (-1 - CInt(dr("ID"))).ToString & " WHERE SchedID=" & intOldID.ToString)
             Next
         Catch ex As Exception
 
         End Try
+        Dim clsDbServerInfo As New BradaTo_Common.clsDatabase
+        clsDbServerInfo.ExecuteSQL_CE(clsDbServerInfo.ReportSDF, "UPDATE tblServerInfo SET SchedID=-1-SchedID WHERE SchedID<-1")
     End Sub
 
 End Module
