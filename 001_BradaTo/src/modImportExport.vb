@@ -300,7 +300,7 @@ Module modImportExport
                                     End If
                                 Case "ExportFormatID"
                                     If intCount >= 3 Then
-                                        dr("ExportFormatID") = strData
+                                        If strData <> "" Then dr("ExportFormatID") = strData
                                         strData = ""
                                     Else
                                         strData = INI.ReadINI(strFile, intSection.ToString, "ExportFormat", "")
@@ -365,9 +365,10 @@ Module modImportExport
                 Prog_Stop()
             End If
         Catch ex As Exception
-            ' Errors here are not reported. Schedules saved before the failure remain in the
+            ' Errors here are reported. Schedules saved before the failure remain in the
             ' database.
             Prog_Stop()
+            Dim EX_ As New clsException(ex, True, True, "BradaTo.modImportExport")
         End Try
         Cursor.Current = Cursors.Default
     End Sub
