@@ -191,8 +191,17 @@ Module modReportConnect
                                       "TRYING INTEGRATED SECURUTY...")
 
             If crTable.TestConnectivity() = False Then
-                ' Cleared when the table cannot connect as is, so every ConnectionInfo applied
-                ' below carries IntegratedSecurity = False.
+                With crTable.LogOnInfo.ConnectionInfo
+                    crConn.ServerName = .ServerName
+                    crConn.DatabaseName = .DatabaseName
+                End With
+                crTableLogon.ConnectionInfo = crConn
+                crTable.ApplyLogOnInfo(crTableLogon)
+            End If
+
+            If crTable.TestConnectivity() = False Then
+                ' Cleared when the table cannot connect as is or with integrated security, so
+                ' every ConnectionInfo applied below carries IntegratedSecurity = False.
                 crConn.IntegratedSecurity = False
             End If
 

@@ -346,6 +346,18 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Public ReadOnly Property Name As String
 
+        ''' <summary>The server and database the definition names; no user or password.</summary>
+        Public ReadOnly Property LogOnInfo As TableLogOnInfo
+            Get
+                Dim info As New TableLogOnInfo
+                If mNeed IsNot Nothing Then
+                    info.ConnectionInfo.ServerName = mNeed(0)
+                    info.ConnectionInfo.DatabaseName = mNeed(1)
+                End If
+                Return info
+            End Get
+        End Property
+
         Friend Sub New(def As String())
             Name = def(0).Trim
             If def.Length >= 5 Then mNeed = {def(1).Trim, def(2).Trim, def(3).Trim, def(4).Trim}
