@@ -25,10 +25,11 @@ Public Class clsBackup
                 My.Computer.FileSystem.CopyFile(strSrcFile, strFile, True)
             End If
 
-            Dim engine As New SqlCeEngine("Data Source=" & strFile & ";Password=<DB_PASSWORD>")
-            ' Passing Nothing compacts the copy in place with the same password, leaving the live
-            ' database untouched.
-            engine.Compact(Nothing)
+            Using engine As New SqlCeEngine("Data Source=" & strFile & ";Password=<DB_PASSWORD>")
+                ' Passing Nothing compacts the copy in place with the same password, leaving the live
+                ' database untouched.
+                engine.Compact(Nothing)
+            End Using
 
             Return True
         Catch exVer As Exception

@@ -5,6 +5,7 @@ Imports Mono.Data.Sqlite
 Namespace System.Data.SqlServerCe
 
     Public NotInheritable Class SqlCeEngine
+        Implements IDisposable
         Private ReadOnly _cs As String
 
         Public Sub New(connectionString As String)
@@ -25,6 +26,9 @@ Namespace System.Data.SqlServerCe
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
