@@ -39,10 +39,11 @@ Public Class clsDatabase
             cn.Open()
             Dim cmd As New SqlCeCommand(strSQL, cn)
             cmd.ExecuteNonQuery()
-            cn.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            cn.Close()
         End Try
     End Function
 
@@ -52,12 +53,13 @@ Public Class clsDatabase
     ''' </summary>
     Public Function CompactDB_CE(ByRef strPath As String, ByRef strPassword As String, ByRef boolSetPass As Boolean) As Boolean
         Try
-            Dim engine = New SqlCeEngine("Data Source=" & strPath & ";Password=" & strPassword)
-            If boolSetPass = True Then
-                engine.Compact(Nothing)
-            Else
-                engine.Compact("Data Source=" & strPath)
-            End If
+            Using engine As New SqlCeEngine("Data Source=" & strPath & ";Password=" & strPassword)
+                If boolSetPass = True Then
+                    engine.Compact(Nothing)
+                Else
+                    engine.Compact("Data Source=;")
+                End If
+            End Using
             Return True
         Catch ex As Exception
 
@@ -93,10 +95,11 @@ Public Class clsDatabase
             cn.Open()
             Dim cmd As New OleDbCommand(strSQL, cn)
             cmd.ExecuteNonQuery()
-            cn.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            cn.Close()
         End Try
     End Function
 
