@@ -16,7 +16,7 @@ Public Class clsEncrypt
         DES.Key = MD5Hash(strKey)
         DES.Mode = CipherMode.ECB
         Dim encrypt As ICryptoTransform = DES.CreateEncryptor()
-        Dim buffer As Byte() = Encoding.ASCII.GetBytes(strPlainString)
+        Dim buffer As Byte() = Encoding.UTF8.GetBytes(strPlainString)
         Return Convert.ToBase64String(encrypt.TransformFinalBlock(buffer, 0, buffer.Length))
     End Function
     Public Function Decrypt_String(ByVal strEncryptedString As String, Optional ByVal strKey As String = "KEY_HERE") As String
@@ -25,7 +25,7 @@ Public Class clsEncrypt
             DES.Mode = CipherMode.ECB
             Dim buffer As Byte() = Convert.FromBase64String(strEncryptedString)
             Dim decrypt As ICryptoTransform = DES.CreateDecryptor()
-            Return Encoding.ASCII.GetString(decrypt.TransformFinalBlock(buffer, 0, buffer.Length))
+            Return Encoding.UTF8.GetString(decrypt.TransformFinalBlock(buffer, 0, buffer.Length))
         Catch ex As Exception
             Return ""
         End Try
@@ -35,7 +35,7 @@ Public Class clsEncrypt
         Try
             Dim tmpByte(7) As Byte
             Dim ascEncoding As New ASCIIEncoding
-            ascEncoding.GetBytes(strKey, 0, strKey.Length, tmpByte, 0)
+            ascEncoding.GetBytes(strKey, 0, Math.Min(strKey.Length, tmpByte.Length), tmpByte, 0)
 
             Dim sha1 As New SHA1CryptoServiceProvider
             Dim tmpByteHash As Byte() = sha1.ComputeHash(tmpByte)
@@ -45,18 +45,19 @@ Public Class clsEncrypt
             Next
         Catch ex As Exception
             Dim v As New clsException(ex, True, True, Me.ToString)
+            Throw
         End Try
     End Sub
 
     Public Function Encrypt_File(ByVal strDecryptedFile As String, ByVal strEncryptedFile As String, ByVal strKey As String) As Boolean
+        Dim fsDecrypted As FileStream = Nothing
+        Dim fsEncrypted As FileStream = Nothing
         Try
             CreateKey(strKey)
 
             Dim intLen As Integer
             Dim lngFileLen, lngIndex As Long
             Dim bytInRead(4096) As Byte
-            Dim fsDecrypted As FileStream
-            Dim fsEncrypted As FileStream
             Dim cStream As CryptoStream
             Dim desProvider As New DESCryptoServiceProvider
 
@@ -82,17 +83,20 @@ Public Class clsEncrypt
         Catch ex As Exception
             Dim v As New clsException(ex, True, True, Me.ToString)
             Return False
+        Finally
+            If fsDecrypted IsNot Nothing Then fsDecrypted.Close()
+            If fsEncrypted IsNot Nothing Then fsEncrypted.Close()
         End Try
     End Function
     Public Function Decrypt_File(ByVal strEncryptedFile As String, ByVal strDecryptedFile As String, ByVal strKey As String) As Boolean
+        Dim fsDecrypted As FileStream = Nothing
+        Dim fsEncrypted As FileStream = Nothing
         Try
             CreateKey(strKey)
 
             Dim intLen As Integer
             Dim lngFileLen, lngIndex As Long
             Dim bytInRead(4096) As Byte
-            Dim fsDecrypted As FileStream
-            Dim fsEncrypted As FileStream
             Dim cStream As CryptoStream
             Dim desProvider As New DESCryptoServiceProvider
 
@@ -118,6 +122,9 @@ Public Class clsEncrypt
         Catch ex As Exception
             Dim v As New clsException(ex, True, True, Me.ToString)
             Return False
+        Finally
+            If fsEncrypted IsNot Nothing Then fsEncrypted.Close()
+            If fsDecrypted IsNot Nothing Then fsDecrypted.Close()
         End Try
     End Function
 End Class
