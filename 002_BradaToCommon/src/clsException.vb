@@ -130,15 +130,15 @@ Public Class clsException
                     Dim lReg As New clsRegInfo
                     Dim sb As New System.Text.StringBuilder
 
-                    sb.Append("ProductName=" & pstrAppTitle)
+                    sb.Append("ProductName=" & EncodeValue(pstrAppTitle))
                     sb.Append("&Version=" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision)
-                    sb.Append("&Form=" & strExFile)
-                    sb.Append("&Module=" & strExMethod)
-                    sb.Append("&ErrorDescription=" & exException.Message)
-                    sb.Append("&Variables=" & "Ln:" & intExLineNum.ToString)
-                    sb.Append("&User=" & Func.CurrentUser)
-                    sb.Append("&SerialNum=" & lReg.SerialNum)
-                    sb.Append("&WindowsInfo=" & GetSetting(pstrAppTitle, "General", "Windows Version", ""))
+                    sb.Append("&Form=" & EncodeValue(strExFile))
+                    sb.Append("&Module=" & EncodeValue(strExMethod))
+                    sb.Append("&ErrorDescription=" & EncodeValue(exException.Message))
+                    sb.Append("&Variables=" & EncodeValue("Ln:" & intExLineNum.ToString))
+                    sb.Append("&User=" & EncodeValue(Func.CurrentUser))
+                    sb.Append("&SerialNum=" & EncodeValue(lReg.SerialNum))
+                    sb.Append("&WindowsInfo=" & EncodeValue(GetSetting(pstrAppTitle, "General", "Windows Version", "")))
 
                     Dim dnFT As New clsWebDownload
                     Dim thdDN As New Threading.Thread(AddressOf dnFT.HTTP_Post)
@@ -151,4 +151,8 @@ Public Class clsException
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Function EncodeValue(ByVal Value As String) As String
+        Return Uri.EscapeDataString("" & Value)
+    End Function
 End Class
