@@ -34,7 +34,7 @@ Public Class clsFTPUpload
         Try
             Dim strFilename As String = ""
             If strFTPString.ToLower.StartsWith("ftp://") Then
-                strFilename = strFTPString.Substring(0, strFTPString.IndexOf(";"))
+                strFilename = strFTPString.Split(";")(0)
                 strFilename = My.Computer.FileSystem.GetName(strFilename)
             End If
             Return strFilename
