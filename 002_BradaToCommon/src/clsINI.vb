@@ -77,7 +77,7 @@ Public Class clsINI
                         Else
                             If blnSectionFound Then
                                 'was in correct section and moved on
-                                blnAlreadyFound = False
+                                blnAlreadyFound = True
                             End If
                             blnSectionFound = False
                         End If
@@ -127,7 +127,7 @@ Public Class clsINI
                         Else
                             If blnSectionFound Then
                                 'was in correct section and moved on
-                                blnAlreadyFound = False
+                                blnAlreadyFound = True
                             End If
                             blnSectionFound = False
                         End If
