@@ -162,6 +162,7 @@ Public Class clsMiscFunctions
                 Return 1
             End Try
         End If
+        Return 1
     End Function
     ''' <summary>
     ''' Returns a value from intMin to intMax - 1. Equal or reversed bounds return 0. Every call
