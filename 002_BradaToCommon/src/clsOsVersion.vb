@@ -14,13 +14,13 @@ Public Class clsOsVersion
         End Try
     End Sub
     ''' <summary>
-    ''' The "Major.Minor" string is converted implicitly to Single. After an exception the function
+    ''' The "Major.Minor" string is converted to Single using the invariant culture. After an exception the function
     ''' returns the default 0.
     ''' </summary>
     Public Function Win_Version_Num() As Single
         'Returns windows version as a single
         Try
-            Return Environment.OSVersion.Version.Major.ToString & "." & Environment.OSVersion.Version.Minor.ToString
+            Return Single.Parse(Environment.OSVersion.Version.Major.ToString & "." & Environment.OSVersion.Version.Minor.ToString, System.Globalization.CultureInfo.InvariantCulture)
         Catch ex As Exception
             Dim clsErr = New clsException(ex, True, True, Me.ToString)
         End Try
