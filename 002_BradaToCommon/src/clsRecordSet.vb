@@ -31,11 +31,12 @@ Public Class clsRecordSet
 
             daData.Fill(dtData)
             drData = dtData.Rows(0)
-            ' On an empty table MAX yields DBNull, CInt throws, and the catch returns 0, the same
-            ' as any failure.
+            ' On an empty table MAX yields DBNull, which reads as 0; any other failure
+            ' is passed on to the caller.
+            If IsDBNull(drData.Item("MaxOf" & strField)) Then Return 0
             Return CInt(drData.Item("MaxOf" & strField))
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 End Class
