@@ -21,13 +21,13 @@ Public Class clsReportScheduler
         Try
 
             Dim objDB As clsDatabase = New clsDatabase()
-            Dim dbAdapter As SqlCeDataAdapter = New SqlCeDataAdapter( _
+            Using dbAdapter As SqlCeDataAdapter = New SqlCeDataAdapter( _
                 "SELECT * FROM tblSchedule", objDB.ReportSDF)
             Dim dbTable As DataTable = New DataTable()
             dbAdapter.Fill(dbTable)
             ' The builder has to exist before Update so the adapter has update commands. It can
             ' only produce them if SELECT * returns the table's primary key.
-            Dim dbCmdBuilder As SqlCeCommandBuilder = _
+            Using dbCmdBuilder As SqlCeCommandBuilder = _
                               New SqlCeCommandBuilder(dbAdapter)
 
             Dim dbRow As DataRow
@@ -46,6 +46,8 @@ Public Class clsReportScheduler
             ' Rows are written only here, in one call, so a failure while working through the rows
             ' leaves the table unchanged.
             dbAdapter.Update(dbTable)
+            End Using
+            End Using
 
             Return True
 
