@@ -163,6 +163,7 @@ Public Class clsReport_Common
             My.Computer.FileSystem.CopyFile(strOriginal, strFileCopy, True)
             Return 0
         Catch ex As Exception
+            Dim objException As New clsException(ex, True, True, Me.ToString)
             Return 1
         End Try
     End Function
