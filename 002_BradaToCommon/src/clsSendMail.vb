@@ -292,7 +292,10 @@ Public Class clsSendMail
         End Try
 
         ' Placed after the Try so the session is signed off whether or not sending failed.
-        lMapiSession.SignOff()
+        Try
+            lMapiSession.SignOff()
+        Catch
+        End Try
 
     End Sub
     ''' <summary>
@@ -324,15 +327,18 @@ Public Class clsSendMail
         Catch ex As Exception
         End Try
 
-        lMapiSession.SignOff()
+        Try
+            lMapiSession.SignOff()
+        Catch
+        End Try
 
     End Sub
     Private Sub Send_SMTP()
         Dim lclsLog As New clsLogFile
         Dim EmailAttachment As Attachment = Nothing
         Dim EmailAttachmentCID As Attachment = Nothing
-        Dim exMsg As System.Net.Mail.MailMessage
-        Dim smtp As System.Net.Mail.SmtpClient
+        Dim exMsg As System.Net.Mail.MailMessage = Nothing
+        Dim smtp As System.Net.Mail.SmtpClient = Nothing
         Dim varAttachment As Object
         Dim intCount As Integer
         Try
@@ -450,14 +456,18 @@ Public Class clsSendMail
 
             End With 'smtp
 
-            ' Releases the file handles the Attachment objects hold on the attached files.
-            For intCount = 0 To exMsg.Attachments.Count - 1
-                exMsg.Attachments(intCount).Dispose()
-            Next
-
         Catch ex As Exception
             ' Any other failure, such as an invalid address, gives Result 99.
             intResult = 99
+        Finally
+            ' Releases the file handles the Attachment objects hold on the attached files.
+            If exMsg IsNot Nothing Then
+                For intCount = 0 To exMsg.Attachments.Count - 1
+                    exMsg.Attachments(intCount).Dispose()
+                Next
+                exMsg.Dispose()
+            End If
+            If smtp IsNot Nothing Then smtp.Dispose()
         End Try
 
         lclsLog.ServiceLog("Email result: " & CStr(intResult), 1, True)
