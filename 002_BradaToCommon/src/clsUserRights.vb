@@ -350,6 +350,18 @@ Public Class clsUserRights
                 End If
             End If
         Catch ex As Exception
+            If pboolTS = True Then
+                boolAdmin = False
+                boolShowAllUsers = False
+                boolDAT = False
+                boolSVR = False
+                boolVAR = False
+                boolEAC = False
+                boolSCN = False
+                boolUPD = False
+                boolPWD = False
+                boolSVC = False
+            End If
 
         End Try
     End Sub
