@@ -17,6 +17,7 @@ Public Class clsVariables
                 For Each row As DataRow In dt.Rows
                     strType = row.Item("Type").ToString
                     strVarName = row.Item("VarName").ToString
+                    strFormat = "" : intRange = 0 : strIncFactor = "" : strRegSec = "" : strRegKey = ""
                     If row.Item("StringFormat").ToString <> "" Then
                         strFormat = row.Item("StringFormat").ToString
                     End If
