@@ -86,7 +86,7 @@ Public Class frmServiceController
         ' 7), or 99 when the status cannot be read. Callers treat 99 as "not installed" and 1 as
         ' "freshly installed".
         Try
-            Dim objSvcnt As New System.ServiceProcess.ServiceController
+            Using objSvcnt As New System.ServiceProcess.ServiceController
             ' Every branch that reads a status disables Install, so Install stays enabled only
             ' when the catch path runs.
             cmdInstall.Enabled = True
@@ -118,6 +118,7 @@ Public Class frmServiceController
                 End Select
                 CheckStatus = .Status
             End With
+            End Using
         Catch ex As Exception
             fraService.Text = "BradaTo Service: Not installed"
             cmdUninstall.Enabled = False
@@ -187,7 +188,7 @@ Public Class frmServiceController
                 End If
             Else
                 If Not boolQuiet Then
-                    MessageBox.Show(cls.MsgStringFrm(Me, "SvcStopFirst", "Please stop the service first."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show(cls.MsgStringFrm(Me, "SvcNotInstalled", "The service is not installed."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
         Catch ex As Exception
@@ -214,7 +215,7 @@ Public Class frmServiceController
                 ''************************************************************
                 Dim cls As New BradaTo_Common.clsLanguage
 
-                Dim objSvcnt As New System.ServiceProcess.ServiceController
+                Using objSvcnt As New System.ServiceProcess.ServiceController
                 With objSvcnt
                     ' The machine name "." stands for the local computer.
                     .MachineName = "."
@@ -234,6 +235,7 @@ Public Class frmServiceController
                         End If
                     End If
                 End With
+                End Using
             Catch ex As Exception
                 If Not boolQuiet Then
                     Dim cls As New BradaTo_Common.clsException(ex, True, True, ToString)
@@ -257,7 +259,7 @@ Public Class frmServiceController
                 ''************************************************************
                 Dim cls As New BradaTo_Common.clsLanguage
 
-                Dim objSvcnt As New System.ServiceProcess.ServiceController
+                Using objSvcnt As New System.ServiceProcess.ServiceController
                 With objSvcnt
                     ' The machine name "." stands for the local computer.
                     .MachineName = "."
@@ -277,6 +279,7 @@ Public Class frmServiceController
                         End If
                     End If
                 End With
+                End Using
             Catch ex As Exception
                 If Not boolQuiet Then
                     Dim cls As New BradaTo_Common.clsException(ex, True, True, ToString)

@@ -18,6 +18,7 @@ Namespace Global.System.ServiceProcess
     End Enum
 
     Public Class ServiceController
+        Implements IDisposable
         Public Property MachineName As String = "."
         Public Property ServiceName As String = ""
 
@@ -71,6 +72,9 @@ Namespace Global.System.ServiceProcess
                 If Date.Now > dtEnd Then Throw New TimeoutException("Time out has expired and the operation has not been completed.")
                 Threading.Thread.Sleep(200)
             Loop
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
