@@ -140,12 +140,12 @@ Public Class clsLanguage
                         tt.SetToolTip(ctlControl, strToolTip)
                     End If
                     strFontSize = ControlText(colSection, ctlControl.Name & ".FontSize")
-                    ' The size is converted with the current culture. A value that does not
+                    ' The size is parsed with the invariant number format. A value that does not
                     ' convert throws and is reported, while the caption and tooltip already set
                     ' stay applied.
                     If strFontSize <> "" Then
                         With ctlControl.Font
-                            ctlControl.Font = New Font(.Name, CType(strFontSize, Single), .Style)
+                            ctlControl.Font = New Font(.Name, Single.Parse(strFontSize, Globalization.CultureInfo.InvariantCulture), .Style)
                         End With
                     End If
                 Case 2  'Language for TabControl
@@ -175,9 +175,9 @@ Public Class clsLanguage
                     Dim i As Integer
                     Dim tstrp As ToolStrip = ctlControl
                     For i = 0 To tstrp.Items.Count - 1
-                        ' Every item's tooltip is assigned, so an item with no key gets an empty
-                        ' tooltip.
-                        tstrp.Items(i).ToolTipText = ControlText(colSection, tstrp.Items(i).Name & ".ToolTipText")
+                        ' An item with no key keeps its tooltip.
+                        strTmp = ControlText(colSection, tstrp.Items(i).Name & ".ToolTipText")
+                        If strTmp <> "" Then tstrp.Items(i).ToolTipText = strTmp
                     Next
                 Case 6  'Language for DataGridViews
                     Dim intCol As Integer

@@ -130,12 +130,12 @@ Public Class clsLanguage
                         Dim tooltip1 As New ToolTip()
                         tooltip1.SetToolTip(ctlControl, strToolTipText)
                     End If
-                    ' CSng parses with the current culture's number format. A value it can't parse
+                    ' The size is parsed with the invariant number format. A value it can't parse
                     ' throws, and the caption and tooltip already set stay.
                     strCaption = ControlText(colSection, ctlControl.Name & ".FontSize")
                     If strCaption <> "" Then
                         Dim cntrlFont As Font = ctlControl.Font
-                        ctlControl.Font = New Font(cntrlFont.Name, CSng(strCaption), cntrlFont.Style)
+                        ctlControl.Font = New Font(cntrlFont.Name, Single.Parse(strCaption, Globalization.CultureInfo.InvariantCulture), cntrlFont.Style)
                     End If
 
                 Case 2
@@ -158,9 +158,10 @@ Public Class clsLanguage
                 Case 5
                     Dim tTemp As ToolStrip = ctlControl
                     For i As Integer = 0 To tTemp.Items.Count - 1
-                        ' Tooltips are keyed by item name alone and set even when the key is
-                        ' missing, which gives an empty tooltip.
-                        tTemp.Items(i).ToolTipText = ControlText(colSection, tTemp.Items(i).Name & ".ToolTipText")
+                        ' Tooltips are keyed by item name alone and left as they are when the key
+                        ' is missing.
+                        strToolTipText = ControlText(colSection, tTemp.Items(i).Name & ".ToolTipText")
+                        If strToolTipText <> "" Then tTemp.Items(i).ToolTipText = strToolTipText
                     Next
 
                 Case 6
@@ -190,9 +191,10 @@ Public Class clsLanguage
                 ' Every top-level item must be a ToolStripMenuItem. Any other type throws here and
                 ' leaves the rest of the strip untranslated.
                 tMain = mStrip.Items(iMain)
-                ' Top-level text is set even when the key is missing. Only two levels below the
+                ' Top-level text is kept when the key is missing. Only two levels below the
                 ' top are translated.
-                tMain.Text = ControlText(colSection, tMain.Name & ".Caption")
+                Dim strMain As String = ControlText(colSection, tMain.Name & ".Caption")
+                If strMain <> "" Then tMain.Text = strMain
                 For iSub1 As Integer = 0 To tMain.DropDownItems.Count - 1
                     Dim strTemp As String = ControlText(colSection, tMain.DropDownItems(iSub1).Name & ".Caption")
                     If strTemp <> "" Then tMain.DropDownItems(iSub1).Text = strTemp
@@ -300,8 +302,8 @@ Public Class clsLanguage
     End Function
 
     ''' <summary>
-    ''' strKey is ByRef through every public wrapper, so the caller's variable comes back as the
-    ''' full key. For example, "Save" becomes "MsgBox.Save.Msg".
+    ''' strKey is ByRef through every public wrapper, but the full key is built locally and the
+    ''' caller's variable is left as passed. For example, "Save" is read as "MsgBox.Save.Msg".
     ''' </summary>
     Private Function GetMsgString(ByRef intMode As Short, ByRef strSection As String, ByRef strKey As String, ByRef strDefault As String) As String
         Try
@@ -311,14 +313,14 @@ Public Class clsLanguage
             If strFile <> "" Then
                 Dim strTemp As String
                 If intMode = 0 Then
-                    strKey = "MsgBox." & strKey & ".Msg"
-                    strTemp = objINI.ReadINI(strFile, strSection, strKey, strDefault)
+                    Dim strFullKey As String = "MsgBox." & strKey & ".Msg"
+                    strTemp = objINI.ReadINI(strFile, strSection, strFullKey, strDefault)
                     ' The <PATH> placeholder is only expanded in message text, not in titles.
                     strTemp = Replace(strTemp, "<PATH>", pstrAppPath)
                     strTemp = objMisc.SingleLine_to_MultiLine(strTemp, "")
                 Else
-                    strKey = "MsgBox." & strKey & ".Tit"
-                    strTemp = objINI.ReadINI(strFile, strSection, strKey, strDefault)
+                    Dim strFullKey As String = "MsgBox." & strKey & ".Tit"
+                    strTemp = objINI.ReadINI(strFile, strSection, strFullKey, strDefault)
                     ' An empty title falls back to pstrAppTitle. Without a language file,
                     ' strDefault is returned as is.
                     If strTemp = "" Then strTemp = pstrAppTitle
