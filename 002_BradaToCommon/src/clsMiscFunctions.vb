@@ -133,8 +133,8 @@ Public Class clsMiscFunctions
         End Try
     End Function
     ''' <summary>
-    ''' Any existing file is deleted before downloading. A failed download therefore leaves no file
-    ''' at strFilePath.
+    ''' The download goes to a new name first, and any existing file is replaced only once that
+    ''' download has succeeded.
     ''' </summary>
     Public Function WebDownloadToFile(ByVal strURL As String, ByVal strFilePath As String) As Integer
         'Download ftp file to hard drive, return value
@@ -144,15 +144,14 @@ Public Class clsMiscFunctions
         'Make sure directory is present
         If CheckDir(strFilePath) = True Then
             Try
-                If My.Computer.FileSystem.FileExists(strFilePath) = True Then
-                    'File exists
-                    My.Computer.FileSystem.DeleteFile(strFilePath)
-                End If
-
-                ' When pboolUseInet is False, the function returns 1 after the old file has
-                ' already been deleted.
                 If pboolUseInet = True Then
-                    My.Computer.Network.DownloadFile(strURL, strFilePath)
+                    Dim strTempPath As String = GetPath(strFilePath) & IO.Path.GetRandomFileName()
+                    My.Computer.Network.DownloadFile(strURL, strTempPath)
+                    If My.Computer.FileSystem.FileExists(strFilePath) = True Then
+                        'File exists
+                        My.Computer.FileSystem.DeleteFile(strFilePath)
+                    End If
+                    My.Computer.FileSystem.MoveFile(strTempPath, strFilePath)
                     'Download success!
                     Return 0
                 End If

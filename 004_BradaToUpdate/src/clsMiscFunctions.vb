@@ -96,13 +96,15 @@ Public Class clsMiscFunctions
     '//2 = Path check failed
     If CheckDir(strFilePath, True, True) Then
       Try
-        ' DownloadFile does not overwrite an existing file, so it is removed first. This runs
-        ' before the permission check, so the file is removed even when 1 is returned.
-        If My.Computer.FileSystem.FileExists(strFilePath) Then
-          My.Computer.FileSystem.DeleteFile(strFilePath, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
-        End If
+        ' DownloadFile does not overwrite an existing file, so the download goes to a new name
+        ' first, and the existing file is removed only once that download has succeeded.
         If pboolUseInet Then
-          My.Computer.Network.DownloadFile(strURL, strFilePath)
+          Dim strTempPath As String = GetPath(strFilePath) & IO.Path.GetRandomFileName()
+          My.Computer.Network.DownloadFile(strURL, strTempPath)
+          If My.Computer.FileSystem.FileExists(strFilePath) Then
+            My.Computer.FileSystem.DeleteFile(strFilePath, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+          End If
+          My.Computer.FileSystem.MoveFile(strTempPath, strFilePath)
           Return 0
         End If
         Return 1
