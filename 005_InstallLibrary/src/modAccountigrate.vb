@@ -41,15 +41,20 @@ Module modAccountigrate
         End Try
     End Sub
     ''' <summary>
-    ''' Append mode, so each run adds these three lines again. The last line has no trailing line
-    ''' break.
+    ''' Append mode, but the three lines are added only when they are not already present. A line
+    ''' break is placed before them when the file does not end with one, and after the last line.
     ''' </summary>
     Public Sub QODBC_IniSettings()
         Try
             'Set the ini location.
             Dim strIniLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\QODBC Driver for QuickBooks\odbcinst.ini"
             'Write the file.
-            My.Computer.FileSystem.WriteAllText(strIniLocation, "VerboseOptimizerPanel=Yes" & vbCrLf & "ShowICON = No" & vbCrLf & "ShowICONWarnings=No", True)
+            Dim strExisting As String = ""
+            If My.Computer.FileSystem.FileExists(strIniLocation) Then strExisting = My.Computer.FileSystem.ReadAllText(strIniLocation)
+            If Not strExisting.Contains("VerboseOptimizerPanel=Yes") Then
+                Dim strPrefix As String = If(strExisting.Length > 0 AndAlso Not strExisting.EndsWith(vbLf), vbCrLf, "")
+                My.Computer.FileSystem.WriteAllText(strIniLocation, strPrefix & "VerboseOptimizerPanel=Yes" & vbCrLf & "ShowICON = No" & vbCrLf & "ShowICONWarnings=No" & vbCrLf, True)
+            End If
         Catch ex As Exception
         End Try
     End Sub
