@@ -73,7 +73,7 @@ Module modReportConnect
 
                     ' Check the subreports
                     For i = 0 To crReport.Subreports.Count - 1
-                        For Each crTable In crReport.Database.Tables
+                        For Each crTable In crReport.Subreports(i).Database.Tables
                             If Table_Connect_Sched(crTable, dtReports, strServer, strDatabase, strUserName, strUserPass) = False Then intErrorCount += 1
                             ' A set cancel flag ends the check at once with False, whatever
                             ' the error count is.
