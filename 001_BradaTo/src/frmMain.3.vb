@@ -295,8 +295,8 @@ Partial Friend Class frmMain
     Try
 
       'This will rename the update file and remove the original
-      If My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe.tmp") And My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe") = True Then
-        My.Computer.FileSystem.DeleteFile(pstrAppPath & "\BradaTo_Update.exe")
+      If My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe.tmp") Then
+        If My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe") Then My.Computer.FileSystem.DeleteFile(pstrAppPath & "\BradaTo_Update.exe")
 
         My.Computer.FileSystem.MoveFile(pstrAppPath & "\BradaTo_Update.exe.tmp", pstrAppPath & "\BradaTo_Update.exe")
 

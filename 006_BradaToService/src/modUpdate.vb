@@ -63,10 +63,10 @@ Module modUpdate
         ' Renames new BradaTo_Update.exe if already downloaded
         ' and deletes Update.dat if it exists
         Try
-            If My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe.tmp") And My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe") Then
+            If My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe.tmp") Then
                 ' The delete comes first because MoveFile without overwrite throws when the
                 ' target already exists.
-                My.Computer.FileSystem.DeleteFile(pstrAppPath & "\BradaTo_Update.exe")
+                If My.Computer.FileSystem.FileExists(pstrAppPath & "\BradaTo_Update.exe") Then My.Computer.FileSystem.DeleteFile(pstrAppPath & "\BradaTo_Update.exe")
                 My.Computer.FileSystem.MoveFile(pstrAppPath & "\BradaTo_Update.exe.tmp", pstrAppPath & "\BradaTo_Update.exe")
             End If
 
