@@ -70,6 +70,11 @@ Public Class Issue2Tests
         Assert.NotEqual("Total: 42", File.ReadAllText(strData & "/plain.txtev"))
         Assert.True(enc.Decrypt_File(strData & "\plain.txtev", strData & "\back.txt", "k1"))
         Assert.Equal("Total: 42", File.ReadAllText(strData & "/back.txt"))
+        ' A key longer than eight characters, and text beyond ASCII, come back too.
+        Assert.True(enc.Encrypt_File(strData & "\plain.txt", strData & "\long.txtev", "quarterly-sales"))
+        Assert.True(enc.Decrypt_File(strData & "\long.txtev", strData & "\long.txt", "quarterly-sales"))
+        Assert.Equal("Total: 42", File.ReadAllText(strData & "/long.txt"))
+        Assert.Equal("Müller", enc.Decrypt_String(enc.Encrypt_String("Müller", "abc"), "abc"))
     End Sub
 
     Private Shared Function NextRun(ByVal intUnit As Integer, ByVal intIncrement As Integer, ByVal dtStart As Date, ByVal intMinPastHr As Integer, Optional ByVal boolOnlyMonday As Boolean = False) As Date

@@ -155,6 +155,15 @@ Public Class Issue4Tests
         ' Closing the viewer keeps its values as the report's last and stored parameters.
         Assert.Equal(1, TestEnv.Query("SELECT * FROM tblLastParameters WHERE ReportPath=N'Sample_Parameters.rpt' AND ParamName=N'Customer' AND ParamValue=N'Initech'").Rows.Count)
         Assert.Equal(1, TestEnv.Query("SELECT * FROM tblStoredParameters WHERE ParamName=N'Customer' AND ParamValue=N'Initech'").Rows.Count)
+
+        ' An optional parameter left empty doesn't keep the prompt open.
+        File.WriteAllText(Path.Combine(strData, "Notes.rpt"), "Title=Notes" & vbLf & "Parameter=Customer|String|Discrete|Customer|ACME" & vbLf & "Parameter=Note|String|Discrete|Note||Optional" & vbLf)
+        Using drv As New DialogDriver
+            drv.Expect("frmParamPrompt", Sub(f) AnswerParamPrompt(f, "ACME"))
+            Run(Path.Combine(strData, "Notes.rpt"))
+            Assert.Contains("Customer: ACME", ViewerText(Viewer()))
+            drv.Verify()
+        End Using
     End Sub
 
     <Fact>
@@ -286,6 +295,10 @@ Public Class Issue4Tests
         Assert.Contains("""Parameter"",""Customer"",""Smith, Jones""", strCsv)
         Assert.Contains("""Parameter"",""MinAmount"",""" & Now.Year & """", strCsv)
         Assert.Contains("""Parameter"",""Period"",""2024-03-01 to 2024-03-31""", strCsv)
+
+        ' With the default separator a comma in a value ends it, and the arguments after it still count.
+        Run("CMD R=" & strData & "/Sample_Parameters.rpt,M=E,E=1,P[Customer]=Smith, Jones,F=" & strData & "/c.csv,P[MinAmount]=1,P[Period]=[2024-01-01][2024-12-31]")
+        Assert.Contains("""Parameter"",""Customer"",""Smith""", File.ReadAllText(Path.Combine(strData, "c.csv")))
     End Sub
 
     <Fact>

@@ -159,6 +159,9 @@ Public Class Issue5Tests
         Dim strData As String = modGlobalSettings.pstrDataPath
         Dim dtNow As Date = Now
         Dim dtDue As Date = New Date(dtNow.Year, dtNow.Month, dtNow.Day, dtNow.Hour, dtNow.Minute, 0).AddMinutes(-5)
+        ' A schedule whose next run can't be worked out fails alone, before the ones after it
+        AddSchedule("NoStart", OrdersReport(strData), strData & "/out/nostart.csv", dtDue)
+        TestEnv.Sql("UPDATE tblSchedule SET StartTime=NULL WHERE SchedName=N'NoStart'")
         AddSchedule("Due", OrdersReport(strData), strData & "/out/due.csv", dtDue)
         AddSchedule("Later", OrdersReport(strData), strData & "/out/later.csv", dtDue.AddDays(1))
         AddSchedule("Broken", strData & "/Missing.rpt", strData & "/out/broken.csv", dtDue)
@@ -185,6 +188,7 @@ Public Class Issue5Tests
         Assert.Equal(dtDue, CDate(drBroken("NextRun")))
         Assert.Equal(1, CInt(drBroken("ErrCnt")))
         Assert.NotEqual("Success", drBroken("LastResult").ToString)
+        Assert.True(CInt(ScheduleRow("NoStart")("ErrCnt")) > 0)
         ' Both runs are in the report log, as scheduled runs
         Dim dtLog As DataTable = TestEnv.Query("SELECT ReportName,ResultText,Scheduler FROM tblReportLog ORDER BY ID")
         Assert.Equal({"Due (Orders.rpt)", "Broken (Missing.rpt)"}, dtLog.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).Take(2).ToArray)

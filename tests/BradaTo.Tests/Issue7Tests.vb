@@ -140,6 +140,17 @@ Public Class Issue7Tests
         Assert.Contains("Starting schedule 'Failing'", strLog)
         Assert.DoesNotContain("Starting schedule 'NotDue'", strLog)
         Assert.Contains("RESULT: Can't find report file", strLog)
+
+        ' A schedule whose next run can't be worked out fails alone, and a subreport's table
+        ' logs on from tblServerInfo.
+        File.WriteAllText(strData & "\Lines.rpt", "Title=Lines" & vbLf & "Table=Orders" & vbLf & "Subreport=Lines" & vbLf & "Table=Lines|127.0.0.1|SalesDB|report_user|Secret1" & vbLf)
+        TestEnv.Sql("INSERT INTO tblServerInfo (ServerName,DatabaseName,UserID,UserPass,SchedID) VALUES (N'127.0.0.1',N'SalesDB',N'report_user',N'Secret1',0)")
+        AddSchedule("NoStart", 2, 0, dtDue, strRpt, strData & "\out\nostart.csv", True, 0)
+        TestEnv.Sql("UPDATE tblSchedule SET StartTime=NULL WHERE SchedName=N'NoStart'")
+        AddSchedule("Subreport", 2, 0, dtDue, strData & "\Lines.rpt", strData & "\out\lines.csv", True, 0)
+        BradaTo_Service.modService.CheckSchedules()
+        Assert.Equal(1, CInt(Row("NoStart")("ErrCnt")))
+        Assert.Equal("Success", Row("Subreport")("LastResult").ToString)
     End Sub
 
     <Fact>

@@ -328,7 +328,14 @@ Public Class Issue9to17Tests
         ' Opened for one schedule's runs, as the scheduler's View Log menu opens it.
         frm = Open(New frmReportLog With {.pstrReportFile = "Nightly (Stock)"})
         Assert.Equal("Nightly (Stock)", Shown(frm.grdReportLog, "clmReportName"))
+        ' Deleting what it shows leaves the other reports' runs.
+        Using drv As New DialogDriver
+            drv.Expect("MessageBoxForm", AddressOf Yes)
+            frm.mnuDeleteFiltered.PerformClick()
+            drv.Verify()
+        End Using
         frm.Close()
+        Assert.Equal("Sales.rpt|ann", Rows("SELECT ReportName,WinUser FROM tblReportLog ORDER BY ID"))
     End Sub
 #End Region
 
