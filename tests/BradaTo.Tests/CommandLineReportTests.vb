@@ -9,7 +9,7 @@ Imports Xunit
 ''' viewer; CMD runs in each mode; stored schedules (M=S); .clo files and the Command Wizard; the
 ''' export options dialog on a manual export. Dialogs are answered by a DialogDriver.
 ''' </summary>
-Public Class Issue4Tests
+Public Class CommandLineReportTests
     Implements IDisposable
 
 #Region "Helpers"

@@ -8,7 +8,7 @@ Imports Xunit
 ''' BradaTo_Common on a Report.sdf built from the shipped schema: the database layer and the run
 ''' lists, settings files, encryption, next run times, saved parameters and variables.
 ''' </summary>
-Public Class Issue2Tests
+Public Class CommonLibraryTests
 
     Private Shared Sub AddSchedule(ByVal strName As String, ByVal intType As Integer, ByVal dtNextRun As Date, ByVal boolEnabled As Boolean, ByVal intErrCnt As Integer, ByVal strMailType As String)
         TestEnv.Sql("INSERT INTO tblSchedule (SchedName,SchedTypeID,SchedUnitID,SchedIncrement,ExportFormatID,StartDate,StartTime,NextRun,Enabled,ErrCnt,Email_Type) VALUES (N'" & strName & "'," & intType & ",2,1,0,GETDATE(),GETDATE(),'" & New clsDate().DateToSqlCeString(dtNextRun) & "'," & If(boolEnabled, 1, 0) & "," & intErrCnt & ",N'" & strMailType & "')")

@@ -6,7 +6,7 @@ Imports Xunit
 ''' The scheduler service (BradaTo_Service.exe): CheckSchedules on a data folder of its own, and
 ''' one start and stop of the service through its own class.
 ''' </summary>
-Public Class Issue7Tests
+Public Class SchedulerServiceTests
 
     ' A Report.sdf made from the schema script with the sqlite3 client
     Private Sub MakeDatabase(ByVal strFile As String)
@@ -22,7 +22,7 @@ Public Class Issue7Tests
     ' A new data folder with its own Report.sdf; the service's globals, and through clsGlobal
     ' those of BradaTo_Common, point at it as the service's GetGlobalSettings sets them.
     Private Function NewServiceData() As String
-        Dim strData As String = Path.Combine(Path.GetTempPath(), "bradato_i7_" & Guid.NewGuid.ToString("N"))
+        Dim strData As String = Path.Combine(Path.GetTempPath(), "bradato_service_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(strData)
         MakeDatabase(strData & "/Report.sdf")
         BradaTo_Service.modGlobalSettings.pstrAppPath = strData

@@ -8,11 +8,11 @@ Imports Xunit
 ''' main window hidden in the tray when schedules exist, and restoring it fills both tabs; Cancel at
 ''' the first start ends it.
 ''' </summary>
-Public Class Issue3Tests
+Public Class ProgramStartTests
 
     <Fact>
     Public Sub CommandLineRunEndsTheProgramWhenItsExportIsWritten()
-        Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_i3_" & Guid.NewGuid.ToString("N"))
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_start_" & Guid.NewGuid.ToString("N"))
         CopyProgramFolder(strApp)
         Dim strOut As String = Path.Combine(strApp, "out.csv")
         Dim psi As New ProcessStartInfo("mono", "BradaTo.exe ""CMD R=" & TestEnv.Sample("Sample_Parameters.rpt") & ",M=E,E=1,SM=0,F=" & strOut & ",P[Customer]=Globex,P[MinAmount]=5,P[Period]=[2024-01-01][2024-02-01]""") With {.UseShellExecute = False, .WorkingDirectory = strApp}
@@ -63,7 +63,7 @@ Public Class Issue3Tests
     Public Sub FirstStartAsksForTheRegistrationChoiceAndCancellingEndsTheProgram()
         TestEnv.NewDataFolder()
         AddSchedule("Nightly", TestEnv.Sample("Sample_Parameters.rpt"), Path.Combine(modGlobalSettings.pstrDataPath, "n.csv"), Now.AddDays(1))
-        Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_i3_" & Guid.NewGuid.ToString("N"))
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "bradato_start_" & Guid.NewGuid.ToString("N"))
         CopyProgramFolder(strApp)
         My.Computer.FileSystem.CopyDirectory(Path.Combine(AppPath, "Language"), Path.Combine(strApp, "Language"))
         File.Copy(Path.Combine(modGlobalSettings.pstrDataPath, "Report.sdf"), Path.Combine(strApp, "Report.sdf"), True)

@@ -8,7 +8,7 @@ Imports Xunit
 ''' and restore, .evs export and import, the schedule list as CSV, the options, registration and
 ''' the window's own settings. Modal dialogs are answered by a DialogDriver.
 ''' </summary>
-Public Class Issue5Tests
+Public Class MainWindowScheduleTests
     Inherits MainWindowTestBase
 
 #Region "Schedule editor"

@@ -10,7 +10,7 @@ Imports Xunit
 ''' set-up (17). Each is worked through its own controls and handlers; modal dialogs are answered
 ''' by a DialogDriver.
 ''' </summary>
-Public Class Issue9to17Tests
+Public Class ToolsMenuFormsTests
     Implements IDisposable
 
 #Region "Helpers"

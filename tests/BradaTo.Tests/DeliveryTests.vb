@@ -11,7 +11,7 @@ Imports Xunit
 ''' http:// targets through the upload, each on its own stand-in server (stubs/servers) started here
 ''' on a free port of 127.0.0.1; the Bcc of the mail form; the notepad stand-in of stubs/bin.
 ''' </summary>
-Public Class Issue6Tests
+Public Class DeliveryTests
     Implements IDisposable
 
 #Region "Helpers"

@@ -5,11 +5,11 @@ Imports Xunit
 ''' ServiceController.exe, BradaTo_Update.exe and the installer library, each run as its own
 ''' process on a copy of the program folder, with SystemRoot at a copy of the InstallUtil stand-in.
 ''' </summary>
-Public Class Issue8Tests
+Public Class ControllerUpdaterInstallerTests
 
     ' A program folder (binaries and the blank database as Report.sdf, so data stays there) and a
     ' SystemRoot; both are deleted by Done.
-    Private ReadOnly App As String = Path.Combine(Path.GetTempPath(), "bradato_i8_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly App As String = Path.Combine(Path.GetTempPath(), "bradato_programs_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly SysRoot As String = App & "_sysroot"
 
     Public Sub New()
