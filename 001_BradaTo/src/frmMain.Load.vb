@@ -211,7 +211,6 @@ Partial Friend Class frmMain
 
         trReportList.Visible = True
       Else
-        '17031 - Switch to Treeview by default
         grdRecent.Visible = True
 
         trReportList.Visible = False
