@@ -873,7 +873,7 @@ Public Class clsReport
     End Sub
     Private Sub Run_Report_Sched()
         Cursor.Current = Cursors.WaitCursor
-        Dim boolEmailSend As Integer
+        Dim intMailResult As Integer
         Dim strParamNum As String = ""
         Dim strParamVal As String = ""
         Dim strFileExt As String = ""
@@ -1075,7 +1075,7 @@ Public Class clsReport
                                         End If
                                         .ShowErrorMessages = False
                                         .SendMail()
-                                        boolEmailSend = .Result
+                                        intMailResult = .Result
                                     End With
 
                                     If boolDeleteExportedFile Then
@@ -1115,7 +1115,7 @@ Public Class clsReport
 
                     'If the email was sent (or shouldn't have been sent, set code 0 (success)
                     If intResult = 0 Then
-                        If boolEmailSend = 0 Then
+                        If intMailResult = 0 Then
                             intResult = 0
                         Else
                             intResult = 4

@@ -412,19 +412,19 @@ Friend Class frmEmailList
     ''' the list picker are disabled. The two groups are always opposite.
     ''' </summary>
     Private Sub ToggleMode(ByRef boolEdit As Boolean)
-        Dim bEdit As Boolean = False
+        Dim boolViewMode As Boolean = False
         If boolEdit = False Then
-            bEdit = True
+            boolViewMode = True
         End If
-        cmdNew.Enabled = bEdit
-        cmdNew.Visible = bEdit
+        cmdNew.Enabled = boolViewMode
+        cmdNew.Visible = boolViewMode
         cmdSave.Enabled = boolEdit
         cmdSave.Visible = boolEdit
-        cmdEdit.Enabled = bEdit
-        cmdEdit.Visible = bEdit
+        cmdEdit.Enabled = boolViewMode
+        cmdEdit.Visible = boolViewMode
         cmdCancel.Enabled = boolEdit
         cmdCancel.Visible = boolEdit
-        lstEmailList.Enabled = bEdit
+        lstEmailList.Enabled = boolViewMode
         optDatabase.Enabled = boolEdit
         optFile.Enabled = boolEdit
         cmdBrowse.Enabled = boolEdit

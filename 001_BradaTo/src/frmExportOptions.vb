@@ -818,18 +818,18 @@ Friend Class frmExportOptions
 		Try
 			Select Case expFormatType
 				Case ExportFormatType.PortableDocFormat
-					Dim clsReport As New PdfFormatOptions
-					With clsReport
+					Dim objFormatOptions As New PdfFormatOptions
+					With objFormatOptions
 						.CreateBookmarksFromGroupTree = CBool(chkPDF_CreateBookmarks.CheckState)
 						.UsePageRange = CBool(optPageRangeSelect.Checked)
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.HTML40
-					Dim clsReport As New HTMLFormatOptions
-					With clsReport
+					Dim objFormatOptions As New HTMLFormatOptions
+					With objFormatOptions
 						' The HTML folder and file name come from the disk destination, so
 						' ExportDestinationOptions must already hold a DiskFileDestinationOptions
 						' with its file name set.
@@ -843,41 +843,41 @@ Friend Class frmExportOptions
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.WordForWindows
-					Dim clsReport As New PdfRtfWordFormatOptions
-					With clsReport
+					Dim objFormatOptions As New PdfRtfWordFormatOptions
+					With objFormatOptions
 						.UsePageRange = CBool(optPageRangeSelect.Checked)
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				' RichText uses the shared PDF, RTF and Word options, which carry only the page
 				' range.
 				Case ExportFormatType.RichText
-					Dim clsReport As New PdfRtfWordFormatOptions
-					With clsReport
+					Dim objFormatOptions As New PdfRtfWordFormatOptions
+					With objFormatOptions
 						.UsePageRange = CBool(optPageRangeSelect.Checked)
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.EditableRTF
-					Dim clsReport As New EditableRTFExportFormatOptions
-					With clsReport
+					Dim objFormatOptions As New EditableRTFExportFormatOptions
+					With objFormatOptions
 						.UsePageRange = CBool(optPageRangeSelect.Checked)
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 						.InsertPageBreaks = CBool(chkRtfInsertPageBreaks.CheckState)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.CharacterSeparatedValues
-					Dim clsReport As New CharacterSeparatedValuesFormatOptions
-					With clsReport
+					Dim objFormatOptions As New CharacterSeparatedValuesFormatOptions
+					With objFormatOptions
 						.Delimiter = txtStringDelimiter.Text
 						.SeparatorText = txtFieldDelimiter.Text
 						.ExportMode = CrystalDecisions.Shared.CsvExportMode.Standard
@@ -900,11 +900,11 @@ Friend Class frmExportOptions
 								.ReportSectionsOption = CrystalDecisions.Shared.CsvExportSectionsOption.DoNotExport
 						End Select
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.Excel
-					Dim clsReport As New ExcelFormatOptions
-					With clsReport
+					Dim objFormatOptions As New ExcelFormatOptions
+					With objFormatOptions
 						' Index order must match the Exp_ExcelHeaderFooter section.
 						Select Case cboExcelHeaderFooter.SelectedIndex
 							Case 0
@@ -945,12 +945,12 @@ Friend Class frmExportOptions
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.ExcelRecord
 					' Data-only Excel takes no page range, matching the hidden page range frame.
-					Dim clsReport As New ExcelDataOnlyFormatOptions
-					With clsReport
+					Dim objFormatOptions As New ExcelDataOnlyFormatOptions
+					With objFormatOptions
 						Select Case cboExcelAreaType.SelectedIndex
 							Case 0
 								.ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.Detail
@@ -980,22 +980,22 @@ Friend Class frmExportOptions
 						.SimplifyPageHeaders = CBool(chkExcelDataSimplifyPageHeaders.CheckState)
 						.UseWorksheetFunctionsForSummaries = CBool(chkExcelDataUseWorksheetFunctionsForSummaries.CheckState)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case ExportFormatType.Text
-					Dim clsReport As New TextFormatOptions
-					With clsReport
+					Dim objFormatOptions As New TextFormatOptions
+					With objFormatOptions
 						.CharactersPerInch = CInt(txtCharPerIn.Text)
 						.LinesPerPage = CInt(txtLinesPerPage.Text)
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				' No XML options are set; the object only carries the format.
 				Case ExportFormatType.Xml
-					Dim clsReport As New XmlExportFormatOptions
-					With clsReport
+					Dim objFormatOptions As New XmlExportFormatOptions
+					With objFormatOptions
 					End With
-					SetReportFormatOptions = clsReport
+					SetReportFormatOptions = objFormatOptions
 					
 				Case Else
 					SetReportFormatOptions = Nothing

@@ -252,7 +252,7 @@ Partial Class frmMain
         End If
     End Sub
 
-	Private Sub sstMainTab_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tabMain.SelectedIndexChanged
+	Private Sub tabMain_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tabMain.SelectedIndexChanged
 		' The Static value survives between calls and is only updated at the end, so intLastTab
 		' receives the tab that was selected before this change, not the new one.
 		Static objPrevIndex As Integer = tabMain.SelectedIndex
@@ -281,14 +281,14 @@ Partial Class frmMain
 	''' <summary>
 	''' boolLock True is view mode: the fields are read-only with a ButtonFace background, and Edit,
 	''' New, Copy, Delete and Run Now are shown. False is edit mode: the fields become editable with
-	''' a Window background, and only Save and Cancel are shown. boolDisabled is always the opposite
+	''' a Window background, and only Save and Cancel are shown. boolEditable is always the opposite
 	''' of boolLock.
 	''' </summary>
 	Private Sub Toggle_Sched_Items(ByRef boolLock As Boolean)
 
 		Try
 
-			Dim boolDisabled As Boolean
+			Dim boolEditable As Boolean
 			Dim clsColor As Color
 
 			' The control box, the main menus and the schedule list are turned off while editing,
@@ -297,10 +297,10 @@ Partial Class frmMain
 			Me.ControlBox = boolLock
 
 			If boolLock = True Then
-				boolDisabled = False
+				boolEditable = False
 				clsColor = SystemColors.ButtonFace
 			Else
-				boolDisabled = True
+				boolEditable = True
 				clsColor = SystemColors.Window
 			End If
 
@@ -310,18 +310,18 @@ Partial Class frmMain
 			Me.mnuHelp.Enabled = boolLock
 
 			'Export Options Button:
-			Toggle_Export_Options_Button(boolDisabled)
+			Toggle_Export_Options_Button(boolEditable)
 
 			'Report Control :
 			Me.tsbSched_Edit.Visible = boolLock
-			Me.tsbSched_Save.Visible = boolDisabled
-			Me.tsbSched_Cancel.Visible = boolDisabled
+			Me.tsbSched_Save.Visible = boolEditable
+			Me.tsbSched_Cancel.Visible = boolEditable
 			Me.tsbSched_New.Visible = boolLock
 			Me.tsbSched_Copy.Visible = boolLock
 			Me.tsbSched_Delete.Visible = boolLock
 			Me.tsbSched_RunNow.Visible = boolLock
 
-			Me.cmdSched_Advanced.Enabled = boolDisabled
+			Me.cmdSched_Advanced.Enabled = boolEditable
 
 			'Frame - Scheduled Reports
 			Me.lstSchedReports.Enabled = boolLock
@@ -332,83 +332,83 @@ Partial Class frmMain
 			Me.txtSchedPassword.ReadOnly = boolLock
 			Me.txtSchedPassword.BackColor = clsColor
 			Me.grdReportParams.BackColor = clsColor
-			Me.chkSched_Enabled.Enabled = boolDisabled
-			Me.cmdSched_ReportFile.Visible = boolDisabled
+			Me.chkSched_Enabled.Enabled = boolEditable
+			Me.cmdSched_ReportFile.Visible = boolEditable
 			Me.txtSched_SchedName.ReadOnly = boolLock
 			Me.txtSched_SchedName.BackColor = clsColor
 
-			Me.cboSched_Type.Enabled = boolDisabled
+			Me.cboSched_Type.Enabled = boolEditable
 			Me.cboSched_Type.BackColor = clsColor
 
 			Me.txtSched_ReportFile.BackColor = clsColor
 			Me.txtSched_ReportFile.ReadOnly = boolLock
 			Me.txtSched_ExportFile.ReadOnly = boolLock
 
-			Me.cboSched_SchedUnit.Enabled = boolDisabled
+			Me.cboSched_SchedUnit.Enabled = boolEditable
 			Me.cboSched_SchedUnit.BackColor = clsColor
 
 			Me.txtSched_SchedIncrement.ReadOnly = boolLock
 			Me.txtSched_SchedIncrement.BackColor = clsColor
 
-			Me.dtSched_StartTime.Enabled = boolDisabled
+			Me.dtSched_StartTime.Enabled = boolEditable
 			Me.dtSched_StartTime.CalendarMonthBackground = clsColor
-			Me.dtSched_StartDate.Enabled = boolDisabled
+			Me.dtSched_StartDate.Enabled = boolEditable
 			Me.dtSched_StartDate.CalendarMonthBackground = clsColor
 
-			Me.chkSched_Sun.Enabled = boolDisabled
-			Me.chkSched_Mon.Enabled = boolDisabled
-			Me.chkSched_Tue.Enabled = boolDisabled
-			Me.chkSched_Wed.Enabled = boolDisabled
-			Me.chkSched_Thu.Enabled = boolDisabled
-			Me.chkSched_Fri.Enabled = boolDisabled
-			Me.chkSched_Sat.Enabled = boolDisabled
+			Me.chkSched_Sun.Enabled = boolEditable
+			Me.chkSched_Mon.Enabled = boolEditable
+			Me.chkSched_Tue.Enabled = boolEditable
+			Me.chkSched_Wed.Enabled = boolEditable
+			Me.chkSched_Thu.Enabled = boolEditable
+			Me.chkSched_Fri.Enabled = boolEditable
+			Me.chkSched_Sat.Enabled = boolEditable
 			Me.txtSched_SchedMinPastHr.ReadOnly = boolLock
 			Me.txtSched_SchedMinPastHr.BackColor = clsColor
 
-			Me.cboSched_ExportFormat.Enabled = boolDisabled
+			Me.cboSched_ExportFormat.Enabled = boolEditable
 			Me.cboSched_ExportFormat.BackColor = clsColor
 			Me.txtSched_ExportFile.BackColor = clsColor
 
 
-			Me.chkSched_Print.Enabled = boolDisabled
-			Me.chkSched_Email_File.Enabled = boolDisabled
+			Me.chkSched_Print.Enabled = boolEditable
+			Me.chkSched_Email_File.Enabled = boolEditable
 			Me.txtSched_PrintCopies.ReadOnly = boolLock
 			Me.txtSched_PrintCopies.BackColor = clsColor
 
-			Me.cmdSched_ExportFile.Visible = boolDisabled
-			Me.chkSched_EncryptFile.Enabled = boolDisabled
-			Me.chkSched_DeleteExportedFile.Enabled = boolDisabled
-			Me.chkSched_Overwrite.Enabled = boolDisabled
-			Me.chkSched_DontEmailEmpty.Enabled = boolDisabled
+			Me.cmdSched_ExportFile.Visible = boolEditable
+			Me.chkSched_EncryptFile.Enabled = boolEditable
+			Me.chkSched_DeleteExportedFile.Enabled = boolEditable
+			Me.chkSched_Overwrite.Enabled = boolEditable
+			Me.chkSched_DontEmailEmpty.Enabled = boolEditable
 
-			Me.cmdSched_To.Enabled = boolDisabled
-			Me.cmdSched_Cc.Enabled = boolDisabled
-			Me.cmdSched_Bcc.Enabled = boolDisabled
+			Me.cmdSched_To.Enabled = boolEditable
+			Me.cmdSched_Cc.Enabled = boolEditable
+			Me.cmdSched_Bcc.Enabled = boolEditable
 
-			Me.txtSched_Email_To.Enabled = boolDisabled
+			Me.txtSched_Email_To.Enabled = boolEditable
 			Me.txtSched_Email_To.BackColor = clsColor
-			Me.txtSched_Email_Cc.Enabled = boolDisabled
+			Me.txtSched_Email_Cc.Enabled = boolEditable
 			Me.txtSched_Email_Cc.BackColor = clsColor
 
 			' The e-mail account list can only be enabled when pboolTS is set. Without it, the
 			' list stays disabled and grey in both modes.
 			If pboolTS Then
-				Me.cboSched_EmailAccount.Enabled = boolDisabled
+				Me.cboSched_EmailAccount.Enabled = boolEditable
 				Me.cboSched_EmailAccount.BackColor = clsColor
 			Else
 				Me.cboSched_EmailAccount.Enabled = False
 				Me.cboSched_EmailAccount.BackColor = SystemColors.ButtonFace
 			End If
 
-			Me.txtSched_Email_Bcc.Enabled = boolDisabled
+			Me.txtSched_Email_Bcc.Enabled = boolEditable
 			Me.txtSched_Email_Bcc.BackColor = clsColor
 			Me.txtSched_Email_Subject.ReadOnly = boolLock
 			Me.txtSched_Email_Subject.BackColor = clsColor
-			Me.chkSched_Attach.Enabled = boolDisabled
+			Me.chkSched_Attach.Enabled = boolEditable
 			Me.txtSched_Email_Text.ReadOnly = boolLock
-			Me.cboSched_EmailType.Enabled = boolDisabled
+			Me.cboSched_EmailType.Enabled = boolEditable
 			Me.cboSched_EmailType.BackColor = clsColor
-			Me.chkSched_HTML_Email_Body.Enabled = boolDisabled
+			Me.chkSched_HTML_Email_Body.Enabled = boolEditable
 
 		Catch excep As Exception
             Dim clsErr As New clsException(excep, True, True, Me.ToString)

@@ -44,7 +44,7 @@ Partial Friend Class frmMain
             Dim intReportMode As Integer
             Dim NextRuntime As Date
             Dim dtLastRunTime As Date
-            Dim dbFDS As SqlCeDataAdapter
+            Dim daRunList As SqlCeDataAdapter
             Dim cb As SqlCeCommandBuilder
             Dim strSQL As String
             Dim dt As DataTable
@@ -57,7 +57,7 @@ Partial Friend Class frmMain
             Dim boolDeleteExportedFile As Boolean
             Dim PrintOut As Boolean
             Dim boolDontEmailEmpty As Boolean
-            Dim boolHYPRINTEmbedEmail As Boolean
+            Dim boolHTMLEmbedEmail As Boolean
             Dim boolEncryptFile As Boolean
             Dim boolOverwrite As Boolean
             Dim boolEmailFile As Boolean
@@ -92,39 +92,39 @@ Partial Friend Class frmMain
             ' When the scheduler is switched off, no query runs. The stats refresh, timer
             ' realignment, title reset and DeleteBlanks below still run.
             If GetSetting(pstrAppTitle, "Settings", "frmMain_SchedEnabled", "1") = "1" Then
-                Dim clsSched As New clsQueries
+                Dim objQueries As New clsQueries
 
                 ' The Service setting in the INI file chooses the SysTray form of the run-list
                 ' query. In both forms, "" is passed for all users and MF.CurrentUser limits the
                 ' list to that user's schedules.
                 If MyIni.ReadINI(pstrSettings, "Scheduler", "Service", "0") = "1" Then
                     If pboolShowAllUsers Then
-                        strSQL = clsSched.qryScheduleRunListSysTray("")
+                        strSQL = objQueries.qryScheduleRunListSysTray("")
                         strSQL = strSQL.Replace("{MaxErrors}", pintMaxErrors.ToString)
                     Else
-                        strSQL = clsSched.qryScheduleRunListSysTray(MF.CurrentUser)
+                        strSQL = objQueries.qryScheduleRunListSysTray(MF.CurrentUser)
                         strSQL = strSQL.Replace("{MaxErrors}", pintMaxErrors.ToString)
                     End If
                 Else
                     If pboolShowAllUsers Then
-                        strSQL = clsSched.qryScheduleRunList("")
+                        strSQL = objQueries.qryScheduleRunList("")
                         strSQL = strSQL.Replace("{MaxErrors}", pintMaxErrors.ToString)
                     Else
-                        strSQL = clsSched.qryScheduleRunList(MF.CurrentUser)
+                        strSQL = objQueries.qryScheduleRunList(MF.CurrentUser)
                         strSQL = strSQL.Replace("{MaxErrors}", pintMaxErrors.ToString)
 
                     End If
                 End If
                 sqlDB = New clsDatabase
 
-                dbFDS = New SqlCeDataAdapter(strSQL, sqlDB.ReportSDF)
+                daRunList = New SqlCeDataAdapter(strSQL, sqlDB.ReportSDF)
                 dt = New DataTable
 
-                dbFDS.Fill(dt)
-                ' The command builder lets dbFDS.Update make its UPDATE from the SELECT.
+                daRunList.Fill(dt)
+                ' The command builder lets daRunList.Update make its UPDATE from the SELECT.
                 ' SqlCeCommandBuilder needs the selected columns to include a primary key or
                 ' unique column.
-                cb = New SqlCeCommandBuilder(dbFDS)
+                cb = New SqlCeCommandBuilder(daRunList)
 
                 ' One row uses the singular text and any other count uses the plural. Both replace
                 ' {val} with the row count.
@@ -151,7 +151,7 @@ Partial Friend Class frmMain
                     ' Catch below handles it as a failed run and the loop goes on.
                     dr.Item("LastRun") = Date.Now
                     dr.Item("NextRun") = NextRuntime
-                    dbFDS.Update(dt)
+                    daRunList.Update(dt)
 
                     ' Types 0 and 1 never print as an export side step. Only type 2 reads the
                     ' Print column. Type 0 does not read PrintCopies.
@@ -245,7 +245,7 @@ Partial Friend Class frmMain
                         strDB_Password = ""
                     End If
 
-                    boolHYPRINTEmbedEmail = CBool(dr.Item("HTML_EmbedEmail"))
+                    boolHTMLEmbedEmail = CBool(dr.Item("HTML_EmbedEmail"))
 
                     If dr.Item("Printer").ToString <> "" Then
                         strPrinterName = dr.Item("Printer").ToString
@@ -280,7 +280,7 @@ Partial Friend Class frmMain
                         .DB_UserName = strDB_UserName
                         .DB_Password = strDB_Password
                         .RunMode = "AUTO"
-                        .MailEmbedHTML = boolHYPRINTEmbedEmail
+                        .MailEmbedHTML = boolHTMLEmbedEmail
 
                         ' Set_Export_Options receives the object with the fields above already
                         ' set, together with the schedule ID. PrinterName and DeleteExportedFile
@@ -334,7 +334,7 @@ Partial Friend Class frmMain
 
                     ' This second Update stores the run outcome: NextRun, ErrCnt, LastResult and
                     ' the Enabled flag. It is a separate save from the one made before the run.
-                    dbFDS.Update(dt)
+                    daRunList.Update(dt)
 
                 Next
             End If
@@ -428,7 +428,7 @@ Partial Friend Class frmMain
             Dim bShowStartDate As Boolean = False
             Dim bShowDayOfWeek As Boolean = False
             Dim bShowScheduleIncrement As Boolean = False
-            Dim bTextAndPrinterButtons As Boolean = False
+            Dim bShowMinPastHr As Boolean = False
 
             Dim ReportExportProperties As clsReportExportProperties
             ' The start date row sits at 80 by default. Units that also show the day-of-month
@@ -449,7 +449,7 @@ Partial Friend Class frmMain
                 Case eScheduleUnit.Hours
                     '1 - часы { Hours }
                     bShowScheduleIncrement = True
-                    bTextAndPrinterButtons = True
+                    bShowMinPastHr = True
                     lblSched_Minutes.Visible = False
                     lblSched_Hours.Visible = True
                     lblSched_MinPast.Visible = True
@@ -489,7 +489,7 @@ Partial Friend Class frmMain
                     '5 - Ежемесячно { * Monthly }
                     bShowTime = True
                     bShowStartDate = True
-                    bTextAndPrinterButtons = True
+                    bShowMinPastHr = True
                     intStartDateTop = 107
                     lblSched_Minutes.Visible = False
                     lblSched_Hours.Visible = False
@@ -500,7 +500,7 @@ Partial Friend Class frmMain
                     '6 - Каждый последний месяц { * Last Monthly }
                     bShowTime = True
                     bShowStartDate = True
-                    bTextAndPrinterButtons = True
+                    bShowMinPastHr = True
                     intStartDateTop = 107
                     lblSched_Minutes.Visible = False
                     lblSched_Hours.Visible = False
@@ -511,7 +511,7 @@ Partial Friend Class frmMain
                     '7 - Ежегодно { * Yearly }
                     bShowTime = True
                     bShowStartDate = True
-                    bTextAndPrinterButtons = True
+                    bShowMinPastHr = True
                     intStartDateTop = 107
                     lblSched_Minutes.Visible = False
                     lblSched_Hours.Visible = False
@@ -562,7 +562,7 @@ Partial Friend Class frmMain
             txtSched_SchedIncrement.Visible = bShowScheduleIncrement
 
             ' The minutes-past-hour box is shown for Hours, Monthly, Monthly_Last and Yearly.
-            txtSched_SchedMinPastHr.Visible = bTextAndPrinterButtons
+            txtSched_SchedMinPastHr.Visible = bShowMinPastHr
 
             'Number of prints
             If chkSched_Print.CheckState = CheckState.Checked Then

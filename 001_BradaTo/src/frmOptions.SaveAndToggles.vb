@@ -312,7 +312,7 @@ Partial Friend Class frmOptions
         Call Toggle_Email_Options()
     End Sub
 
-    Private Sub chkAuthentication_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAuthentication.MouseUp
+    Private Sub chkAuthentication_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAuthentication.MouseUp
         Call Toggle_Email_Options()
     End Sub
 

@@ -595,7 +595,7 @@ Public Class frmParamPrompt
         Dim intValueType As Integer
         Dim blnDisc As Boolean
         Dim blnRange As Boolean
-        Dim blnProceed As Boolean
+        Dim blnAllowMultiple As Boolean
 
         Try
             blnDisc = False
@@ -645,7 +645,7 @@ Public Class frmParamPrompt
                 End Select
 
                 ' Decides in AddToTable whether a value is appended or replaces existing rows.
-                blnProceed = .EnableAllowMultipleValue
+                blnAllowMultiple = .EnableAllowMultipleValue
 
                 Select Case intValueType
                     Case 1
@@ -654,19 +654,19 @@ Public Class frmParamPrompt
                                 ' Text entries are skipped when empty. A range needs both ends
                                 ' filled.
                                 If Not (cboText.Text = "") And blnDisc Then
-                                    AddToTable(strParamName, cboText.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, cboText.Text, "", "", blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue
                                 If Not (cboText1.Text = "") And Not (cboText2.Text = "") And blnRange Then
-                                    AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnProceed)
+                                    AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteAndRangeValue
                                 If Not (cboText.Text = "") And blnDisc Then
-                                    AddToTable(strParamName, cboText.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, cboText.Text, "", "", blnAllowMultiple)
                                 End If
 
                                 If Not (cboText1.Text = "") And Not (cboText2.Text = "") And blnRange Then
-                                    AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnProceed)
+                                    AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnAllowMultiple)
                                 End If
                         End Select
                     Case 2
@@ -675,37 +675,37 @@ Public Class frmParamPrompt
                                 ' Date and time pickers always hold a value, so these cases have
                                 ' no empty check.
                                 If blnDisc Then
-                                    AddToTable(strParamName, dtpDate.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, dtpDate.Text, "", "", blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue
                                 If blnRange Then
-                                    AddToTable(strParamName, "", dtpDate1.Text, dtpDate2.Text, blnProceed)
+                                    AddToTable(strParamName, "", dtpDate1.Text, dtpDate2.Text, blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteAndRangeValue
                                 If blnDisc Then
-                                    AddToTable(strParamName, dtpDate.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, dtpDate.Text, "", "", blnAllowMultiple)
                                 End If
                                 If blnRange Then
-                                    AddToTable(strParamName, "", dtpDate1.Text, dtpDate2.Text, blnProceed)
+                                    AddToTable(strParamName, "", dtpDate1.Text, dtpDate2.Text, blnAllowMultiple)
                                 End If
                         End Select
                     Case 3
                         Select Case .PromptingType
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteValue
                                 If blnDisc Then
-                                    AddToTable(strParamName, dtpTime.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, dtpTime.Text, "", "", blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue
                                 If blnRange Then
-                                    AddToTable(strParamName, "", dtpTime1.Text, dtpTime2.Text, blnProceed)
+                                    AddToTable(strParamName, "", dtpTime1.Text, dtpTime2.Text, blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteAndRangeValue
                                 If blnDisc Then
-                                    AddToTable(strParamName, dtpTime.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, dtpTime.Text, "", "", blnAllowMultiple)
                                 End If
 
                                 If blnRange Then
-                                    AddToTable(strParamName, "", dtpTime1.Text, dtpTime2.Text, blnProceed)
+                                    AddToTable(strParamName, "", dtpTime1.Text, dtpTime2.Text, blnAllowMultiple)
                                 End If
                         End Select
                     Case 4
@@ -714,19 +714,19 @@ Public Class frmParamPrompt
                                 If blnDisc Then
                                     ' The date and time texts are joined with one space.
                                     ' GetParamValue later reads the result back with CDate.
-                                    AddToTable(strParamName, dtpDate.Text & " " & dtpTime.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, dtpDate.Text & " " & dtpTime.Text, "", "", blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue
                                 If blnRange Then
-                                    AddToTable(strParamName, "", dtpDate1.Text & " " & dtpTime1.Text, dtpDate2.Text & " " & dtpTime2.Text, blnProceed)
+                                    AddToTable(strParamName, "", dtpDate1.Text & " " & dtpTime1.Text, dtpDate2.Text & " " & dtpTime2.Text, blnAllowMultiple)
                                 End If
                             Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteAndRangeValue
                                 If blnDisc Then
-                                    AddToTable(strParamName, dtpDate.Text & " " & dtpTime.Text, "", "", blnProceed)
+                                    AddToTable(strParamName, dtpDate.Text & " " & dtpTime.Text, "", "", blnAllowMultiple)
                                 End If
 
                                 If blnRange Then
-                                    AddToTable(strParamName, "", dtpDate1.Text & " " & dtpTime1.Text, dtpDate2.Text & " " & dtpTime2.Text, blnProceed)
+                                    AddToTable(strParamName, "", dtpDate1.Text & " " & dtpTime1.Text, dtpDate2.Text & " " & dtpTime2.Text, blnAllowMultiple)
                                 End If
                         End Select
                     Case 5
@@ -735,19 +735,19 @@ Public Class frmParamPrompt
                             Select Case .PromptingType
                                 Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteValue
                                     If blnDisc Then
-                                        AddToTable(strParamName, cboText.Text, "", "", blnProceed)
+                                        AddToTable(strParamName, cboText.Text, "", "", blnAllowMultiple)
                                     End If
                                 Case CrystalDecisions.Shared.DiscreteOrRangeKind.RangeValue
                                     If blnRange And cboText1.Text <> "" And cboText2.Text <> "" Then
-                                        AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnProceed)
+                                        AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnAllowMultiple)
                                     End If
                                 Case CrystalDecisions.Shared.DiscreteOrRangeKind.DiscreteAndRangeValue
                                     If blnDisc Then
-                                        AddToTable(strParamName, cboText.Text, "", "", blnProceed)
+                                        AddToTable(strParamName, cboText.Text, "", "", blnAllowMultiple)
                                     End If
 
                                     If blnRange Then
-                                        AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnProceed)
+                                        AddToTable(strParamName, "", cboText1.Text, cboText2.Text, blnAllowMultiple)
                                     End If
                             End Select
                         End If
@@ -764,11 +764,11 @@ Public Class frmParamPrompt
     '*******************************************************************************
     Private Sub AddToTable(ByVal strParam As String, ByVal strDiscreteVal As String, ByVal strStartVal As String, _
                            ByVal strEndVal As String, ByVal boolAllowMultiple As Boolean)
-        Dim boolAddNewRow As Boolean
+        Dim boolRowExists As Boolean
         Dim i As Integer
 
         Try
-            boolAddNewRow = False
+            boolRowExists = False
 
             If grdParams.Rows.Count > 0 Then
                 For i = 0 To grdParams.Rows.Count - 1
@@ -782,12 +782,12 @@ Public Class frmParamPrompt
                                     .Item("clmValRangeStart").Value.ToString = strStartVal And _
                                     .Item("clmValRangeEnd").Value.ToString = strEndVal Then
 
-                                    boolAddNewRow = True
+                                    boolRowExists = True
                                 End If
                             Else
                                 ' When single values apply, every existing row for the parameter
                                 ' is overwritten in place, and no new row is added.
-                                boolAddNewRow = True
+                                boolRowExists = True
                                 .Item("clmValDiscrete").Value = strDiscreteVal
                                 .Item("clmValRangeStart").Value = strStartVal
                                 .Item("clmValRangeEnd").Value = strEndVal
@@ -799,7 +799,7 @@ Public Class frmParamPrompt
 
             ' A new row is added only when no duplicate was found (multiple values allowed) or
             ' when the parameter had no rows yet (single value).
-            If Not boolAddNewRow Then
+            If Not boolRowExists Then
                 grdParams.Rows.Add(strParam, strDiscreteVal, strStartVal, strEndVal)
                 ' Scrolls so the row just added is visible.
                 grdParams.FirstDisplayedScrollingRowIndex = grdParams.Rows.Count - 1

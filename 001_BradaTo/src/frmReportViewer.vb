@@ -28,7 +28,7 @@ Friend Class frmReportViewer
     Public pboolCommandLineStart As Boolean
     ''' <summary>
     ''' Refresh interval in seconds. If it is still 0 at load, the saved value is used; a 0 after
-    ''' that means ReportLoaded does not start the refresh timer.
+    ''' that means CRViewer91_Enter does not start the refresh timer.
     ''' </summary>
     Public pintRefreshInterval As Integer = 0
 
@@ -238,7 +238,7 @@ Friend Class frmReportViewer
     ''' This handles Enter, so it runs each time the viewer gains focus. The caption time is renewed
     ''' and the countdown restarts from the full interval.
     ''' </summary>
-    Private Sub ReportLoaded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CRViewer91.Enter
+    Private Sub CRViewer91_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CRViewer91.Enter
         Try
             'Set the form caption to the report name + current time
             Dim ClsMisc As New clsMiscFunctions

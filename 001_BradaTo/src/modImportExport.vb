@@ -193,7 +193,7 @@ Module modImportExport
             Dim INI As New clsINI
             'Get the file to import
             Dim strFile As String = ""
-            Dim intCount As Integer = 0
+            Dim intFileVersion As Integer = 0
             With frmMain.cdlOpenReportOpen
                 .InitialDirectory = pstrDataPath
                 .Filter = "Report schedules (*.evs)|*.evs|All Files (*.*)|*.*"
@@ -210,7 +210,7 @@ Module modImportExport
                 End If
                 Cursor.Current = Cursors.WaitCursor
                 'Determine the import file version if specified
-                intCount = CInt(INI.ReadINI(strFile, "Main", "Version", "0"))
+                intFileVersion = CInt(INI.ReadINI(strFile, "Main", "Version", "0"))
                 'Get the schedule count
                 Dim intSched As Integer = CInt(INI.ReadINI(strFile, "Main", "SchedCount", ""))
                 Prog_Start(intSched, "", "")
@@ -240,24 +240,24 @@ Module modImportExport
                         Dim strSQL As String = "SELECT " & strData & " FROM tblSchedule WHERE SchedName=N'" & strName.Replace("'", "''") & "'"
                         DB = New clsDatabase
                         Dim da As New SqlCeDataAdapter(strSQL, DB.ReportSDF)
-                        Dim ds As New DataTable
-                        da.Fill(ds)
+                        Dim dtSched As New DataTable
+                        da.Fill(dtSched)
                         ' The builder derives the INSERT and UPDATE commands used by da.Update
                         ' from this SELECT.
                         Dim cb As New SqlCeCommandBuilder(da)
                         Dim dr As DataRow
-                        If ds.Rows.Count = 0 Then
-                            dr = ds.NewRow
+                        If dtSched.Rows.Count = 0 Then
+                            dr = dtSched.NewRow
                             dr("SchedName") = strName
-                            ds.Rows.Add(dr)
+                            dtSched.Rows.Add(dr)
                         Else
-                            dr = ds.Rows(0)
+                            dr = dtSched.Rows(0)
                         End If
                         ' Each column in the SELECT is read from the key with the same name, which
                         ' matches the key names the export writes.
-                        For intCol = 0 To ds.Columns.Count - 1
-                            strData = INI.ReadINI(strFile, intSection.ToString, ds.Columns(intCol).ColumnName, "")
-                            strField = ds.Columns(intCol).ColumnName
+                        For intCol = 0 To dtSched.Columns.Count - 1
+                            strData = INI.ReadINI(strFile, intSection.ToString, dtSched.Columns(intCol).ColumnName, "")
+                            strField = dtSched.Columns(intCol).ColumnName
                             Select Case strField
                                 Case "ID"
                                     ' The ID in the file is ignored, so the row keeps its current
@@ -266,7 +266,7 @@ Module modImportExport
                                 Case "SchedTypeID"
                                     ' A type name that is not recognised leaves SchedTypeID unset
                                     ' on a new row and unchanged on an existing one.
-                                    If intCount >= 3 Then
+                                    If intFileVersion >= 3 Then
                                         dr("SchedTypeID") = strData
                                         strData = ""
                                     Else
@@ -279,7 +279,7 @@ Module modImportExport
                                         strData = ""
                                     End If
                                 Case "SchedUnitID"
-                                    If intCount >= 3 Then
+                                    If intFileVersion >= 3 Then
                                         dr("SchedUnitID") = strData
                                         strData = ""
                                     Else
@@ -299,7 +299,7 @@ Module modImportExport
                                         strData = ""
                                     End If
                                 Case "ExportFormatID"
-                                    If intCount >= 3 Then
+                                    If intFileVersion >= 3 Then
                                         If strData <> "" Then dr("ExportFormatID") = strData
                                         strData = ""
                                     Else
@@ -339,9 +339,9 @@ Module modImportExport
                             End Select
                             ' Empty values never overwrite. When merging, a field that was blank
                             ' in the exported schedule keeps the target's existing value.
-                            If strData <> "" Then dr(ds.Columns(intCol).ColumnName) = strData
+                            If strData <> "" Then dr(dtSched.Columns(intCol).ColumnName) = strData
                         Next
-                        da.Update(ds)
+                        da.Update(dtSched)
                         Dim RS As New clsRecordSet
                         ' A newly inserted row still has a null ID after Update. The highest ID in
                         ' tblSchedule is then taken, which assumes the new row received the
