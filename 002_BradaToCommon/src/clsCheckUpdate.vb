@@ -5,7 +5,7 @@
 Public Class clsCheckUpdate
     Public Function CheckProgramUpdate(Optional ByVal boolQuiet As Boolean = False) As Boolean
         Dim cINI As New clsINI
-        Dim [cLng] As New clsLanguage
+        Dim objLanguage As New clsLanguage
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Try
             Dim strInfoPath As String = cINI.ReadINI(pstrSettings, "Update", "UpdateRoot", "http://www.ralberiosoftware.net/") & "Update/BradaTo/3/Update.dat"
@@ -17,8 +17,8 @@ Public Class clsCheckUpdate
                 Dim strCurrent As String = cINI.ReadINI(pstrSettings, "Versions", "Current", "")
                 ' The section name is the installed version from settings; a non-empty UpdateSet
                 ' means an update exists.
-                Dim strGWSet As String = cINI.ReadINI(strInfoFile, strCurrent, "UpdateSet", "")
-                If strGWSet <> "" Then
+                Dim strUpdateSet As String = cINI.ReadINI(strInfoFile, strCurrent, "UpdateSet", "")
+                If strUpdateSet <> "" Then
                     ' The file is deleted only when an update is found; otherwise it stays in the
                     ' app folder.
                     My.Computer.FileSystem.DeleteFile(strInfoFile)
@@ -32,19 +32,19 @@ Public Class clsCheckUpdate
                     Return True
                 Else
                     If Not boolQuiet Then
-                        MessageBox.Show([cLng].MsgStringMod("modUpdates", "Latest1", "You already have the latest version:") & " " & strCurrent & vbCrLf & vbCrLf & [cLng].MsgStringMod("modUpdates", "Latest2", "No updates are needed."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        MessageBox.Show(objLanguage.MsgStringMod("modUpdates", "Latest1", "You already have the latest version:") & " " & strCurrent & vbCrLf & vbCrLf & objLanguage.MsgStringMod("modUpdates", "Latest2", "No updates are needed."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                     Return False
                 End If
             Else
                 If Not boolQuiet Then
-                    MessageBox.Show([cLng].MsgStringMod("modUpdates", "Connection", "Can not establish a connection to check for updates." & vbCrLf & vbCrLf & "Please make sure you are connected to the internet and try again."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(objLanguage.MsgStringMod("modUpdates", "Connection", "Can not establish a connection to check for updates." & vbCrLf & vbCrLf & "Please make sure you are connected to the internet and try again."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Return False
             End If
         Catch ex As Exception
             If Not boolQuiet Then
-                MessageBox.Show([cLng].MsgStringMod("modUpdates", "Connection", "Can not establish a connection to check for updates." & vbCrLf & vbCrLf & "Please make sure you are connected to the internet and try again."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(objLanguage.MsgStringMod("modUpdates", "Connection", "Can not establish a connection to check for updates." & vbCrLf & vbCrLf & "Please make sure you are connected to the internet and try again."), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             Return False
         End Try

@@ -8,7 +8,7 @@ Public Class clsDbUpdatesMDB
 #Region "Update MDB"
 
     ''' <summary>
-    ''' Entry point. The test below reads as (strOSVer = strDBVer) = False, meaning "not equal",
+    ''' Entry point. The test below reads as (strAppVer = strDBVer) = False, meaning "not equal",
     ''' because VB evaluates equal-precedence comparisons left to right. Any difference starts the
     ''' chain, including a stored version newer than the application. Such a version matches no
     ''' Case, so nothing is changed.
@@ -17,7 +17,7 @@ Public Class clsDbUpdatesMDB
         Try
             'create assembly version
             Dim strVer() As String = {My.Application.Info.Version.Major.ToString, ".", My.Application.Info.Version.Minor.ToString, ".", My.Application.Info.Version.Revision.ToString}
-            Dim strOSVer As String = String.Concat(strVer)
+            Dim strAppVer As String = String.Concat(strVer)
 
             'create objects
             Dim clsDB As New clsDatabase
@@ -51,7 +51,7 @@ Public Class clsDbUpdatesMDB
             Next
 
             'compare with system version
-            If strOSVer = strDBVer = False Then
+            If strAppVer = strDBVer = False Then
                 'if not "Match" not "Up to date" is assumed
                 Call DB_Update(strDBVer)
             End If

@@ -23,14 +23,14 @@ Public Class clsLogFile
         Dim objINI As New clsINI
         ' This read and the size check below run outside the Try. A non-numeric MaxLogSize or a
         ' file error therefore reaches the caller. The default limit is 500000 bytes.
-        Dim lngLgExptySz As Long = objINI.ReadINI(pstrSettings, "Service", "MaxLogSize", "500000")
-        Dim lngLgFleSz As Long = 0
+        Dim lngMaxLogSize As Long = objINI.ReadINI(pstrSettings, "Service", "MaxLogSize", "500000")
+        Dim lngLogFileSize As Long = 0
         Dim strFile1 As String
         Dim strFile2 As String
         Dim i As Integer
-        If My.Computer.FileSystem.FileExists(pstrServiceLogFile) Then lngLgFleSz = My.Computer.FileSystem.GetFileInfo(pstrServiceLogFile).Length
+        If My.Computer.FileSystem.FileExists(pstrServiceLogFile) Then lngLogFileSize = My.Computer.FileSystem.GetFileInfo(pstrServiceLogFile).Length
         Try
-            If lngLgFleSz > lngLgExptySz Then
+            If lngLogFileSize > lngMaxLogSize Then
                 ' Goes from the highest number down so each move targets a freed name. .4 is
                 ' deleted, .3 moves to .4 and so on down to .0 moving to .1, then the live log
                 ' becomes .0, keeping five old files.

@@ -46,22 +46,22 @@ Public Class clsVariables
                                     ByVal strRegSec As String, ByRef strRegKey As String, Optional ByVal strUser As String = "") As String
         Try
             Dim strNewString As String = strInitial
-            Dim intTag As DateInterval
+            Dim diIncrement As DateInterval
             Select Case strIncFactor
                 Case "Year"
-                    intTag = DateInterval.Year
+                    diIncrement = DateInterval.Year
                 Case "Month"
-                    intTag = DateInterval.Month
+                    diIncrement = DateInterval.Month
                 Case "Day"
-                    intTag = DateInterval.Day
+                    diIncrement = DateInterval.Day
                 Case "Hour"
-                    intTag = DateInterval.Hour
+                    diIncrement = DateInterval.Hour
                 Case "Min"
-                    intTag = DateInterval.Minute
+                    diIncrement = DateInterval.Minute
                 Case "Sec"
-                    intTag = DateInterval.Second
+                    diIncrement = DateInterval.Second
                 Case ""
-                    intTag = DateInterval.Day
+                    diIncrement = DateInterval.Day
             End Select
             Dim x As Integer
             Dim y As Integer
@@ -73,12 +73,12 @@ Public Class clsVariables
                         End If
                         If strNewString.Contains("<" & strTag & "+") Then
                             For x = 1 To intRange
-                                strNewString = strNewString.Replace("<" & strTag & "+" & x & ">", FormatDate(DateAdd(intTag, x, Now), strFormat))
+                                strNewString = strNewString.Replace("<" & strTag & "+" & x & ">", FormatDate(DateAdd(diIncrement, x, Now), strFormat))
                             Next
                         End If
                         If strNewString.Contains("<" & strTag & "-") Then
                             For y = 1 To intRange
-                                strNewString = strNewString.Replace("<" & strTag & "-" & y & ">", FormatDate(DateAdd(intTag, -y, Now), strFormat))
+                                strNewString = strNewString.Replace("<" & strTag & "-" & y & ">", FormatDate(DateAdd(diIncrement, -y, Now), strFormat))
                             Next
                         End If
                     End If
@@ -106,7 +106,7 @@ Public Class clsVariables
                 Dim cMisc As New clsMiscFunctions
                 Dim dtFirstDay As Date
                 Dim dtLastDay As Date
-                Dim intDate As Date
+                Dim dtTarget As Date
                 Dim intDay As Integer = Now.Day
                 Dim intMonth As Integer = Now.Month
                 Dim intYear As Integer = Now.Year
@@ -127,17 +127,17 @@ Public Class clsVariables
 
                         Select Case strIncFactor
                             Case "FirstDay"
-                                intDate = dtFirstDay
+                                dtTarget = dtFirstDay
                             Case "LastDay"
-                                intDate = dtLastDay
+                                dtTarget = dtLastDay
                             Case ""
-                                intDate = dtLastDay
+                                dtTarget = dtLastDay
                         End Select
 
                         If x = 0 Then
-                            strNewString = strNewString.Replace("<" & strTag & ">", FormatDate(intDate, strFormat))
+                            strNewString = strNewString.Replace("<" & strTag & ">", FormatDate(dtTarget, strFormat))
                         Else
-                            strNewString = strNewString.Replace("<" & strTag & "+" & x & ">", FormatDate(intDate, strFormat))
+                            strNewString = strNewString.Replace("<" & strTag & "+" & x & ">", FormatDate(dtTarget, strFormat))
                         End If
                         incMonth = incMonth + 1
                     Next
@@ -159,14 +159,14 @@ Public Class clsVariables
 
                         Select Case strIncFactor
                             Case "FirstDay"
-                                intDate = dtFirstDay
+                                dtTarget = dtFirstDay
                             Case "LastDay"
-                                intDate = dtLastDay
+                                dtTarget = dtLastDay
                             Case ""
-                                intDate = dtLastDay
+                                dtTarget = dtLastDay
                         End Select
 
-                        strNewString = strNewString.Replace("<" & strTag & "-" & x & ">", FormatDate(intDate, strFormat))
+                        strNewString = strNewString.Replace("<" & strTag & "-" & x & ">", FormatDate(dtTarget, strFormat))
                         incMonth = incMonth - 1
                     Next
                 End If

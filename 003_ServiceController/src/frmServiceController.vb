@@ -14,7 +14,7 @@ Public Class frmServiceController
     ''************************************************************
     '' Open the form 
     ''************************************************************
-    Private Sub frmMain_Load(ByVal sender As System.Object, _
+    Private Sub frmServiceController_Load(ByVal sender As System.Object, _
              ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Get the global settings of the program
@@ -68,7 +68,7 @@ Public Class frmServiceController
     ''************************************************************
     '' When Form gets focus
     ''************************************************************
-    Private Sub frmMain_GotFocus(ByVal sender As System.Object, _
+    Private Sub frmServiceController_Activated(ByVal sender As System.Object, _
                 ByVal e As System.EventArgs) Handles Me.Activated
 
         ' Activated fires each time the form becomes active again, so the button states are

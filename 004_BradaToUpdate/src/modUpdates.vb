@@ -56,7 +56,7 @@ Module modUpdates
 #End Region
 
 #Region "Replace UpdateRoot"
-    Private Function ReplaceUpdateRoot3(ByVal strURL As String) As String
+    Private Function ReplaceUpdateRoot(ByVal strURL As String) As String
 
         strURL = strURL.Replace("<UpdateRoot>", pstrUpdateRoot)
         Return strURL
