@@ -23,7 +23,7 @@ Public Class startup
     Protected Overrides Sub OnStart(ByVal args() As String)
         ' Loads pstrSettings and the values logged below, so it must run first.
         GetGlobalSettings()
-        Dim loglog As New BradaTo_Common.clsLogFile
+        Dim objLog As New BradaTo_Common.clsLogFile
 
         Try
             Dim objini As New BradaTo_Common.clsINI
@@ -34,48 +34,48 @@ Public Class startup
             tmrService.Interval = CInt(objini.ReadINI(pstrSettings, "Service", "StartDelay", "300")) * 1000
             tmrService.Enabled = True
         Catch ex As Exception
-            loglog.ServiceLog("ERROR: " & ex.Message, 1, True)
+            objLog.ServiceLog("ERROR: " & ex.Message, 1, True)
             ' Same five-minute delay as the default, so the timer still starts if the INI fails.
             tmrService.Interval = 5 * 60 * 1000
             tmrService.Enabled = True
         End Try
 
-        loglog.ServiceLog("*********************************************", 1, False)
-        loglog.ServiceLog("Service Started", 1, True)
-        loglog.ServiceLog("Log level:  " & pintServiceLogLevel.ToString, 1, False)
-        loglog.ServiceLog("App path:   " & pstrAppPath, 1, False)
-        loglog.ServiceLog("Data path:  " & pstrDataPath, 1, False)
-        loglog.ServiceLog("Timeout (mS):  " & pintReportTimeout.ToString, 1, False)
-        loglog.ServiceLog("Max Errors:  " & pintMaxErrors, 1, False)
-        loglog.ServiceLog("Start Delay (mS):  " & tmrService.Interval.ToString, 1, False)
-        loglog.ServiceLog("*********************************************", 1, False)
+        objLog.ServiceLog("*********************************************", 1, False)
+        objLog.ServiceLog("Service Started", 1, True)
+        objLog.ServiceLog("Log level:  " & pintServiceLogLevel.ToString, 1, False)
+        objLog.ServiceLog("App path:   " & pstrAppPath, 1, False)
+        objLog.ServiceLog("Data path:  " & pstrDataPath, 1, False)
+        objLog.ServiceLog("Timeout (mS):  " & pintReportTimeout.ToString, 1, False)
+        objLog.ServiceLog("Max Errors:  " & pintMaxErrors, 1, False)
+        objLog.ServiceLog("Start Delay (mS):  " & tmrService.Interval.ToString, 1, False)
+        objLog.ServiceLog("*********************************************", 1, False)
 
     End Sub
 
     Protected Overrides Sub OnStop()
         tmrService.Enabled = False
-        Dim loglog As New BradaTo_Common.clsLogFile
-        loglog.ServiceLog("*********************************************", 1, False)
-        loglog.ServiceLog("Service Stopped", 1, True)
-        loglog.ServiceLog("*********************************************", 1, False)
+        Dim objLog As New BradaTo_Common.clsLogFile
+        objLog.ServiceLog("*********************************************", 1, False)
+        objLog.ServiceLog("Service Stopped", 1, True)
+        objLog.ServiceLog("*********************************************", 1, False)
     End Sub
 
     Private Sub tmrService_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrService.Elapsed
         Try
             System.GC.Collect() 'Garbage is sometimes not cleaned up if the app and GC are not triggered in a while
-            Dim loglog As New BradaTo_Common.clsLogFile
-            loglog.RotateLogFiles()
+            Dim objLog As New BradaTo_Common.clsLogFile
+            objLog.RotateLogFiles()
             CheckSchedules()
             CheckForUpdates()
-            Dim intNext As Integer = Now.Second
-            If intNext < 60 Then
+            Dim intSecond As Integer = Now.Second
+            If intSecond < 60 Then
                 ' Second is 0-59, so the next tick lands just after the next minute; at 12 seconds
                 ' this gives 49000 ms.
-                tmrService.Interval = (61 - intNext) * 1000
+                tmrService.Interval = (61 - intSecond) * 1000
             Else
                 tmrService.Interval = 15 * 1000
             End If
-            loglog = Nothing 'Clean up variables
+            objLog = Nothing 'Clean up variables
             ' Runs after the interval is reset, so a failure here still leaves the next tick
             ' scheduled.
             RenameUpdateFiles()

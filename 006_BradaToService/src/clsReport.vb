@@ -525,7 +525,7 @@ Public Class clsReport
     End Sub
 
     Private Sub Run_Report_Sched()
-        Dim intValue, v As Integer
+        Dim intMailResult, v As Integer
         Dim strParamName As String = ""
         Dim strParamValue As String = ""
         Dim strFileExt As String = ""
@@ -713,7 +713,7 @@ Public Class clsReport
                                         End If
                                         .ShowErrorMessages = False
                                         .SendMail()
-                                        intValue = .Result
+                                        intMailResult = .Result
                                     End With
 
                                     'Delete Report Export File and corresponding HTML image file (if applicable)
@@ -750,7 +750,7 @@ Public Class clsReport
 
                     'If result has Warning value but succeeds, set result based on enum value
                     If intResult = 0 Then
-                        If intValue = 0 Then
+                        If intMailResult = 0 Then
                             intResult = 0
                         Else
                             intResult = 4

@@ -29,7 +29,7 @@ Module modGlobalSettings
     ''' </summary>
     Public Sub GetGlobalSettings()
         Dim clsIni As New clsINI
-        Dim modMiso As New clsMiscFunctions
+        Dim objMisc As New clsMiscFunctions
 
         ' Set the application title
         pstrAppTitle = "BradaTo"
@@ -65,7 +65,7 @@ Module modGlobalSettings
         clsPP.SetServicePriority(clsIni.ReadINI(pstrSettings, "Service", "Priority", "Normal"))
 
         ' Set the log file path and file name
-        pstrServiceLogFile = modMiso.Rep_Path_Var(clsIni.ReadINI(pstrSettings, "Service", "LogFile", pstrDataPath & "\ServiceLog.log"), pstrDataPath, "<DATA>")
+        pstrServiceLogFile = objMisc.Rep_Path_Var(clsIni.ReadINI(pstrSettings, "Service", "LogFile", pstrDataPath & "\ServiceLog.log"), pstrDataPath, "<DATA>")
 
         ' Set the log level
         pintServiceLogLevel = clsIni.ReadINI(pstrSettings, "Service", "LogLevel", "1")

@@ -37,10 +37,10 @@ Module modReportConnect
         Dim intErrorCount As Integer
 
         Try
-            Dim modMisc As New clsMiscFunctions
+            Dim objMisc As New clsMiscFunctions
             intErrorCount = 0
 
-            If Not modMisc.GetFileName(strReportFile, False).StartsWith("ESS_") Then
+            If Not objMisc.GetFileName(strReportFile, False).StartsWith("ESS_") Then
                 ' Not an ess report file
 
                 ' Disable ability to set Conn Files in Schedule module, If Conn
