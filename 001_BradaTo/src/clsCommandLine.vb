@@ -931,7 +931,7 @@ Friend Class clsCommandLine
                     End If
 
                     ' Any non-zero Result is shown as a failure, with ResultText as the details.
-                    If .Result <> 0 Then
+                    If .Result <> clsReport.ReportResult.Ran Then
                         If boolShowMessages Then MessageBox.Show(obj2.MsgStringMod("clsCommandLine", "Problem1", "There was a problem running the report:") & vbNewLine & strReportFile & vbNewLine & vbNewLine & obj2.MsgStringMod("clsCommandLine", "Problem2", "Details:") & vbNewLine & .ResultText _
                                       , "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If

@@ -631,7 +631,7 @@ Public Class clsReport
 
                     Select Case intMode
 
-                        Case 0 'Open in Viewer
+                        Case eScheduleType.ReportOnly 'Open in Viewer
                             Dim frmView As New frmReportViewer
                             If Check_Server_Conn(rd, strReportFileName, boolDiscardData, boolForceLogon) Then
                                 frmView.crNewReport = rd
@@ -645,7 +645,7 @@ Public Class clsReport
                                 End If
                             End If
 
-                        Case 1 'Print Directly to Printer
+                        Case eScheduleType.Print 'Print Directly to Printer
                             If Check_Server_Conn(rd, strReportFileName, boolDiscardData, boolForceLogon) Then
                                 ParamPrompt(rd)
                                 PB_Start("Running: " & strReportFileName)
@@ -661,7 +661,7 @@ Public Class clsReport
                                 End If
                             End If
 
-                        Case 2 'Export Directly to File
+                        Case eScheduleType.Export 'Export Directly to File
                             If Check_Server_Conn(rd, strReportFileName, boolDiscardData, boolForceLogon) Then
                                 ParamPrompt(rd)
                                 If boolPrint Then
@@ -925,7 +925,7 @@ Public Class clsReport
 
                     Select Case intMode
 
-                        Case 0 'Open in Viewer
+                        Case eScheduleType.ReportOnly 'Open in Viewer
                             Dim frmView As New frmReportViewer
                             If Check_Server_Conn_Scheduler(rd, strDB_Server, strDB_DatabaseName, strDB_UserName, strDB_Password, intSchedID, strReportFileName) Or Not boolDiscardData Then
                                 frmView.crNewReport = rd
@@ -937,7 +937,7 @@ Public Class clsReport
                                 intResult = 7 'Server Login Failed
                             End If
 
-                        Case 1 'Print Directly to Printer
+                        Case eScheduleType.Print 'Print Directly to Printer
                             If Check_Server_Conn_Scheduler(rd, strDB_Server, strDB_DatabaseName, strDB_UserName, strDB_Password, intSchedID, strReportFileName) Or Not boolDiscardData Then
                                 If strPrinterName <> "" Then rd.PrintOptions.PrinterName = strPrinterName
                                 rd.PrintToPrinter(intPrintCopies, False, intFirstPageNumber, intLastPageNumber)
@@ -945,7 +945,7 @@ Public Class clsReport
                                 intResult = 7 'Server Login Failed
                             End If
 
-                        Case 2 'Export Directly to File
+                        Case eScheduleType.Export 'Export Directly to File
                             If Check_Server_Conn_Scheduler(rd, strDB_Server, strDB_DatabaseName, strDB_UserName, strDB_Password, intSchedID, strReportFileName) Or Not boolDiscardData Then
 
                                 Dim mObjExportProp As New clsReportExportProperties(intExportFormatID)
@@ -1114,9 +1114,9 @@ Public Class clsReport
                     End Select
 
                     'If the email was sent (or shouldn't have been sent, set code 0 (success)
-                    If intResult = 0 Then
+                    If intResult = ReportResult.Ran Then
                         If intMailResult = 0 Then
-                            intResult = 0
+                            intResult = ReportResult.Ran
                         Else
                             intResult = 4
                         End If
@@ -1153,7 +1153,7 @@ Public Class clsReport
             ElseIf Err.Number = 13 Then
                 intResult = 6
             Else
-                intResult = 5 'General Error
+                intResult = ReportResult.Failed 'General Error
                 strErrorDesc = Err.Description
                 strErrorNum = Err.Number.ToString
                 intErrorLine = Erl()
@@ -1350,7 +1350,7 @@ Public Class clsReport
             boolLogReport = False
         ElseIf strLogLevel = "1" Then
             'success only
-            If intResult = 0 Then
+            If intResult = ReportResult.Ran Then
                 boolLogReport = True
             End If
         ElseIf strLogLevel = "2" Then

@@ -580,7 +580,7 @@ Partial Friend Class frmMain
             ' The updater is launched only if it sits in the application folder. Style 1 opens it
             ' as a normal window with focus.
             If My.Computer.FileSystem.FileExists(strUpdate) Then
-                Shell(strUpdate, 1)
+                Shell(strUpdate, AppWinStyle.NormalFocus)
             End If
         Catch ex As Exception
 

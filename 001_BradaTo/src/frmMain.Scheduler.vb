@@ -156,14 +156,14 @@ Partial Friend Class frmMain
                     ' Types 0 and 1 never print as an export side step. Only type 2 reads the
                     ' Print column. Type 0 does not read PrintCopies.
                     Select Case CType(dr.Item("SchedTypeID"), Integer)
-                        Case 0 'Only run report
+                        Case eScheduleType.ReportOnly 'Only run report
                             intReportMode = 0
                             PrintOut = False
-                        Case 1 'Print report
+                        Case eScheduleType.Print 'Print report
                             intReportMode = 1
                             PrintOut = False
                             intPrintCopies = CInt(dr.Item("PrintCopies"))
-                        Case 2 'Export report
+                        Case eScheduleType.Export 'Export report
                             intReportMode = 2
                             PrintOut = CBool(dr.Item("Print"))
                             intPrintCopies = CInt(dr.Item("PrintCopies"))
@@ -296,7 +296,7 @@ Partial Friend Class frmMain
 
                         .RunReport()
 
-                        If .Result = 0 Then
+                        If .Result = clsReport.ReportResult.Ran Then
                             ' On success the advanced time is written again and the error count is
                             ' cleared. A run that succeeds after failures starts again from zero.
                             dr.Item("NextRun") = NextRuntime

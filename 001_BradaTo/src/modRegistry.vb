@@ -82,10 +82,10 @@ Module modRegistry
     ' Take settings from a form and save to registry.
 	Public Sub Save_Form_Settings(ByRef pfrmFrom As System.Windows.Forms.Form)
         ' 1 and 2 are FormWindowState.Minimized and Maximized.
-        If pfrmFrom.WindowState = 1 Then
+        If pfrmFrom.WindowState = FormWindowState.Minimized Then
             SaveSetting(pstrAppTitle, "Settings", pfrmFrom.Name & "_WindowState", System.Convert.ToInt32(FormWindowState.Minimized).ToString)
         Else
-            If pfrmFrom.WindowState = 2 Then
+            If pfrmFrom.WindowState = FormWindowState.Maximized Then
                 SaveSetting(pstrAppTitle, "Settings", pfrmFrom.Name & "_WindowState", System.Convert.ToInt32(FormWindowState.Maximized).ToString)
 
             Else

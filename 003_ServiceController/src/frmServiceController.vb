@@ -149,7 +149,7 @@ Public Class frmServiceController
                 Shell(InstallUtilPath() & " """ & pstrAppPath & "\BradaTo_Service.exe" & """", AppWinStyle.Hide, True)
                 ' Success is reported only when the new service reads as Stopped; any other
                 ' outcome shows nothing.
-                If CheckStatus() = 1 And Not boolQuiet Then
+                If CheckStatus() = ServiceProcess.ServiceControllerStatus.Stopped And Not boolQuiet Then
                     MessageBox.Show(cls.MsgStringFrm(Me, "SvcInstalled", "The service has been installed."), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Else

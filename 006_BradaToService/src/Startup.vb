@@ -34,30 +34,30 @@ Public Class startup
             tmrService.Interval = CInt(objini.ReadINI(pstrSettings, "Service", "StartDelay", "300")) * 1000
             tmrService.Enabled = True
         Catch ex As Exception
-            objLog.ServiceLog("ERROR: " & ex.Message, 1, True)
+            objLog.ServiceLog("ERROR: " & ex.Message, enumLogImportance.StartStopErrors, True)
             ' Same five-minute delay as the default, so the timer still starts if the INI fails.
             tmrService.Interval = 5 * 60 * 1000
             tmrService.Enabled = True
         End Try
 
-        objLog.ServiceLog("*********************************************", 1, False)
-        objLog.ServiceLog("Service Started", 1, True)
-        objLog.ServiceLog("Log level:  " & pintServiceLogLevel.ToString, 1, False)
-        objLog.ServiceLog("App path:   " & pstrAppPath, 1, False)
-        objLog.ServiceLog("Data path:  " & pstrDataPath, 1, False)
-        objLog.ServiceLog("Timeout (mS):  " & pintReportTimeout.ToString, 1, False)
-        objLog.ServiceLog("Max Errors:  " & pintMaxErrors, 1, False)
-        objLog.ServiceLog("Start Delay (mS):  " & tmrService.Interval.ToString, 1, False)
-        objLog.ServiceLog("*********************************************", 1, False)
+        objLog.ServiceLog("*********************************************", enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("Service Started", enumLogImportance.StartStopErrors, True)
+        objLog.ServiceLog("Log level:  " & pintServiceLogLevel.ToString, enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("App path:   " & pstrAppPath, enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("Data path:  " & pstrDataPath, enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("Timeout (mS):  " & pintReportTimeout.ToString, enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("Max Errors:  " & pintMaxErrors, enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("Start Delay (mS):  " & tmrService.Interval.ToString, enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("*********************************************", enumLogImportance.StartStopErrors, False)
 
     End Sub
 
     Protected Overrides Sub OnStop()
         tmrService.Enabled = False
         Dim objLog As New BradaTo_Common.clsLogFile
-        objLog.ServiceLog("*********************************************", 1, False)
-        objLog.ServiceLog("Service Stopped", 1, True)
-        objLog.ServiceLog("*********************************************", 1, False)
+        objLog.ServiceLog("*********************************************", enumLogImportance.StartStopErrors, False)
+        objLog.ServiceLog("Service Stopped", enumLogImportance.StartStopErrors, True)
+        objLog.ServiceLog("*********************************************", enumLogImportance.StartStopErrors, False)
     End Sub
 
     Private Sub tmrService_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrService.Elapsed

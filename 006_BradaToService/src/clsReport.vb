@@ -893,21 +893,21 @@ Public Class clsReport
                                 .ExportPageHeadersAndFooters = CrystalDecisions.Shared.ExportPageAreaKind.NoPageArea
                         End Select
                         Select Case intExcelAreaType
-                            Case 0
+                            Case enumAreaType.Detail
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.Detail
-                            Case 1
+                            Case enumAreaType.GroupFooter
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.GroupFooter
-                            Case 2
+                            Case enumAreaType.GroupHeader
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.GroupHeader
-                            Case 3
+                            Case enumAreaType.PageFooter
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.PageFooter
-                            Case 4
+                            Case enumAreaType.PageHeader
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.PageHeader
-                            Case 5
+                            Case enumAreaType.ReportFooter
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.ReportFooter
-                            Case 6
+                            Case enumAreaType.ReportHeader
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.ReportHeader
-                            Case 7
+                            Case enumAreaType.WholeReport
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.WholeReport
                         End Select
                         .ConvertDateValuesToString = boolExcelConvertDateToString
@@ -925,21 +925,21 @@ Public Class clsReport
                     Dim formatOpts As New CrystalDecisions.Shared.ExcelDataOnlyFormatOptions
                     With formatOpts
                         Select Case intExcelAreaType
-                            Case 0
+                            Case enumAreaType.Detail
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.Detail
-                            Case 1
+                            Case enumAreaType.GroupFooter
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.GroupFooter
-                            Case 2
+                            Case enumAreaType.GroupHeader
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.GroupHeader
-                            Case 3
+                            Case enumAreaType.PageFooter
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.PageFooter
-                            Case 4
+                            Case enumAreaType.PageHeader
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.PageHeader
-                            Case 5
+                            Case enumAreaType.ReportFooter
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.ReportFooter
-                            Case 6
+                            Case enumAreaType.ReportHeader
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.ReportHeader
-                            Case 7
+                            Case enumAreaType.WholeReport
                                 .ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.WholeReport
                         End Select
                         .ExcelUseConstantColumnWidth = boolExcelUseConstantColumnWidth
@@ -1028,19 +1028,19 @@ Public Class clsReport
             Dim strSQL_EXEC As String
             If intResult = 0 Then
                 strSQL_EXEC = "UPDATE tblSchedule SET ErrCnt=0,LastResult=N'" & ResultText.Replace("'", "''") & "',NextRun=N'" & dtNextRunNew & "' WHERE ID=" & intSchedID.ToString
-                objLogFile.ServiceLog(vbTab & "Next Run: " & dtNextRunNew.ToString, 3)
+                objLogFile.ServiceLog(vbTab & "Next Run: " & dtNextRunNew.ToString, enumLogImportance.DeepDetail)
             Else
                 strSQL_EXEC = "UPDATE tblSchedule SET ErrCnt=ErrCnt+1,LastResult=N'" & ResultText.Replace("'", "''") & "',NextRun=N'" & dtNextRunOld & "' WHERE ID=" & intSchedID.ToString
-                objLogFile.ServiceLog(vbTab & "Next Run: " & dtNextRunOld.ToString, 3)
+                objLogFile.ServiceLog(vbTab & "Next Run: " & dtNextRunOld.ToString, enumLogImportance.DeepDetail)
             End If
 
             Dim objDB As New BradaTo_Common.clsDatabase
             objDB.ExecuteSQL_CE(objDB.ReportSDF, strSQL_EXEC)
 
-            objLogFile.ServiceLog(vbTab & "RESULT: " & ResultText & " (" & Now.TimeOfDay.ToString & ")", 1)
+            objLogFile.ServiceLog(vbTab & "RESULT: " & ResultText & " (" & Now.TimeOfDay.ToString & ")", enumLogImportance.StartStopErrors)
             pboolSchedComplete = True
         Catch ex As Exception
-            objLogFile.ServiceLog("ERROR(FinishSchedule): " & ex.Message, 1, True)
+            objLogFile.ServiceLog("ERROR(FinishSchedule): " & ex.Message, enumLogImportance.StartStopErrors, True)
         End Try
     End Sub
 
