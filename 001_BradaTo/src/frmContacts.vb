@@ -17,7 +17,7 @@ Friend Class frmContacts
             Me.Icon = My.Resources.BradaTo3_0
             Dim oDB As New clsDatabase
             'Load Database - as SDF
-            Dim cnn As New SqlCeConnection
+            Dim cnn As SqlCeConnection
             cnn = oDB.ReportSDF
             'Load the data
             adContacts = New SqlCeDataAdapter("SELECT Name,Email,ID FROM tblMyContacts ORDER BY Name", cnn)

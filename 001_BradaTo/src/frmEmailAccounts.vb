@@ -19,7 +19,7 @@ Public Class frmEmailAccounts
 
             'Load accounts.
             Dim clsDB As New BradaTo_Common.clsDatabase
-            Dim cnReports As New SqlCeConnection
+            Dim cnReports As SqlCeConnection
             cnReports = clsDB.ReportSDF
             adAccounts = New SqlCeDataAdapter("SELECT WinUser,FromName,FromEmail,ServerName,ServerPort,ServerTimeOut,UseSSL,AuthUserName,AuthPassword,ID FROM tblEmailSettings ORDER BY WinUser", cnReports)
             dtAccounts = New DataTable

@@ -97,7 +97,7 @@ Friend Class frmEmailMessage
 			' forced even if SMTP was saved last time.
 			If SMTP_Settings("") = True Then
 				cboMailType.Items.Add("SMTP")
-				cboMailType.Text = CStr(GetSetting(pstrAppTitle, "Settings", Me.Name & "_MailType", "MAPI"))
+				cboMailType.Text = GetSetting(pstrAppTitle, "Settings", Me.Name & "_MailType", "MAPI")
 			Else 
 				cboMailType.Text = "MAPI"
 			End If
@@ -136,7 +136,7 @@ Friend Class frmEmailMessage
         If txtCc.Text = "" Then txtCc.Text = GetSetting(pstrAppTitle, "Settings", Me.Name & "_Last_Cc", "")
     End Sub
     Private Sub txtSubject_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSubject.DoubleClick
-        If txtSubject.Text = "" Then txtSubject.Text = CStr(GetSetting(pstrAppTitle, "Settings", Me.Name & "_Last_Subject", ""))
+        If txtSubject.Text = "" Then txtSubject.Text = GetSetting(pstrAppTitle, "Settings", Me.Name & "_Last_Subject", "")
     End Sub
 	
 	Private Sub txtTo_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTo.DropDown

@@ -365,7 +365,7 @@ Friend Class frmExportOptions
 				' With no stored value the constant column width option is selected, overriding
 				' the object width default above.
 				optExcelUseConstantColumnWidth.Checked = CBool(GetSetting(pstrAppTitle, "Settings", Name & "_ExcelUseConstantColumnWidth", "1"))
-				txtExcelConstantColumnWidth.Text = GetSetting(pstrAppTitle, "Settings", Name & "_ExcelConstantColumnWidth", CStr(48))
+				txtExcelConstantColumnWidth.Text = GetSetting(pstrAppTitle, "Settings", Name & "_ExcelConstantColumnWidth", "48")
 				cboExcelHeaderFooter.SelectedIndex = CInt(GetSetting(pstrAppTitle, "Settings", Name & "_ExcelHeaderFooterID", "0"))
 				cboExcelAreaType.SelectedIndex = CInt(GetSetting(pstrAppTitle, "Settings", Name & "_ExcelAreaTypeID", "0"))
 				chkExcelTabHasColumnHeadings.CheckState = CInt(GetSetting(pstrAppTitle, "Settings", Name & "_ExcelTabHasColumnHeadings", "1"))
@@ -821,7 +821,7 @@ Friend Class frmExportOptions
 					Dim objFormatOptions As New PdfFormatOptions
 					With objFormatOptions
 						.CreateBookmarksFromGroupTree = CBool(chkPDF_CreateBookmarks.CheckState)
-						.UsePageRange = CBool(optPageRangeSelect.Checked)
+						.UsePageRange = optPageRangeSelect.Checked
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
@@ -839,7 +839,7 @@ Friend Class frmExportOptions
 						.HTMLFileName = clsMisc.GetFileName(clsDestOptions.DiskFileName, False)
 						.HTMLEnableSeparatedPages = CBool(chkHTMLEnableSeparatedPages.CheckState)
 						.HTMLHasPageNavigator = CBool(chkHTMLHasPageNavigator.CheckState)
-						.UsePageRange = CBool(optPageRangeSelect.Checked)
+						.UsePageRange = optPageRangeSelect.Checked
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
@@ -848,7 +848,7 @@ Friend Class frmExportOptions
 				Case ExportFormatType.WordForWindows
 					Dim objFormatOptions As New PdfRtfWordFormatOptions
 					With objFormatOptions
-						.UsePageRange = CBool(optPageRangeSelect.Checked)
+						.UsePageRange = optPageRangeSelect.Checked
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
@@ -859,7 +859,7 @@ Friend Class frmExportOptions
 				Case ExportFormatType.RichText
 					Dim objFormatOptions As New PdfRtfWordFormatOptions
 					With objFormatOptions
-						.UsePageRange = CBool(optPageRangeSelect.Checked)
+						.UsePageRange = optPageRangeSelect.Checked
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
@@ -868,7 +868,7 @@ Friend Class frmExportOptions
 				Case ExportFormatType.EditableRTF
 					Dim objFormatOptions As New EditableRTFExportFormatOptions
 					With objFormatOptions
-						.UsePageRange = CBool(optPageRangeSelect.Checked)
+						.UsePageRange = optPageRangeSelect.Checked
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 						.InsertPageBreaks = CBool(chkRtfInsertPageBreaks.CheckState)
@@ -936,12 +936,12 @@ Friend Class frmExportOptions
 								.ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.WholeReport
 						End Select
 						.ConvertDateValuesToString = CBool(chkExcelConvertDateToString.CheckState)
-						.ExcelUseConstantColumnWidth = CBool(optExcelUseConstantColumnWidth.Checked)
+						.ExcelUseConstantColumnWidth = optExcelUseConstantColumnWidth.Checked
 						.ExcelConstantColumnWidth = CDbl(txtExcelConstantColumnWidth.Text)
 						.ExcelTabHasColumnHeadings = CBool(chkExcelTabHasColumnHeadings.CheckState)
 						.ExportPageBreaksForEachPage = CBool(chkExcelPageBreaks.CheckState)
 						.ShowGridLines = CBool(chkExcelShowGridlines.CheckState)
-						.UsePageRange = CBool(optPageRangeSelect.Checked)
+						.UsePageRange = optPageRangeSelect.Checked
 						.FirstPageNumber = CInt(txtPageRangeFrom.Text)
 						.LastPageNumber = CInt(txtPageRangeTo.Text)
 					End With
@@ -969,7 +969,7 @@ Friend Class frmExportOptions
 							Case 7
 								.ExcelAreaType = CrystalDecisions.Shared.AreaSectionKind.WholeReport
 						End Select
-						.ExcelUseConstantColumnWidth = CBool(optExcelUseConstantColumnWidth.Checked)
+						.ExcelUseConstantColumnWidth = optExcelUseConstantColumnWidth.Checked
 						.ExcelConstantColumnWidth = CDbl(txtExcelConstantColumnWidth.Text)
 						.ExportImages = CBool(chkExcelDataExportImages.CheckState)
 						.ExportObjectFormatting = CBool(chkExcelDataExportObjectFormatting.CheckState)

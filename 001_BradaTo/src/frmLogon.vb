@@ -80,20 +80,20 @@ Friend Class frmLogon
 	End Sub
 	
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
-		pstrServerName = CStr(cboServer.Text)
-		pstrDatabaseName = CStr(cboDatabase.Text)
-		pstrUserName = CStr(txtUserName.Text)
-		pstrUserPass = CStr(txtPassword.Text)
-		pstrRepSvr = CStr(cboServer.Text)
-		pstrRepDB = CStr(cboDatabase.Text)
-		pstrRepUsr = CStr(txtUserName.Text)
-		pstrRepPass = CStr(txtPassword.Text)
+		pstrServerName = cboServer.Text
+		pstrDatabaseName = cboDatabase.Text
+		pstrUserName = txtUserName.Text
+		pstrUserPass = txtPassword.Text
+		pstrRepSvr = cboServer.Text
+		pstrRepDB = cboDatabase.Text
+		pstrRepUsr = txtUserName.Text
+		pstrRepPass = txtPassword.Text
 		
         If chkSaveInfo.CheckState = CheckState.Checked Then
-            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "Server", CStr(cboServer.Text))
-            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "Database", CStr(cboDatabase.Text))
-            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "UN", CStr(txtUserName.Text))
-            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "PW", CStr(txtPassword.Text))
+            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "Server", cboServer.Text)
+            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "Database", cboDatabase.Text)
+            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "UN", txtUserName.Text)
+            SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "PW", txtPassword.Text)
             SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "Save", "1")
             SaveSetting(modGlobalSettings.pstrAppTitle, "Server", "Advanced", ChkSt(chkAdvanced.CheckState))
             Save_Logon()

@@ -673,8 +673,8 @@ Partial Friend Class frmMain
             dr("AttachFile") = chkSched_Attach.Checked
             dr("Email_Text") = txtSched_Email_Text.Text
             dr("HTML_EmbedEmail") = chkSched_HTML_Email_Body.Checked
-            dr("NextRun") = objSched.Next_Run_Time("AUTO", CDate(dtSched_StartTime.Value), cboSched_SchedUnit.SelectedIndex, CInt(txtSched_SchedIncrement.Text), CDate(dtSched_StartDate.Value), CInt(txtSched_SchedMinPastHr.Text), _
-                                                   CBool(chkSched_Sun.Checked), CBool(chkSched_Mon.Checked), CBool(chkSched_Tue.Checked), CBool(chkSched_Wed.Checked), CBool(chkSched_Thu.Checked), CBool(chkSched_Fri.Checked), CBool(chkSched_Sat.Checked))
+            dr("NextRun") = objSched.Next_Run_Time("AUTO", dtSched_StartTime.Value, cboSched_SchedUnit.SelectedIndex, CInt(txtSched_SchedIncrement.Text), dtSched_StartDate.Value, CInt(txtSched_SchedMinPastHr.Text), _
+                                                   chkSched_Sun.Checked, chkSched_Mon.Checked, chkSched_Tue.Checked, chkSched_Wed.Checked, chkSched_Thu.Checked, chkSched_Fri.Checked, chkSched_Sat.Checked)
             If boolNew Then dtSched.Rows.Add(dr)
             daSched.Update(dtSched)
             ' A new row comes back without its ID; it is the highest one.

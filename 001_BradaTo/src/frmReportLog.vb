@@ -88,7 +88,7 @@ Friend Class frmReportLog
                     pstrReportFile = ""
                 End If
                 Dim objDB As New BradaTo_Common.clsDatabase
-                Dim cn As New SqlCeConnection
+                Dim cn As SqlCeConnection
                 cn = objDB.ReportSDF
                 Dim daReports As New SqlCeDataAdapter(strSQL, cn)
                 Dim dt As New DataTable("tblReportLog")

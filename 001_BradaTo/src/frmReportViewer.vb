@@ -405,7 +405,7 @@ Friend Class frmReportViewer
     Private Sub tmrLoadTime_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrLoadTime.Tick
         Try
             If pbReport.Value + tmrLoadTime.Interval <= pbReport.Maximum Then
-                pbReport.Value = pbReport.Value + CInt(tmrLoadTime.Interval)
+                pbReport.Value = pbReport.Value + tmrLoadTime.Interval
             Else
                 pbReport.Visible = False
                 tmrLoadTime.Enabled = False

@@ -54,7 +54,7 @@ Friend Class frmServerInfo
 			End If
 
 			Dim objDatabase As New BradaTo_Common.clsDatabase
-			Dim cnDatabase As New SqlCeConnection
+			Dim cnDatabase As SqlCeConnection
 			cnDatabase = objDatabase.ReportSDF
 
 			adServInf = New SqlCeDataAdapter(sqlData, cnDatabase)

@@ -22,7 +22,7 @@ Public Class frmUsers
 
             'Get Database info
             Dim objDB As New BradaTo_Common.clsDatabase
-            Dim cn As New SqlCeConnection
+            Dim cn As SqlCeConnection
             cn = objDB.ReportSDF
 
             'USERS

@@ -60,7 +60,7 @@ Module modReportExport
                                 Else
                                     ' A name not listed below falls through and leaves
                                     ' ExcelAreaType unchanged.
-                                    Select Case CType(drSES.Item("PropValue").ToString, String)
+                                    Select Case drSES.Item("PropValue").ToString
                                         Case "Detail"
                                             .ExcelAreaType = CrystalDecisions.Shared.ExcelAreaType.Details
                                         Case "Group Footer"
@@ -116,9 +116,9 @@ Module modReportExport
                             Case BradaTo_Common.enuScheduleFields.TEXT_FieldDelimiter
                                 ' The whole stored string is used as the delimiter, with no
                                 ' length check here.
-                                .CharFieldDelimiter = CType(drSES.Item("PropValue").ToString, String)
+                                .CharFieldDelimiter = drSES.Item("PropValue").ToString
                             Case BradaTo_Common.enuScheduleFields.TEXT_StringDelimiter
-                                .CharStringDelimiter = CType(drSES.Item("PropValue").ToString, String)
+                                .CharStringDelimiter = drSES.Item("PropValue").ToString
                             Case BradaTo_Common.enuScheduleFields.CSV_ReportGroupOnSingleLine
                                 ' Both CSV options store integer codes that are passed through
                                 ' without range checks.

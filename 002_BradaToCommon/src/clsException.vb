@@ -103,7 +103,7 @@ Public Class clsException
             End Try
             Try
                 If strExMethod = "" Then
-                    strExMethod = sTrace.GetFrame(0).GetMethod.Name.ToString()
+                    strExMethod = sTrace.GetFrame(0).GetMethod.Name
                 End If
             Catch iex As Exception
             End Try

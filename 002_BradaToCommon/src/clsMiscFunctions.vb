@@ -314,7 +314,7 @@ Public Class clsMiscFunctions
         End Try
     End Function
     Public Function SystemDirectory() As String
-        Return Environment.SystemDirectory.ToString
+        Return Environment.SystemDirectory
     End Function
     Public Function ReadFileText(ByVal strFileName As String) As String
         'Read the text from a file and return as a string
@@ -332,7 +332,7 @@ Public Class clsMiscFunctions
     End Function
     Public Function CurrentUser() As String
         ' The user name is always upper-cased.
-        Return Environment.UserName.ToUpper.ToString
+        Return Environment.UserName.ToUpper
     End Function
 
 End Class

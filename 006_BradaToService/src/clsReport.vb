@@ -540,7 +540,6 @@ Public Class clsReport
         Dim objDB As New BradaTo_Common.clsDatabase
         Dim objImage As Object
         Dim strArrayLocations() As String
-        Dim tempStr As String = ""
         Dim strReportImage As String
         Rem Get tblReportParameters contents
         Dim dA As SqlCeDataAdapter
@@ -612,7 +611,7 @@ Public Class clsReport
                                 If strExportFile.StartsWith("ftp://") Then
                                     boolFTPUpload = True
                                     strFTPUploadFile = strExportFile
-                                    strExportFile = My.Computer.FileSystem.SpecialDirectories.Temp.ToString & "\" & objFTP.GetFileName(strFTPUploadFile)
+                                    strExportFile = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & objFTP.GetFileName(strFTPUploadFile)
                                 End If
                                 Dim boolHTTPUpload As Boolean = False
                                 Dim strHTTPUploadFile As String = ""
@@ -621,15 +620,13 @@ Public Class clsReport
                                 If strExportFile.StartsWith("http://") Or strExportFile.StartsWith("https://") Then
                                     boolHTTPUpload = True
                                     strHTTPUploadFile = strExportFile
-                                    strExportFile = My.Computer.FileSystem.SpecialDirectories.Temp.ToString & "\" & objFTP.GetFileName(strHTTPUploadFile)
+                                    strExportFile = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & objFTP.GetFileName(strHTTPUploadFile)
                                 End If
                                 If strExportFile.EndsWith(strFileExt) = False And strExportFile.EndsWith(".tmp") = False And strExportFile.EndsWith(".txt") = False And strExportFile.EndsWith(".xml") = False Then
                                     strExportFile = strExportFile & "." & strFileExt
                                 End If
                                 strExportFileHTML = objMisc.GetPath(strExportFile) & objMisc.GetFileName(strReportFileName, True) & "\" & objMisc.GetFileName(strExportFile)
-                                tempStr = strExportFile
-
-                                objMisc.CheckDir(tempStr)
+                                objMisc.CheckDir(strExportFile)
                                 If boolOverwrite = False Then strExportFile = objMisc.Check_FileName(strExportFile, "NUM")
                                 Dim objDiskOpt As New CrystalDecisions.Shared.DiskFileDestinationOptions
                                 objDiskOpt.DiskFileName = strExportFile

@@ -211,8 +211,7 @@ Module modReportConnect
 
 
     Private Function UseConnectionFile(ByRef crReport As ReportDocument) As Boolean
-        Dim boolUseConnFile As Boolean
-        Return boolUseConnFile
+        Return False
     End Function
 
 End Module
