@@ -296,41 +296,41 @@ Public Class frmCommandWizard
                 Next
 
                 If oINI.ReadINI(strConfigFile, "ExportPages", "All", "1") = "0" Then
-                    LoadExpSettings(2, "0")
-                    LoadExpSettings(3, oINI.ReadINI(strConfigFile, "ExportPages", "First", "1"))
+                    LoadExpSettings(BradaTo_Common.enuScheduleFields.ExportCertainPages, "0")
+                    LoadExpSettings(BradaTo_Common.enuScheduleFields.FirstPageNumber, oINI.ReadINI(strConfigFile, "ExportPages", "First", "1"))
                     Debug.Print(oINI.ReadINI(strConfigFile, "ExportPages", "First", "1"))
-                    LoadExpSettings(4, oINI.ReadINI(strConfigFile, "ExportPages", "Last", "1"))
+                    LoadExpSettings(BradaTo_Common.enuScheduleFields.LastPageNumber, oINI.ReadINI(strConfigFile, "ExportPages", "Last", "1"))
                 End If
 
-                If oINI.ReadINI(strConfigFile, "PDF", "CreateBookmarksFromGroupTree", "0") = "1" Then LoadExpSettings(70, "1")
-                If oINI.ReadINI(strConfigFile, "HTML", "MultiPage", "0") = "1" Then LoadExpSettings(5, "1")
-                If oINI.ReadINI(strConfigFile, "HTML", "PageNav", "0") = "1" Then LoadExpSettings(6, "1")
+                If oINI.ReadINI(strConfigFile, "PDF", "CreateBookmarksFromGroupTree", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.PDF_CreateBookmarksFromGroupTree, "1")
+                If oINI.ReadINI(strConfigFile, "HTML", "MultiPage", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.HTML_SeparatePages, "1")
+                If oINI.ReadINI(strConfigFile, "HTML", "PageNav", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.HTML_PageNavigator, "1")
 
-                If oINI.ReadINI(strConfigFile, "CSV", "FieldDelimiter", ",") <> "," Then LoadExpSettings(22, oINI.ReadINI(strConfigFile, "CSV", "FieldDelimiter", ","))
-                If oINI.ReadINI(strConfigFile, "CSV", "StringDelimiter", """") <> """" Then LoadExpSettings(23, oINI.ReadINI(strConfigFile, "CSV", "StringDelimiter", """"))
-                If oINI.ReadINI(strConfigFile, "CSV", "GroupSection", "0") <> "0" Then LoadExpSettings(60, oINI.ReadINI(strConfigFile, "CSV", "GroupSection", "0"))
-                If oINI.ReadINI(strConfigFile, "CSV", "ReportSection", "0") <> "0" Then LoadExpSettings(61, oINI.ReadINI(strConfigFile, "CSV", "ReportSection", "0"))
+                If oINI.ReadINI(strConfigFile, "CSV", "FieldDelimiter", ",") <> "," Then LoadExpSettings(BradaTo_Common.enuScheduleFields.TEXT_FieldDelimiter, oINI.ReadINI(strConfigFile, "CSV", "FieldDelimiter", ","))
+                If oINI.ReadINI(strConfigFile, "CSV", "StringDelimiter", """") <> """" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.TEXT_StringDelimiter, oINI.ReadINI(strConfigFile, "CSV", "StringDelimiter", """"))
+                If oINI.ReadINI(strConfigFile, "CSV", "GroupSection", "0") <> "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.CSV_ReportGroupOnSingleLine, oINI.ReadINI(strConfigFile, "CSV", "GroupSection", "0"))
+                If oINI.ReadINI(strConfigFile, "CSV", "ReportSection", "0") <> "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.CSV_WhenReportGroupChangesSkipLines, oINI.ReadINI(strConfigFile, "CSV", "ReportSection", "0"))
 
-                If oINI.ReadINI(strConfigFile, "TXT", "CharPerIn", "12") <> "12" Then LoadExpSettings(20, oINI.ReadINI(strConfigFile, "TXT", "CharPerIn", "12"))
-                If oINI.ReadINI(strConfigFile, "TXT", "LinesPerPage", "60") <> "60" Then LoadExpSettings(21, oINI.ReadINI(strConfigFile, "TXT", "LinesPerPage", "60"))
+                If oINI.ReadINI(strConfigFile, "TXT", "CharPerIn", "12") <> "12" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.TEXT_CharactersPerInch, oINI.ReadINI(strConfigFile, "TXT", "CharPerIn", "12"))
+                If oINI.ReadINI(strConfigFile, "TXT", "LinesPerPage", "60") <> "60" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.TEXT_LinesBeforePageBreak, oINI.ReadINI(strConfigFile, "TXT", "LinesPerPage", "60"))
 
-                If oINI.ReadINI(strConfigFile, "RTF", "InsertPageBreaks", "1") = "0" Then LoadExpSettings(80, "0")
+                If oINI.ReadINI(strConfigFile, "RTF", "InsertPageBreaks", "1") = "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.RTF_InsertPageBreaks, "0")
 
-                If oINI.ReadINI(strConfigFile, "Excel", "UseConstantColumnWidth", "0") = "1" Then LoadExpSettings(9, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "ConstantColumnWidth", "48") <> "48" Then LoadExpSettings(10, oINI.ReadINI(strConfigFile, "Excel", "ConstantColumnWidth", "48"))
-                If oINI.ReadINI(strConfigFile, "Excel", "AreaType", "0") <> "0" Then LoadExpSettings(11, oINI.ReadINI(strConfigFile, "Excel", "AreaType", "0"))
-                If oINI.ReadINI(strConfigFile, "Excel", "TabHasColumnHeadings", "1") = "0" Then LoadExpSettings(12, "0")
-                If oINI.ReadINI(strConfigFile, "Excel", "PageBreaks", "1") = "0" Then LoadExpSettings(15, "0")
-                If oINI.ReadINI(strConfigFile, "Excel", "ConvertDateToString", "0") = "1" Then LoadExpSettings(16, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "ShowGridlines", "0") = "1" Then LoadExpSettings(17, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "ExportImages", "0") = "1" Then LoadExpSettings(51, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "ExportPageHeaderAndPageFooter", "1") = "0" Then LoadExpSettings(52, "0")
-                If oINI.ReadINI(strConfigFile, "Excel", "MaintainColumnAlignment", "1") = "0" Then LoadExpSettings(53, "0")
-                If oINI.ReadINI(strConfigFile, "Excel", "UseWorksheetFunctionsForSummaries", "0") = "1" Then LoadExpSettings(54, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "ExportObjectFormatting", "0") = "1" Then LoadExpSettings(55, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "SimplifyPageHeaders", "1") = "0" Then LoadExpSettings(56, "0")
-                If oINI.ReadINI(strConfigFile, "Excel", "MaintainRelativeObjectPosition", "0") = "1" Then LoadExpSettings(57, "1")
-                If oINI.ReadINI(strConfigFile, "Excel", "ShowGroupOutlines", "0") = "1" Then LoadExpSettings(58, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "UseConstantColumnWidth", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_SameColumnWidth, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "ConstantColumnWidth", "48") <> "48" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ColumnWidth, oINI.ReadINI(strConfigFile, "Excel", "ConstantColumnWidth", "48"))
+                If oINI.ReadINI(strConfigFile, "Excel", "AreaType", "0") <> "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_CertainAreaType, oINI.ReadINI(strConfigFile, "Excel", "AreaType", "0"))
+                If oINI.ReadINI(strConfigFile, "Excel", "TabHasColumnHeadings", "1") = "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_FirstRowColumnHeading, "0")
+                If oINI.ReadINI(strConfigFile, "Excel", "PageBreaks", "1") = "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_PageBreaks, "0")
+                If oINI.ReadINI(strConfigFile, "Excel", "ConvertDateToString", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ConvertDatesToString, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "ShowGridlines", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ShowGridLines, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "ExportImages", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ExportImages, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "ExportPageHeaderAndPageFooter", "1") = "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ExportPageHeaderAndFooter, "0")
+                If oINI.ReadINI(strConfigFile, "Excel", "MaintainColumnAlignment", "1") = "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_MaintainColumnAlignment, "0")
+                If oINI.ReadINI(strConfigFile, "Excel", "UseWorksheetFunctionsForSummaries", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_UseWorksheetFunctions, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "ExportObjectFormatting", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ExportObjectFormatting, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "SimplifyPageHeaders", "1") = "0" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_SimplifyPageHeaders, "0")
+                If oINI.ReadINI(strConfigFile, "Excel", "MaintainRelativeObjectPosition", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_MaintainRelativeObjectPosition, "1")
+                If oINI.ReadINI(strConfigFile, "Excel", "ShowGroupOutlines", "0") = "1" Then LoadExpSettings(BradaTo_Common.enuScheduleFields.XLS_ShowGroupOutlines, "1")
             End If
         Catch ex As Exception
             Dim clsException As New BradaTo_Common.clsException(ex, True, True, ToString)
@@ -608,13 +608,13 @@ Public Class frmCommandWizard
             If oRep.HasOptions Then
                 For i As Integer = 1 To pcolExportKey.Count
                     Select Case CInt(pcolExportKey(i))
-                        Case 1
-                        Case 2
+                        Case BradaTo_Common.enuScheduleFields.ExportAllPages
+                        Case BradaTo_Common.enuScheduleFields.ExportCertainPages
                             strContent.AppendLine("[ExportPages]")
                             strContent.AppendLine("All=0")
-                        Case 3
+                        Case BradaTo_Common.enuScheduleFields.FirstPageNumber
                             strContent.AppendLine("First=" & pcolExportValue(i).ToString)
-                        Case 4
+                        Case BradaTo_Common.enuScheduleFields.LastPageNumber
                             strContent.AppendLine("Last=" & pcolExportValue(i).ToString)
                     End Select
                 Next
@@ -623,67 +623,67 @@ Public Class frmCommandWizard
                 For i As Integer = 1 To pcolExportKey.Count
                     Select Case CInt(pcolExportKey(i))
                         'HTML
-                        Case 5
+                        Case BradaTo_Common.enuScheduleFields.HTML_SeparatePages
                             strContent.AppendLine("MultiPage=" & pcolExportValue(i).ToString)
-                        Case 6
+                        Case BradaTo_Common.enuScheduleFields.HTML_PageNavigator
                             strContent.AppendLine("PageNav=" & pcolExportValue(i).ToString)
-                        Case 7
+                        Case BradaTo_Common.enuScheduleFields.XML_AllowMultipleFiles
 
-                        Case 20
+                        Case BradaTo_Common.enuScheduleFields.TEXT_CharactersPerInch
                             strContent.AppendLine("CharPerIn=" & pcolExportValue(i).ToString)
-                        Case 21
+                        Case BradaTo_Common.enuScheduleFields.TEXT_LinesBeforePageBreak
                             strContent.AppendLine("LinesPerPage=" & pcolExportValue(i).ToString)
-                        Case 22
+                        Case BradaTo_Common.enuScheduleFields.TEXT_FieldDelimiter
                             strContent.AppendLine("FieldDelimiter=" & pcolExportValue(i).ToString)
-                        Case 23
+                        Case BradaTo_Common.enuScheduleFields.TEXT_StringDelimiter
                             strContent.AppendLine("StringDelimiter=" & pcolExportValue(i).ToString)
-                        Case 60
+                        Case BradaTo_Common.enuScheduleFields.CSV_ReportGroupOnSingleLine
                             strContent.AppendLine("GroupSection=" & pcolExportValue(i).ToString)
-                        Case 61
+                        Case BradaTo_Common.enuScheduleFields.CSV_WhenReportGroupChangesSkipLines
                             strContent.AppendLine("ReportSection=" & pcolExportValue(i).ToString)
 
-                        Case 8
+                        Case BradaTo_Common.enuScheduleFields.HTML_ImagePath
 
-                        Case 9
+                        Case BradaTo_Common.enuScheduleFields.XLS_SameColumnWidth
                             strContent.AppendLine("UseConstantColumnWidth=" & pcolExportValue(i).ToString)
-                        Case 10
+                        Case BradaTo_Common.enuScheduleFields.XLS_ColumnWidth
                             strContent.AppendLine("ConstantColumnWidth=" & pcolExportValue(i).ToString)
-                        Case 11
+                        Case BradaTo_Common.enuScheduleFields.XLS_CertainAreaType
                             strContent.AppendLine("AreaType=" & pcolExportValue(i).ToString)
-                        Case 12
+                        Case BradaTo_Common.enuScheduleFields.XLS_FirstRowColumnHeading
                             strContent.AppendLine("TabHasColumnHeadings=" & pcolExportValue(i).ToString)
-                        Case 13
+                        Case BradaTo_Common.enuScheduleFields.XLS_FillEmptyColumns
 
-                        Case 14
+                        Case BradaTo_Common.enuScheduleFields.XLS_FillEmptyColumnsWith
 
-                        Case 15
+                        Case BradaTo_Common.enuScheduleFields.XLS_PageBreaks
                             strContent.AppendLine("PageBreaks=" & pcolExportValue(i).ToString)
-                        Case 16
+                        Case BradaTo_Common.enuScheduleFields.XLS_ConvertDatesToString
                             strContent.AppendLine("ConvertDateToString=" & pcolExportValue(i).ToString)
-                        Case 17
+                        Case BradaTo_Common.enuScheduleFields.XLS_ShowGridLines
                             strContent.AppendLine("ShowGridlines=" & pcolExportValue(i).ToString)
 
-                        Case 50
+                        Case BradaTo_Common.enuScheduleFields.XLS_HeadingFooterOnEachPage
                             strContent.AppendLine("HeaderFooter=" & pcolExportValue(i).ToString)
-                        Case 51
+                        Case BradaTo_Common.enuScheduleFields.XLS_ExportImages
                             strContent.AppendLine("ExportImages=" & pcolExportValue(i).ToString)
-                        Case 52
+                        Case BradaTo_Common.enuScheduleFields.XLS_ExportPageHeaderAndFooter
                             strContent.AppendLine("ExportPageHeaderAndPageFooter=" & pcolExportValue(i).ToString)
-                        Case 53
+                        Case BradaTo_Common.enuScheduleFields.XLS_MaintainColumnAlignment
                             strContent.AppendLine("MaintainColumnAlignment=" & pcolExportValue(i).ToString)
-                        Case 54
+                        Case BradaTo_Common.enuScheduleFields.XLS_UseWorksheetFunctions
                             strContent.AppendLine("UseWorksheetFunctionsForSummaries=" & pcolExportValue(i).ToString)
-                        Case 55
+                        Case BradaTo_Common.enuScheduleFields.XLS_ExportObjectFormatting
                             strContent.AppendLine("ExportObjectFormatting=" & pcolExportValue(i).ToString)
-                        Case 56
+                        Case BradaTo_Common.enuScheduleFields.XLS_SimplifyPageHeaders
                             strContent.AppendLine("SimplifyPageHeaders=" & pcolExportValue(i).ToString)
-                        Case 57
+                        Case BradaTo_Common.enuScheduleFields.XLS_MaintainRelativeObjectPosition
                             strContent.AppendLine("MaintainRelativeObjectPosition=" & pcolExportValue(i).ToString)
-                        Case 58
+                        Case BradaTo_Common.enuScheduleFields.XLS_ShowGroupOutlines
                             strContent.AppendLine("ShowGroupOutlines=" & pcolExportValue(i).ToString)
-                        Case 70
+                        Case BradaTo_Common.enuScheduleFields.PDF_CreateBookmarksFromGroupTree
                             strContent.AppendLine("CreateBookmarksFromGroupTree=" & pcolExportValue(i).ToString)
-                        Case 80
+                        Case BradaTo_Common.enuScheduleFields.RTF_InsertPageBreaks
                             strContent.AppendLine("InsertPageBreaks=" & pcolExportValue(i).ToString)
                     End Select
                 Next
@@ -978,73 +978,73 @@ Public Class frmCommandWizard
             Dim strAppend As String = ""
 
             Select Case CInt(pcolExportKey(i))
-                Case 2
+                Case BradaTo_Common.enuScheduleFields.ExportCertainPages
                     strAppend = "AP=0"
-                Case 3
+                Case BradaTo_Common.enuScheduleFields.FirstPageNumber
                     strAppend = "FP=" & pcolExportValue(i).ToString
-                Case 4
+                Case BradaTo_Common.enuScheduleFields.LastPageNumber
                     strAppend = "LP=" & pcolExportValue(i).ToString
-                Case 5
+                Case BradaTo_Common.enuScheduleFields.HTML_SeparatePages
                     strAppend = "HM=" & pcolExportValue(i).ToString
-                Case 6
+                Case BradaTo_Common.enuScheduleFields.HTML_PageNavigator
                     strAppend = "HN=" & pcolExportValue(i).ToString
-                Case 7
+                Case BradaTo_Common.enuScheduleFields.XML_AllowMultipleFiles
 
-                Case 20
+                Case BradaTo_Common.enuScheduleFields.TEXT_CharactersPerInch
                     strAppend = "TCPI=" & pcolExportValue(i).ToString
-                Case 21
+                Case BradaTo_Common.enuScheduleFields.TEXT_LinesBeforePageBreak
                     strAppend = "TLPP=" & pcolExportValue(i).ToString
-                Case 22
+                Case BradaTo_Common.enuScheduleFields.TEXT_FieldDelimiter
                     strAppend = "CFD=" & pcolExportValue(i).ToString
-                Case 23
+                Case BradaTo_Common.enuScheduleFields.TEXT_StringDelimiter
                     strAppend = "CSD=" & pcolExportValue(i).ToString
-                Case 60
+                Case BradaTo_Common.enuScheduleFields.CSV_ReportGroupOnSingleLine
                     strAppend = "CGS=" & pcolExportValue(i).ToString
-                Case 61
+                Case BradaTo_Common.enuScheduleFields.CSV_WhenReportGroupChangesSkipLines
                     strAppend = "CRS=" & pcolExportValue(i).ToString
 
-                Case 8
+                Case BradaTo_Common.enuScheduleFields.HTML_ImagePath
 
-                Case 9
+                Case BradaTo_Common.enuScheduleFields.XLS_SameColumnWidth
                     strAppend = "EC=" & pcolExportValue(i).ToString
-                Case 10
+                Case BradaTo_Common.enuScheduleFields.XLS_ColumnWidth
                     strAppend = "EW=" & pcolExportValue(i).ToString
-                Case 11
+                Case BradaTo_Common.enuScheduleFields.XLS_CertainAreaType
                     strAppend = "EA=" & pcolExportValue(i).ToString
-                Case 12
+                Case BradaTo_Common.enuScheduleFields.XLS_FirstRowColumnHeading
                     strAppend = "EH=" & pcolExportValue(i).ToString
-                Case 13
+                Case BradaTo_Common.enuScheduleFields.XLS_FillEmptyColumns
 
-                Case 14
+                Case BradaTo_Common.enuScheduleFields.XLS_FillEmptyColumnsWith
 
-                Case 15
+                Case BradaTo_Common.enuScheduleFields.XLS_PageBreaks
                     strAppend = "EP=" & pcolExportValue(i).ToString
-                Case 16
+                Case BradaTo_Common.enuScheduleFields.XLS_ConvertDatesToString
                     strAppend = "ED=" & pcolExportValue(i).ToString
-                Case 17
+                Case BradaTo_Common.enuScheduleFields.XLS_ShowGridLines
                     strAppend = "EG=" & pcolExportValue(i).ToString
 
-                Case 50
+                Case BradaTo_Common.enuScheduleFields.XLS_HeadingFooterOnEachPage
                     strAppend = "EHF=" & pcolExportValue(i).ToString
-                Case 51
+                Case BradaTo_Common.enuScheduleFields.XLS_ExportImages
                     strAppend = "EEI=" & pcolExportValue(i).ToString
-                Case 52
+                Case BradaTo_Common.enuScheduleFields.XLS_ExportPageHeaderAndFooter
                     strAppend = "EEHF=" & pcolExportValue(i).ToString
-                Case 53
+                Case BradaTo_Common.enuScheduleFields.XLS_MaintainColumnAlignment
                     strAppend = "EMCA=" & pcolExportValue(i).ToString
-                Case 54
+                Case BradaTo_Common.enuScheduleFields.XLS_UseWorksheetFunctions
                     strAppend = "EUWF=" & pcolExportValue(i).ToString
-                Case 55
+                Case BradaTo_Common.enuScheduleFields.XLS_ExportObjectFormatting
                     strAppend = "EEOF=" & pcolExportValue(i).ToString
-                Case 56
+                Case BradaTo_Common.enuScheduleFields.XLS_SimplifyPageHeaders
                     strAppend = "ESPH=" & pcolExportValue(i).ToString
-                Case 57
+                Case BradaTo_Common.enuScheduleFields.XLS_MaintainRelativeObjectPosition
                     strAppend = "EMRP=" & pcolExportValue(i).ToString
-                Case 58
+                Case BradaTo_Common.enuScheduleFields.XLS_ShowGroupOutlines
                     strAppend = "ESGO=" & pcolExportValue(i).ToString
-                Case 70
+                Case BradaTo_Common.enuScheduleFields.PDF_CreateBookmarksFromGroupTree
                     strAppend = "PCB=" & pcolExportValue(i).ToString
-                Case 80
+                Case BradaTo_Common.enuScheduleFields.RTF_InsertPageBreaks
                     strAppend = "RPB=" & pcolExportValue(i).ToString
             End Select
 

@@ -418,39 +418,39 @@ Friend Class frmExportOptions
 		
 		Try
 			Select Case intType
-				Case 1
+				Case enuScheduleFields.ExportAllPages
 					optPageRangeAll.Checked = True
-				Case 2
+				Case enuScheduleFields.ExportCertainPages
 					optPageRangeSelect.Checked = True
-				Case 3
+				Case enuScheduleFields.FirstPageNumber
 					txtPageRangeFrom.Text = strValue
-				Case 4
+				Case enuScheduleFields.LastPageNumber
 					txtPageRangeTo.Text = strValue
-				Case 5
+				Case enuScheduleFields.HTML_SeparatePages
 					chkHTMLEnableSeparatedPages.CheckState = CInt(strValue)
-				Case 6
+				Case enuScheduleFields.HTML_PageNavigator
 					chkHTMLHasPageNavigator.CheckState = CInt(strValue)
-				Case 7
+				Case enuScheduleFields.XML_AllowMultipleFiles
 					chkXMLAllowMultipleFiles.CheckState = CInt(strValue)
-				Case 20
+				Case enuScheduleFields.TEXT_CharactersPerInch
 					txtCharPerIn.Text = strValue
-				Case 21
+				Case enuScheduleFields.TEXT_LinesBeforePageBreak
 					txtLinesPerPage.Text = strValue
-				Case 22
+				Case enuScheduleFields.TEXT_FieldDelimiter
 					txtFieldDelimiter.Text = strValue
-				Case 23
+				Case enuScheduleFields.TEXT_StringDelimiter
 					txtStringDelimiter.Text = strValue
-				Case 60
+				Case enuScheduleFields.CSV_ReportGroupOnSingleLine
 					cboCsvGroupSectionsOption.SelectedIndex = CInt(strValue)
-				Case 61
+				Case enuScheduleFields.CSV_WhenReportGroupChangesSkipLines
 					cboCsvReportSectionsOption.SelectedIndex = CInt(strValue)
 					
-				Case 8
-				Case 9
+				Case enuScheduleFields.HTML_ImagePath
+				Case enuScheduleFields.XLS_SameColumnWidth
 					optExcelUseConstantColumnWidth.Checked = CBool(strValue)
-				Case 10
+				Case enuScheduleFields.XLS_ColumnWidth
 					txtExcelConstantColumnWidth.Text = strValue
-				Case 11
+				Case enuScheduleFields.XLS_CertainAreaType
 					' Area type applies only to the Excel formats and forces object-based
 					' widths, since the area type combo is enabled only in that mode. A
 					' non-numeric value leaves the combo as is.
@@ -460,40 +460,40 @@ Friend Class frmExportOptions
 						End If
 						optExcelUseObjectColumnWidth.Checked = True
 					End If
-				Case 12
+				Case enuScheduleFields.XLS_FirstRowColumnHeading
 					chkExcelTabHasColumnHeadings.CheckState = CInt(strValue)
-				Case 13
-				Case 14
-				Case 15
+				Case enuScheduleFields.XLS_FillEmptyColumns
+				Case enuScheduleFields.XLS_FillEmptyColumnsWith
+				Case enuScheduleFields.XLS_PageBreaks
 					chkExcelPageBreaks.CheckState = CInt(strValue)
-				Case 16
+				Case enuScheduleFields.XLS_ConvertDatesToString
 					chkExcelConvertDateToString.CheckState = CInt(strValue)
-				Case 17
+				Case enuScheduleFields.XLS_ShowGridLines
 					chkExcelShowGridlines.CheckState = CInt(strValue)
 					
-				Case 50
+				Case enuScheduleFields.XLS_HeadingFooterOnEachPage
 					cboExcelHeaderFooter.SelectedIndex = CInt(strValue)
-				Case 51
+				Case enuScheduleFields.XLS_ExportImages
 					chkExcelDataExportImages.CheckState = CInt(strValue)
-				Case 52
+				Case enuScheduleFields.XLS_ExportPageHeaderAndFooter
 					chkExcelDataExportPageHeaderAndPageFooter.CheckState = CInt(strValue)
-				Case 53
+				Case enuScheduleFields.XLS_MaintainColumnAlignment
 					chkExcelDataMaintainColumnAlignment.CheckState = CInt(strValue)
-				Case 54
+				Case enuScheduleFields.XLS_UseWorksheetFunctions
 					chkExcelDataUseWorksheetFunctionsForSummaries.CheckState = CInt(strValue)
-				Case 55
+				Case enuScheduleFields.XLS_ExportObjectFormatting
 					chkExcelDataExportObjectFormatting.CheckState = CInt(strValue)
-				Case 56
+				Case enuScheduleFields.XLS_SimplifyPageHeaders
 					chkExcelDataSimplifyPageHeaders.CheckState = CInt(strValue)
-				Case 57
+				Case enuScheduleFields.XLS_MaintainRelativeObjectPosition
 					chkExcelDataMaintainRelativeObjectPosition.CheckState = CInt(strValue)
-				Case 58
+				Case enuScheduleFields.XLS_ShowGroupOutlines
 					chkExcelDataShowGroupOutlines.CheckState = CInt(strValue)
 					
-				Case 70
+				Case enuScheduleFields.PDF_CreateBookmarksFromGroupTree
 					chkPDF_CreateBookmarks.CheckState = CInt(strValue)
 					
-				Case 80
+				Case enuScheduleFields.RTF_InsertPageBreaks
 					chkRtfInsertPageBreaks.CheckState = CInt(strValue)
 			End Select
 			
@@ -694,73 +694,73 @@ Friend Class frmExportOptions
 					' Only non-default values are written throughout, and a missing code means the
 					' LoadSettings default. Code 1 (All) is never written because All is the
 					' default.
-					Call SaveExportOptionsToDB(2, "1")
-					Call SaveExportOptionsToDB(3, txtPageRangeFrom.Text)
-					Call SaveExportOptionsToDB(4, txtPageRangeTo.Text)
+					Call SaveExportOptionsToDB(enuScheduleFields.ExportCertainPages, "1")
+					Call SaveExportOptionsToDB(enuScheduleFields.FirstPageNumber, txtPageRangeFrom.Text)
+					Call SaveExportOptionsToDB(enuScheduleFields.LastPageNumber, txtPageRangeTo.Text)
 				End If
 				
 				'Save HTML settings
 				If chkHTMLEnableSeparatedPages.CheckState = System.Windows.Forms.CheckState.Checked And fraHTML.Visible = True Then
-					Call SaveExportOptionsToDB(5, "1")
-					If chkHTMLHasPageNavigator.CheckState = System.Windows.Forms.CheckState.Checked Then Call SaveExportOptionsToDB(6, "1")
+					Call SaveExportOptionsToDB(enuScheduleFields.HTML_SeparatePages, "1")
+					If chkHTMLHasPageNavigator.CheckState = System.Windows.Forms.CheckState.Checked Then Call SaveExportOptionsToDB(enuScheduleFields.HTML_PageNavigator, "1")
 				End If
 				
 				'Save XML options
-				If chkXMLAllowMultipleFiles.CheckState = System.Windows.Forms.CheckState.Unchecked And fraXML.Visible = True Then Call SaveExportOptionsToDB(7, "0")
+				If chkXMLAllowMultipleFiles.CheckState = System.Windows.Forms.CheckState.Unchecked And fraXML.Visible = True Then Call SaveExportOptionsToDB(enuScheduleFields.XML_AllowMultipleFiles, "0")
 				
 				'Save excel options
 				If fraExcel.Visible = True Then
 					If cboExcelHeaderFooter.SelectedIndex > 0 Then
-						Call SaveExportOptionsToDB(50, cboExcelHeaderFooter.SelectedIndex.ToString)
+						Call SaveExportOptionsToDB(enuScheduleFields.XLS_HeadingFooterOnEachPage, cboExcelHeaderFooter.SelectedIndex.ToString)
 					End If
 					If optExcelUseConstantColumnWidth.Checked = True Then
-						Call SaveExportOptionsToDB(9, "1")
-						Call SaveExportOptionsToDB(10, txtExcelConstantColumnWidth.Text)
+						Call SaveExportOptionsToDB(enuScheduleFields.XLS_SameColumnWidth, "1")
+						Call SaveExportOptionsToDB(enuScheduleFields.XLS_ColumnWidth, txtExcelConstantColumnWidth.Text)
 					Else
 						If cboExcelAreaType.SelectedIndex > 0 Then
-							Call SaveExportOptionsToDB(11, cboExcelAreaType.SelectedIndex.ToString)
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_CertainAreaType, cboExcelAreaType.SelectedIndex.ToString)
 						End If
 					End If
 					
 					If fraExcelOptions1.Visible = True Then
 						If chkExcelTabHasColumnHeadings.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-							Call SaveExportOptionsToDB(12, "0")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_FirstRowColumnHeading, "0")
 						End If
 						If chkExcelPageBreaks.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-							Call SaveExportOptionsToDB(15, "0")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_PageBreaks, "0")
 						End If
 						If chkExcelConvertDateToString.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(16, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_ConvertDatesToString, "1")
 						End If
 						If chkExcelShowGridlines.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(17, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_ShowGridLines, "1")
 						End If
 					End If
 					
 					If fraExcelOptions2.Visible = True Then
 						If chkExcelDataExportImages.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(51, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_ExportImages, "1")
 						End If
 						If chkExcelDataExportPageHeaderAndPageFooter.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-							Call SaveExportOptionsToDB(52, "0")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_ExportPageHeaderAndFooter, "0")
 						End If
 						If chkExcelDataMaintainColumnAlignment.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-							Call SaveExportOptionsToDB(53, "0")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_MaintainColumnAlignment, "0")
 						End If
 						If chkExcelDataUseWorksheetFunctionsForSummaries.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(54, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_UseWorksheetFunctions, "1")
 						End If
 						If chkExcelDataExportObjectFormatting.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(55, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_ExportObjectFormatting, "1")
 						End If
 						If chkExcelDataSimplifyPageHeaders.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-							Call SaveExportOptionsToDB(56, "0")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_SimplifyPageHeaders, "0")
 						End If
 						If chkExcelDataMaintainRelativeObjectPosition.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(57, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_MaintainRelativeObjectPosition, "1")
 						End If
 						If chkExcelDataShowGroupOutlines.CheckState = System.Windows.Forms.CheckState.Checked Then
-							Call SaveExportOptionsToDB(58, "1")
+							Call SaveExportOptionsToDB(enuScheduleFields.XLS_ShowGroupOutlines, "1")
 						End If
 					End If
 					
@@ -769,30 +769,30 @@ Friend Class frmExportOptions
 				'Save txt options
 				If fraTXT.Visible = True Then
 					' Compared as numbers, so "12.0" counts as the default and is not stored.
-					If CDbl(txtCharPerIn.Text) <> 12 Then Call SaveExportOptionsToDB(20, txtCharPerIn.Text)
-					If CDbl(txtLinesPerPage.Text) <> 60 Then Call SaveExportOptionsToDB(21, txtLinesPerPage.Text)
+					If CDbl(txtCharPerIn.Text) <> 12 Then Call SaveExportOptionsToDB(enuScheduleFields.TEXT_CharactersPerInch, txtCharPerIn.Text)
+					If CDbl(txtLinesPerPage.Text) <> 60 Then Call SaveExportOptionsToDB(enuScheduleFields.TEXT_LinesBeforePageBreak, txtLinesPerPage.Text)
 				End If
 				
 				'Save delimited options
 				If fraCHR.Visible = True Then
 					If cboCsvGroupSectionsOption.SelectedIndex > 0 Then
-						Call SaveExportOptionsToDB(60, cboCsvGroupSectionsOption.SelectedIndex.ToString)
+						Call SaveExportOptionsToDB(enuScheduleFields.CSV_ReportGroupOnSingleLine, cboCsvGroupSectionsOption.SelectedIndex.ToString)
 					End If
 					If cboCsvReportSectionsOption.SelectedIndex > 0 Then
-						Call SaveExportOptionsToDB(61, cboCsvReportSectionsOption.SelectedIndex.ToString)
+						Call SaveExportOptionsToDB(enuScheduleFields.CSV_WhenReportGroupChangesSkipLines, cboCsvReportSectionsOption.SelectedIndex.ToString)
 					End If
-					If txtFieldDelimiter.Text <> "," Then Call SaveExportOptionsToDB(22, txtFieldDelimiter.Text)
-					If txtStringDelimiter.Text <> """" Then Call SaveExportOptionsToDB(23, txtStringDelimiter.Text)
+					If txtFieldDelimiter.Text <> "," Then Call SaveExportOptionsToDB(enuScheduleFields.TEXT_FieldDelimiter, txtFieldDelimiter.Text)
+					If txtStringDelimiter.Text <> """" Then Call SaveExportOptionsToDB(enuScheduleFields.TEXT_StringDelimiter, txtStringDelimiter.Text)
 				End If
 				
 				'Save pdf options
 				If fraPDF.Visible And chkPDF_CreateBookmarks.CheckState = System.Windows.Forms.CheckState.Checked Then
-					Call SaveExportOptionsToDB(70, "1")
+					Call SaveExportOptionsToDB(enuScheduleFields.PDF_CreateBookmarksFromGroupTree, "1")
 				End If
 				
 				'Save rtf options
 				If fraRTF.Visible And chkRtfInsertPageBreaks.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-					Call SaveExportOptionsToDB(80, "0")
+					Call SaveExportOptionsToDB(enuScheduleFields.RTF_InsertPageBreaks, "0")
 				End If
 				
 			End If
