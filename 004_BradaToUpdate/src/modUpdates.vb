@@ -221,16 +221,16 @@ Module modUpdates
                     End If
 
                     ' Rename Temp Files.
-                    Dim intComplete As Integer
+                    Dim intNotRenamed As Integer
                     If intErr = 0 Then
 
-                        intComplete = RenameFiles(strFile, strUpdateSet, intNumOfFiles)
+                        intNotRenamed = RenameFiles(strFile, strUpdateSet, intNumOfFiles)
 
-                        If intComplete = 9999 Then
+                        If intNotRenamed = 9999 Then
                             If boolAutoMode = False Then
                                 MessageBox.Show("Error", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End If
-                        ElseIf intComplete = 0 Then
+                        ElseIf intNotRenamed = 0 Then
 
                             ' Complete Message
                             If boolAutoMode = False Then
@@ -248,7 +248,7 @@ Module modUpdates
                                 End If
                             End If
 
-                        ElseIf intComplete > 0 Then
+                        ElseIf intNotRenamed > 0 Then
 
                             If boolAutoMode = False Then
                                 If MessageBox.Show(cLogLang.MsgStringMod("modUpdates", "UpdateComp2", "The update is complete." & vbCrLf & vbCrLf & "Would you like to start " & pstrAppTitle & " now?"), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
@@ -287,12 +287,12 @@ Module modUpdates
 #Region "Rename Files"
     Private Function RenameFiles(ByRef strFile As String, ByRef strUpdateKey As String, ByRef intFileNum As Integer) As Integer
 
-        Dim intComplete As Integer = 9999
+        Dim intResult As Integer = 9999
         Try
 
             Dim cMisc As New clsMiscFunctions
             Dim cINI As New clsINI
-            Dim intUncomplete As Integer
+            Dim intNotRenamed As Integer
             Dim strFileName As String
 
             ' Rename Files
@@ -306,19 +306,19 @@ Module modUpdates
                     DeleteAndRename(strFileName)
 
                 Else
-                    intUncomplete += 1
+                    intNotRenamed += 1
                     strFileName = cINI.ReadINI(strFile, strUpdateKey, "Dest-" & i, "")
                 End If
 
             Next i
 
-            intComplete = intUncomplete
+            intResult = intNotRenamed
 
         Catch ex As Exception
 
         End Try
 
-        Return intComplete
+        Return intResult
 
     End Function
 #End Region
