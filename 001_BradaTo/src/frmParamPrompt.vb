@@ -355,18 +355,10 @@ Public Class frmParamPrompt
     '*******************************************************************************
     Private Function ParamIndex(ByVal strParamName As String) As Integer
         Dim intParam As Integer
-        Dim strParamFieldName As String
         Dim i As Integer
 
         Try
             intParam = 0
-
-            ' Cuts at the first "(" only when the name also ends with ")".
-            If strParamName.Contains("(") And strParamName.EndsWith(")") Then
-                strParamFieldName = strParamName.Substring(0, strParamName.IndexOf("("))
-            Else
-                strParamFieldName = strParamName
-            End If
 
             For i = 0 To pcrReport.ParameterFields.Count - 1
                 ' The first field with a matching name and report wins.
