@@ -1078,14 +1078,6 @@ Public Class clsReport
                                         intMailResult = .Result
                                     End With
 
-                                    If boolDeleteExportedFile Then
-                                        If My.Computer.FileSystem.FileExists(strExportFile) Then
-                                            My.Computer.FileSystem.DeleteFile(strExportFile)
-                                        End If
-                                        'Delete existing export folder for HTML
-                                        If mObjExportProp.IsHTML Then mObjReportComm.RemoveImageFiles(strExportFileHTML)
-                                    End If
-
                                 End If
 
                                 'Copy the exported file(s) to shared network drive location(s)
@@ -1107,6 +1099,13 @@ Public Class clsReport
                                     End Try
 
                                 End If
+                                If boolMail And boolDeleteExportedFile Then
+                                    If My.Computer.FileSystem.FileExists(strExportFile) Then
+                                        My.Computer.FileSystem.DeleteFile(strExportFile)
+                                    End If
+                                    'Delete existing export folder for HTML
+                                    If mObjExportProp.IsHTML Then mObjReportComm.RemoveImageFiles(strExportFileHTML)
+                                End If
                             Else
                                 intResult = 7 'Server Login Failed
                             End If
@@ -1125,9 +1124,6 @@ Public Class clsReport
                 Else
                     intResult = 1 'Report File Does Not Exist
                 End If
-
-                'Log the completion of the report
-                ReportLog(strReportFileName, True)
 
             End If  'If no report file was selected, just exit the sub
             '^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^
@@ -1159,6 +1155,9 @@ Public Class clsReport
                 intErrorLine = Erl()
             End If
         End Try
+
+        'Log the completion of the report, or its failure
+        If strReportFileName <> "" AndAlso strReportFileName.ToUpper.EndsWith("RPT") Then ReportLog(strReportFileName, True)
 
         Cursor.Current = Cursors.Default
 

@@ -712,14 +712,6 @@ Public Class clsReport
                                         .SendMail()
                                         intMailResult = .Result
                                     End With
-
-                                    'Delete Report Export File and corresponding HTML image file (if applicable)
-                                    If boolDeleteExportedFile Then
-                                        If My.Computer.FileSystem.FileExists(strExportFile) Then
-                                            My.Computer.FileSystem.DeleteFile(strExportFile)
-                                        End If
-                                        If objExpProps.IsHTML Then objReportCommon.RemoveImageFiles(strExportFileHTML)
-                                    End If
                                 End If
 
                                 'If Additional Export Paths were selected, copy the export file(s)
@@ -740,6 +732,13 @@ Public Class clsReport
                                         intResult = 12
                                     End Try
                                 End If
+                                'Delete Report Export File and corresponding HTML image file (if applicable)
+                                If boolMail And boolDeleteExportedFile Then
+                                    If My.Computer.FileSystem.FileExists(strExportFile) Then
+                                        My.Computer.FileSystem.DeleteFile(strExportFile)
+                                    End If
+                                    If objExpProps.IsHTML Then objReportCommon.RemoveImageFiles(strExportFileHTML)
+                                End If
                             Else
                                 intResult = 7
                             End If
@@ -756,7 +755,6 @@ Public Class clsReport
                 Else
                     intResult = 1
                 End If
-                ReportLog(strReportFileName, True)
             End If
         Catch CR_ParamException As CrystalDecisions.CrystalReports.Engine.ParameterFieldException
             intResult = 3
@@ -784,6 +782,7 @@ Public Class clsReport
                 intErrorLine = Erl()
             End If
         End Try
+        If strReportFileName <> "" AndAlso strReportFileName.ToUpper.EndsWith("RPT") Then ReportLog(strReportFileName, True)
 
         Try
             'Close Open Report and other objects in memory

@@ -286,6 +286,13 @@ Public Class DeliveryTests
         Assert.Equal({"boss@example.com", "hidden@example.com"}, Recipients(strMsg))
         Assert.Contains("filename=", strMsg)
         Assert.Equal("Success", TestEnv.Query("SELECT LastResult FROM tblSchedule").Rows(0)(0).ToString)
+
+        ' An export deleted after mailing is uploaded first.
+        File.Delete(Path.Combine(strFtp, "nightly.csv"))
+        Exec("UPDATE tblSchedule SET ExportFileDelete=1")
+        Run("CMD M=S,SN=Nightly")
+        Assert.Contains("""Parameter"",""Customer"",""Globex""", File.ReadAllText(Path.Combine(strFtp, "nightly.csv")))
+        Assert.False(File.Exists(Path.Combine(Path.GetTempPath(), "nightly.csv")))
     End Sub
 #End Region
 

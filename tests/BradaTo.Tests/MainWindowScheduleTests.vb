@@ -165,12 +165,15 @@ Public Class MainWindowScheduleTests
         AddSchedule("Due", OrdersReport(strData), strData & "/out/due.csv", dtDue)
         AddSchedule("Later", OrdersReport(strData), strData & "/out/later.csv", dtDue.AddDays(1))
         AddSchedule("Broken", strData & "/Missing.rpt", strData & "/out/broken.csv", dtDue)
+        ' A report the engine can't load fails in the run itself
+        File.WriteAllText(strData & "/Garbled.rpt", "not a report")
+        AddSchedule("Garbled", strData & "/Garbled.rpt", strData & "/out/garbled.csv", dtDue)
 
         ' The timer itself, not a call to its routine, runs them
         f.tmrSchedule.Interval = 200
         f.tmrSchedule.Enabled = True
         Dim dtStop As Date = Now.AddSeconds(30)
-        Do While IsDBNull(ScheduleRow("Broken")("LastRun")) AndAlso Now < dtStop
+        Do While IsDBNull(ScheduleRow("Garbled")("LastRun")) AndAlso Now < dtStop
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
@@ -189,9 +192,9 @@ Public Class MainWindowScheduleTests
         Assert.Equal(1, CInt(drBroken("ErrCnt")))
         Assert.NotEqual("Success", drBroken("LastResult").ToString)
         Assert.True(CInt(ScheduleRow("NoStart")("ErrCnt")) > 0)
-        ' Both runs are in the report log, as scheduled runs
+        ' The runs are in the report log, as scheduled runs
         Dim dtLog As DataTable = TestEnv.Query("SELECT ReportName,ResultText,Scheduler FROM tblReportLog ORDER BY ID")
-        Assert.Equal({"Due (Orders.rpt)", "Broken (Missing.rpt)"}, dtLog.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).Take(2).ToArray)
+        Assert.Equal({"Due (Orders.rpt)", "Broken (Missing.rpt)", "Garbled (Garbled.rpt)"}, dtLog.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).Take(3).ToArray)
         Assert.True(dtLog.Rows.Cast(Of DataRow).All(Function(r) CInt(r(2)) <> 0))
     End Sub
 #End Region

@@ -148,9 +148,18 @@ Public Class SchedulerServiceTests
         AddSchedule("NoStart", 2, 0, dtDue, strRpt, strData & "\out\nostart.csv", True, 0)
         TestEnv.Sql("UPDATE tblSchedule SET StartTime=NULL WHERE SchedName=N'NoStart'")
         AddSchedule("Subreport", 2, 0, dtDue, strData & "\Lines.rpt", strData & "\out\lines.csv", True, 0)
+        ' A mailed export deleted after sending is copied to its other path first; a report the
+        ' engine can't load is logged as failed.
+        AddSchedule("Mailed", 2, 0, dtDue, strRpt, strData & "\out\mailed.csv|" & strData & "\copy\mailed.csv", True, 0)
+        TestEnv.Sql("UPDATE tblSchedule SET Email_File=1,Email_To=N'boss@example.com',ExportFileDelete=1 WHERE SchedName=N'Mailed'")
+        File.WriteAllText(strData & "\Garbled.rpt", "not a report")
+        AddSchedule("Garbled", 2, 0, dtDue, strData & "\Garbled.rpt", strData & "\out\garbled.csv", True, 0)
         BradaTo_Service.modService.CheckSchedules()
         Assert.Equal(1, CInt(Row("NoStart")("ErrCnt")))
         Assert.Equal("Success", Row("Subreport")("LastResult").ToString)
+        Assert.True(File.Exists(strData & "/copy/mailed.csv"))
+        Assert.False(File.Exists(strOut & "/mailed.csv"))
+        Assert.Equal(1, TestEnv.Query("SELECT * FROM tblReportLog WHERE ReportName=N'Garbled (Garbled.rpt)' AND ResultCode>0").Rows.Count)
     End Sub
 
     <Fact>
