@@ -93,6 +93,7 @@ Friend Class frmEmailList
                     If .Item("ListFile").ToString <> "" Then
                         optFile.Checked = True
                         txtFileName.Text = .Item("ListFile").ToString
+                        lstEmails.Items.Clear()
                     Else
                         optDatabase.Checked = True
 

@@ -115,7 +115,7 @@ Friend Class frmServerInfo
 		Try
 			Dim objLang As New clsLanguage
 			If MessageBox.Show(objLang.MsgStringFrm(Me, "DelAll", "Do you really want to delete all records?"), "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-				For Each Row As DataRow In dtServInf.Rows
+				For Each Row As DataRow In dtServInf.Select()
 					' Delete marks the row so the adapter removes it from the database on close.
 					Row.Delete()
 				Next

@@ -126,7 +126,7 @@ Public Class ToolsMenuFormsTests
 
     <Fact>
     Public Sub MailLists_MadeFilledAndEdited_AreStoredAndShownAgain()
-        TestEnv.NewDataFolder()
+        Dim strData As String = TestEnv.NewDataFolder()
         Dim frm As frmEmailList = Open(New frmEmailList)
         Using drv As New DialogDriver
             ' New list "Sales": one address added, one left typed in the box when saving.
@@ -160,6 +160,24 @@ Public Class ToolsMenuFormsTests
 
         frm = Open(New frmEmailList)
         Assert.Equal({"Sales", "Managers"}, frm.lstEmailList.Items.Cast(Of String))
+
+        ' A list read from a file, picked after "Managers" and switched to the database, holds only its new address.
+        File.WriteAllText(Path.Combine(strData, "list.txt"), "")
+        Using drv As New DialogDriver
+            drv.Expect("Form", Answer("Filed"))
+            frm.cmdNew.PerformClick()
+            frm.optFile.Checked = True
+            frm.txtFileName.Text = Path.Combine(strData, "list.txt")
+            frm.cmdSave.PerformClick()
+            frm.lstEmailList.SelectedIndex = frm.lstEmailList.Items.IndexOf("Managers")
+            frm.lstEmailList.SelectedIndex = frm.lstEmailList.Items.IndexOf("Filed")
+            frm.cmdEdit.PerformClick()
+            frm.optDatabase.Checked = True
+            frm.txtAddEmail.Text = "eve@example.test"
+            frm.cmdSave.PerformClick()
+            drv.Verify()
+        End Using
+        Assert.Equal("eve@example.test", Rows("SELECT c.ContEmail FROM tblEmailListMain m JOIN tblEmailListContacts c ON c.ID=m.ID WHERE m.ListName='Filed'"))
         frm.Close()
     End Sub
 
@@ -265,6 +283,18 @@ Public Class ToolsMenuFormsTests
         End Using
         frm.Close()
         Assert.Equal("127.0.0.1;sched", Rows("SELECT ServerName FROM tblServerInfo ORDER BY ServerName"))
+
+        ' Delete All takes rows added since the grid opened too.
+        frm = Open(New frmServerInfo With {.intSchedID = 0})
+        NewRow(frm.grdServerInfo, "clmServerName", "new1")
+        NewRow(frm.grdServerInfo, "clmServerName", "new2")
+        Using drv As New DialogDriver
+            drv.Expect("MessageBoxForm", AddressOf Yes)
+            frm.mnuDelete_All.PerformClick()
+            drv.Verify()
+        End Using
+        frm.Close()
+        Assert.Equal("", Rows("SELECT ServerName FROM tblServerInfo"))
     End Sub
 #End Region
 
