@@ -838,9 +838,8 @@ Public Class frmParamPrompt
         ' validation. A value typed without pressing Add still counts.
         AddUpdateValues("A", lstParameters.Text)
 
-        ' The dialog stays open when validation fails.
-        If ParamValidate() Then
-            ParamSubmit()
+        ' The dialog stays open when validation or setting the values fails.
+        If ParamValidate() AndAlso ParamSubmit() Then
             Me.Close()
         End If
     End Sub
@@ -924,7 +923,7 @@ Public Class frmParamPrompt
     ' Date      Reason
     ' 04/07/07  Use replace variables function for text, dates & times
     '*******************************************************************************
-    Private Sub ParamSubmit()
+    Private Function ParamSubmit() As Boolean
         Dim objParams As clsReportParameters
         Dim i As Integer
         Dim objVar As clsVariables
@@ -959,10 +958,12 @@ Public Class frmParamPrompt
                     End If
                 End With
             Next i
+            Return True
         Catch ex As Exception
-
+            Dim objEx As New clsException(ex, True, True, ToString)
+            Return False
         End Try
-    End Sub
+    End Function
 
     '*******************************************************************************
     ' Procedure:    Form closed

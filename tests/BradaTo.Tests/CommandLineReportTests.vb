@@ -156,6 +156,25 @@ Public Class CommandLineReportTests
         Assert.Equal(1, TestEnv.Query("SELECT * FROM tblLastParameters WHERE ReportPath=N'Sample_Parameters.rpt' AND ParamName=N'Customer' AND ParamValue=N'Initech'").Rows.Count)
         Assert.Equal(1, TestEnv.Query("SELECT * FROM tblStoredParameters WHERE ParamName=N'Customer' AND ParamValue=N'Initech'").Rows.Count)
 
+        ' A range value the parameter can't take keeps the prompt open; the corrected one runs.
+        Dim boolStayedOpen As Boolean
+        Using drv As New DialogDriver
+            drv.Expect("frmParamPrompt", Sub(f)
+                                             Dim frm As frmParamPrompt = CType(f, frmParamPrompt)
+                                             Dim row As DataGridViewRow = frm.grdParams.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("clmParamName").Value) = "Period")
+                                             row.Cells("clmValRangeStart").Value = "someday"
+                                             frm.cmdOK.PerformClick()
+                                             boolStayedOpen = frm.Visible
+                                             row.Cells("clmValRangeStart").Value = "2024-01-01"
+                                             frm.cmdOK.PerformClick()
+                                         End Sub)
+            Run(strReport)
+            Assert.True(boolStayedOpen)
+            Assert.Contains("Period: 2024-01-01 to 2024-12-31", ViewerText(Viewer()))
+            Viewer().Close()
+            drv.Verify()
+        End Using
+
         ' An optional parameter left empty doesn't keep the prompt open.
         File.WriteAllText(Path.Combine(strData, "Notes.rpt"), "Title=Notes" & vbLf & "Parameter=Customer|String|Discrete|Customer|ACME" & vbLf & "Parameter=Note|String|Discrete|Note||Optional" & vbLf)
         Using drv As New DialogDriver
