@@ -65,7 +65,7 @@ Module modUpdates
 #End Region
 
 #Region "Copy Update Files"
-    Private Sub Copy_Update_Files(ByRef strFile As String, ByRef boolAutoMode As Boolean)
+    Private Sub Copy_Update_Files(ByRef strFile As String, ByVal boolAutoMode As Boolean)
 
         Try
 
@@ -127,11 +127,11 @@ Module modUpdates
                         End If
                     End If
 
-                    ' Update Message Only
-                    boolAutoMode = True
+                    ' Update Message Only: the message stands in for the "latest version" one
                     If cINI.ReadINI(strFile, strCurrentVersion, "MsgOnly", "0") = "1" Then
                         intNumOfFiles = 0
                     End If
+                    If intNumOfFiles = 0 Then boolAutoMode = True
 
                 End If
 

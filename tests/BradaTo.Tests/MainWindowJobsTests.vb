@@ -423,6 +423,12 @@ Public Class MainWindowJobsTests
             Assert.Equal("new a", File.ReadAllText(Path.Combine(strApp, "a.txt")))
             Assert.Contains("LastUpdateCheck=", File.ReadAllText(strIni))
 
+            ' The same with a message first: the updater still asks, and No takes nothing
+            File.WriteAllText(Path.Combine(strApp, "a.txt"), "old a")
+            File.WriteAllText(Path.Combine(strSet, "Update.dat"), UpdateList("3.0.0").Replace("UpdateSet=S1", "UpdateSet=S1" & vbCrLf & "MsgEnglish=News"))
+            CheckForUpdates(f, strApp, "OK", "No")
+            Assert.Equal("old a", File.ReadAllText(Path.Combine(strApp, "a.txt")))
+
             ' None for 3.0.0: its one message, with only an OK button; the check is recorded and nothing taken
             File.WriteAllText(strIni, strSettings)
             File.WriteAllText(Path.Combine(strApp, "a.txt"), "old a")
